@@ -1,0 +1,57 @@
+Partial Class frm_Draw
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_FormData As System.Windows.Forms.Panel
+    Friend WithEvents rtbox_AddInfoR1ThreeTimes As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtbox_AddInfoR1Twice As System.Windows.Forms.RichTextBox
+    Friend WithEvents rtbox_AddInfoR2Twice As System.Windows.Forms.RichTextBox
+    Friend WithEvents lbl_AddInfoR1Twice As System.Windows.Forms.Label
+    Friend WithEvents lbl_AddInfoR2Twice As System.Windows.Forms.Label
+    Friend WithEvents rtbox_AddInfoR2ThreeTimes As System.Windows.Forms.RichTextBox
+    Friend WithEvents lbl_AddInfoR1ThreeTimes As System.Windows.Forms.Label
+    Friend WithEvents lbl_AddInfoR2ThreeTimes As System.Windows.Forms.Label
+    Friend WithEvents lbl_AddInfoR2FourTimes As System.Windows.Forms.Label
+    Friend WithEvents rtbox_AddInfoR1FourTimes As System.Windows.Forms.RichTextBox
+    Friend WithEvents lbl_AddInfoR1FourTimes As System.Windows.Forms.Label
+    Friend WithEvents rtbox_AddInfoR2FourTimes As System.Windows.Forms.RichTextBox
+    Friend WithEvents pnl_FormCtrl As System.Windows.Forms.Panel
+    Friend WithEvents btn_AllocateNames As System.Windows.Forms.Button
+    Friend WithEvents gbox_DrawMode As System.Windows.Forms.GroupBox
+    Friend WithEvents rbtn_DrawModeIMGADraw As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_DrawModeSeeding As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_DrawModeNormalDraw As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl_Heading As System.Windows.Forms.Label
+    Friend WithEvents gbox_Noof As System.Windows.Forms.GroupBox
+    Friend WithEvents cbox_NumLines As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_NumLines As System.Windows.Forms.Label
+    Friend WithEvents cbox_NumHeats As System.Windows.Forms.ComboBox
+    Friend WithEvents lbl_NumHeats As System.Windows.Forms.Label
+    Friend WithEvents btn_DeleteAll As System.Windows.Forms.Button
+    Friend WithEvents btn_UploadDraw As System.Windows.Forms.Button
+    Friend WithEvents btn_PrintDraw As System.Windows.Forms.Button
+    Friend WithEvents gbox_DrawProgress As System.Windows.Forms.GroupBox
+    Friend WithEvents tbox_PercentProcessed As System.Windows.Forms.TextBox
+    Friend WithEvents tbox_NumProcessed As System.Windows.Forms.TextBox
+    Friend WithEvents pbar_Draw As System.Windows.Forms.ProgressBar
+    Friend WithEvents tbox_TimeRemaining As System.Windows.Forms.TextBox
+    Friend WithEvents btn_PrintAnalyze As System.Windows.Forms.Button
+    Friend WithEvents tbox_DrawInfo As System.Windows.Forms.TextBox
+    Friend WithEvents btn_Rearrange As System.Windows.Forms.Button
+    Friend WithEvents gbox_DrawQuality As System.Windows.Forms.GroupBox
+    Friend WithEvents rbtn_DrawExtensive As System.Windows.Forms.RadioButton
+    Friend WithEvents lbl_Million As System.Windows.Forms.Label
+    Friend WithEvents rbtn_DrawBestKnown As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_DrawFast As System.Windows.Forms.RadioButton
+    Friend WithEvents btn_AnalyzeDrawOLD As System.Windows.Forms.Button
+    Friend WithEvents gbox_DrawStore As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_RenameSavedDraw As System.Windows.Forms.Button
+    Friend WithEvents lbl_ChooseDraw As System.Windows.Forms.Label
+    Friend WithEvents cbox_SavedDraws As System.Windows.Forms.ComboBox
+    Friend WithEvents btn_SaveDrawToFile As System.Windows.Forms.Button
+    Friend WithEvents btn_DeleteSavedDraw As System.Windows.Forms.Button
+    Friend WithEvents btn_CancelDraw As System.Windows.Forms.Button
+    Friend WithEvents btn_DrawAllSessions As System.Windows.Forms.Button
+    Friend WithEvents pnl_FormHeader As System.Windows.Forms.Panel
+    Friend WithEvents pnl_SaveCloseCtrl As System.Windows.Forms.Panel
+    Friend WithEvents btn_Ctrl As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,57 @@
+Partial Class frm_GlobalParameters
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents rbtn_CompLength_OneDay As System.Windows.Forms.RadioButton
+    Friend WithEvents cbox_NumRacesFin As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cbox_NumRacesSes As System.Windows.Forms.ComboBox
+    Friend WithEvents gbox_PaperSize As System.Windows.Forms.GroupBox
+    Friend WithEvents Button11 As System.Windows.Forms.Button
+    Friend WithEvents btn_Reset_PaperSize As System.Windows.Forms.Button
+    Friend WithEvents btn_Save_PaperSize As System.Windows.Forms.Button
+    Friend WithEvents rbtn_PaperSizeLetter As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_PaperSizeA4 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_NoofSes_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_NoofSes_4 As System.Windows.Forms.RadioButton
+    Friend WithEvents gbox_NoOfRaces As System.Windows.Forms.GroupBox
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents rbtn_RaceType_Dom As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_RaceType_Int As System.Windows.Forms.RadioButton
+    Friend WithEvents gbox_TypeOfRaces As System.Windows.Forms.GroupBox
+    Friend WithEvents rbtn_RaceType_Pony As System.Windows.Forms.RadioButton
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btn_reset_RaceType As System.Windows.Forms.Button
+    Friend WithEvents btn_save_RaceType As System.Windows.Forms.Button
+    Friend WithEvents btn_SaveAll As System.Windows.Forms.Button
+    Friend WithEvents lbl_Heading As System.Windows.Forms.Label
+    Friend WithEvents btn_Close As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cbox_Max_NoofLanes As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Button12 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents btn_Reset_Sessions As System.Windows.Forms.Button
+    Friend WithEvents btn_Save_Lanes As System.Windows.Forms.Button
+    Friend WithEvents fbd_Print As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents cbox_Pref_NoofLanes As System.Windows.Forms.ComboBox
+    Friend WithEvents gbox_NoOfLanes As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_Reset_Lanes As System.Windows.Forms.Button
+    Friend WithEvents btn_Save_Sessions As System.Windows.Forms.Button
+    Friend WithEvents rbtn_NoofSes_3 As System.Windows.Forms.RadioButton
+    Friend WithEvents gbox_TypeOfComp As System.Windows.Forms.GroupBox
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents btn_Reset_CompType As System.Windows.Forms.Button
+    Friend WithEvents btn_Save_CompType As System.Windows.Forms.Button
+    Friend WithEvents rbtn_CompType_Individuals As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_CompType_Pair As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_CompType_Team As System.Windows.Forms.RadioButton
+    Friend WithEvents tbox_Help As System.Windows.Forms.TextBox
+    Friend WithEvents rbtn_NoofSes_2 As System.Windows.Forms.RadioButton
+    Friend WithEvents gbox_NoOfSessions As System.Windows.Forms.GroupBox
+    Friend WithEvents gbox_NumSessionsSeeding As System.Windows.Forms.GroupBox
+    Friend WithEvents Button13 As System.Windows.Forms.Button
+    Friend WithEvents Button15 As System.Windows.Forms.Button
+    Friend WithEvents Button16 As System.Windows.Forms.Button
+    Friend WithEvents rbtn_LastOnly As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtn_All As System.Windows.Forms.RadioButton
+End Class
