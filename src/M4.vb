@@ -1329,9 +1329,9 @@ Public Module M4
         CompNameNow = Comp.Name
         CompNameXpos = CType(PageWidth / 2, Integer)
         'Set font info
-        txtFontDocType = New XFont(DocTypeFontName, spPaperFontSizeDocType, XFontStyle.BoldItalic)
-        txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompName, XFontStyle.BoldItalic)
-        txtFontPlaceDate = New XFont(PlaceDateFontName, spPaperFontSizeCompPlaceDate, XFontStyle.BoldItalic)
+        txtFontDocType = New XFont(DocTypeFontName, spPaperFontSizeDocType, XFontStyleEx.BoldItalic)
+        txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompName, XFontStyleEx.BoldItalic)
+        txtFontPlaceDate = New XFont(PlaceDateFontName, spPaperFontSizeCompPlaceDate, XFontStyleEx.BoldItalic)
         'Print Text now - Different Y pos if Logos are not present
         '===========================================================
         'Left Side
@@ -1345,10 +1345,10 @@ Public Module M4
         Dim PlaceDateHardWiredTopline As Integer = CompNameHardWired + CType(spPaperCompNameSpaceFactor * spPaperFontSizeCompName, Integer)
 
         'Display logos if they exist
-        If Not String.IsNullOrEmpty(Comp.UpperLeftLogo) AndAlso File.Exists(LogoFullPathNameToDisplay(Comp.UpperLeftLogo)) Then
+        If Not String.IsNullOrEmpty(Comp.UpperLeftLogo) AndAlso System.IO.File.Exists(LogoFullPathNameToDisplay(Comp.UpperLeftLogo)) Then
             HaveLeftLogo = True
         End If
-        If Not String.IsNullOrEmpty(Comp.UpperRightLogo) AndAlso File.Exists(LogoFullPathNameToDisplay(Comp.UpperRightLogo)) Then
+        If Not String.IsNullOrEmpty(Comp.UpperRightLogo) AndAlso System.IO.File.Exists(LogoFullPathNameToDisplay(Comp.UpperRightLogo)) Then
             HaveRightLogo = True
         End If
         If HaveLeftLogo Then
@@ -1396,11 +1396,11 @@ Public Module M4
             End If
         End If
         'Now calculate final values and use if not too small
-        txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompName, XFontStyle.BoldItalic)
+        txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompName, XFontStyleEx.BoldItalic)
         If PageOrientation = "Portrait" AndAlso spPaperFontSizeCompNameReduced > 0 Then
-            txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompNameReduced, XFontStyle.BoldItalic)
+            txtFontCompName = New XFont(CompNameFontName, spPaperFontSizeCompNameReduced, XFontStyleEx.BoldItalic)
         End If
-        txtFontPlaceDate = New XFont(PlaceDateFontName, spPaperFontSizeCompPlaceDate, XFontStyle.BoldItalic)
+        txtFontPlaceDate = New XFont(PlaceDateFontName, spPaperFontSizeCompPlaceDate, XFontStyleEx.BoldItalic)
 
         'display images
         If HaveLeftLogo Then gfx.DrawImage(rectLeftLogo, llogoYHeightV1, llogoXWidthvertic, llogoWidth, llogoHeight)
@@ -1482,7 +1482,7 @@ Public Module M4
         Dim tf As XTextFormatter
 
         'Begin
-        txtFont = New XFont(spPaperFontName, spPaperFontSizeFooter, XFontStyle.Regular)
+        txtFont = New XFont(spPaperFontName, spPaperFontSizeFooter, XFontStyleEx.Regular)
         LinePen = New XPen(XColors.Black)
         NoLinePen = New XPen(XColors.Transparent)
         tf = New XTextFormatter(gfx)
@@ -2335,13 +2335,13 @@ Public Module M4
             Dim gfx As XGraphics = XGraphics.FromPdfPage(Page1)
 
             If Bold = False And Italic = False Then
-                Font = New XFont(FontName, FontSize, XFontStyle.Regular)
+                Font = New XFont(FontName, FontSize, XFontStyleEx.Regular)
             ElseIf Bold = False And Italic = True Then
-                Font = New XFont(FontName, FontSize, XFontStyle.Italic)
+                Font = New XFont(FontName, FontSize, XFontStyleEx.Italic)
             ElseIf Bold = True And Italic = False Then
-                Font = New XFont(FontName, FontSize, XFontStyle.Bold)
+                Font = New XFont(FontName, FontSize, XFontStyleEx.Bold)
             Else
-                Font = New XFont(FontName, FontSize, XFontStyle.BoldItalic)
+                Font = New XFont(FontName, FontSize, XFontStyleEx.BoldItalic)
             End If
 
             PDFSharpTextWidth = CType(gfx.MeasureString(TextLine, Font, XStringFormats.Default).Width, Integer)
@@ -3638,9 +3638,9 @@ Public Module M4
         If Not tpAutoTest Then Exit Sub
 
         Dim HaveLeftLogo As Integer = If(String.IsNullOrEmpty(Comp.UpperLeftLogo) OrElse
-                                         Not File.Exists(LogoFullPathNameToDisplay(Comp.UpperLeftLogo)), 0, 1)
+                                         Not System.IO.File.Exists(LogoFullPathNameToDisplay(Comp.UpperLeftLogo)), 0, 1)
         Dim HaveRightLogo As Integer = If(String.IsNullOrEmpty(Comp.UpperRightLogo) OrElse
-                                          Not File.Exists(LogoFullPathNameToDisplay(Comp.UpperRightLogo)), 0, 1)
+                                          Not System.IO.File.Exists(LogoFullPathNameToDisplay(Comp.UpperRightLogo)), 0, 1)
         Dim streamWriter As StreamWriter
         Dim ShortName As String
         Dim FileHeader1 As String
@@ -3663,15 +3663,15 @@ Public Module M4
         ShortName = spFullPrintFolderName & "Logos In Use.txt"
         FileHeader1 = "This file containes the Name & Bitmap Dump of both Logos used by the currently open competition."
         FileHeader2 = "All dumps are done when a PDF document was saved."
-        If Not File.Exists(ShortName) Then
-            streamWriter = File.AppendText(ShortName)
+        If Not System.IO.File.Exists(ShortName) Then
+            streamWriter = System.IO.File.AppendText(ShortName)
             streamWriter.WriteLine(FileHeader1)
             streamWriter.WriteLine(FileHeader2)
             streamWriter.WriteLine()
             streamWriter.WriteLine()
             streamWriter.Close()
         End If
-        streamWriter = File.AppendText(ShortName)
+        streamWriter = System.IO.File.AppendText(ShortName)
         streamWriter.WriteLine("DOCUMENT TYPE: " & docType)
         streamWriter.WriteLine("LEFT LOGO, - Name and Bitmap dump:")
         streamWriter.WriteLine(LogoFullPathNameToDisplay(Comp.UpperLeftLogo))
@@ -3718,7 +3718,7 @@ Public Module M4
         Dim line1Work As String
         Dim line2Work As String
         Dim fontFamily As XFontFamily
-        Dim fontCurrStyle As XFontStyle
+        Dim fontCurrStyle As XFontStyleEx
 
         outLine1 = sourceLine
         outLine2 = ""

@@ -911,9 +911,9 @@ Public Class frm_AnalyseDraw
         FontSizeLabel = 14
         FontSizeBodyText = 11
         FontSizeContinued = 9
-        FontLabel = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeLabel, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        FontBodyText = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeBodyText, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        FontContinued = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeContinued, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        FontLabel = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeLabel, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        FontBodyText = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeBodyText, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        FontContinued = New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeContinued, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 
         '*** Label spacing between two lines and Top Margin
         LabelSpacing = 1.2F

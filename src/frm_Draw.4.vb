@@ -86,9 +86,9 @@ Partial Public Class frm_Draw
         SessionTitleSize = 16
         HeatTitleSize = 12
 
-        prtXFontDrawTitle = New XFont(spPaperFontName, DrawTitleSize, XFontStyle.BoldItalic)
-        prtXFontSessionTitle = New XFont(spPaperFontName, SessionTitleSize, XFontStyle.BoldItalic)
-        prtXFontHeatTitle = New XFont(spPaperFontName, HeatTitleSize, XFontStyle.BoldItalic)
+        prtXFontDrawTitle = New XFont(spPaperFontName, DrawTitleSize, XFontStyleEx.BoldItalic)
+        prtXFontSessionTitle = New XFont(spPaperFontName, SessionTitleSize, XFontStyleEx.BoldItalic)
+        prtXFontHeatTitle = New XFont(spPaperFontName, HeatTitleSize, XFontStyleEx.BoldItalic)
 
         lineIncr = 30
         lineSpacing = 10
@@ -461,9 +461,9 @@ Partial Public Class frm_Draw
         SessionTitleSize = 16
         HeatTitleSize = 12
 
-        prtXFontDrawTitle = New XFont(spPaperFontName, DrawTitleSize, XFontStyle.BoldItalic)
-        prtXFontSessionTitle = New XFont(spPaperFontName, SessionTitleSize, XFontStyle.BoldItalic)
-        prtXFontHeatTitle = New XFont(spPaperFontName, HeatTitleSize, XFontStyle.BoldItalic)
+        prtXFontDrawTitle = New XFont(spPaperFontName, DrawTitleSize, XFontStyleEx.BoldItalic)
+        prtXFontSessionTitle = New XFont(spPaperFontName, SessionTitleSize, XFontStyleEx.BoldItalic)
+        prtXFontHeatTitle = New XFont(spPaperFontName, HeatTitleSize, XFontStyleEx.BoldItalic)
 
         lineIncr = 30
         lineSpacing = 10

@@ -24,8 +24,8 @@ Partial Public Class frm_Label
         Dim SignMargin As Integer = 50
         ' 50 x 1.2 = 60.
         Dim SignYSpace As Integer = SignMargin * 1.2
-        Dim spPaperTitleFont As New         XFont(spPaperFontName, SignWidth, XFontStyle.BoldItalic)
-        Dim SignFont As New                 XFont(spPaperFontName, SignMargin, XFontStyle.BoldItalic)
+        Dim spPaperTitleFont As New         XFont(spPaperFontName, SignWidth, XFontStyleEx.BoldItalic)
+        Dim SignFont As New                 XFont(spPaperFontName, SignMargin, XFontStyleEx.BoldItalic)
         Dim SignPen As XPen
         SignPen = New XPen(XColor.FromArgb(0, 0, 0))
         SignPen.Width = 1
@@ -619,7 +619,7 @@ DrawLeftFlag:
 
                         Dim tf1 = New PdfSharp.Drawing.Layout.XTextFormatter(gfx(spPaperPage))
 
-                        Dim f1 As New XFont(spPaperFontName, 12, XFontStyle.BoldItalic)
+                        Dim f1 As New XFont(spPaperFontName, 12, XFontStyleEx.BoldItalic)
                         Dim p1 As New XPen(XColors.Transparent)  'makes border around text box invisible
 
 
@@ -640,7 +640,7 @@ DrawLeftFlag:
 
                         Dim tf3 = New PdfSharp.Drawing.Layout.XTextFormatter(gfx(spPaperPage))
 
-                        Dim f3 As New XFont(spPaperFontName, 12, XFontStyle.BoldItalic)
+                        Dim f3 As New XFont(spPaperFontName, 12, XFontStyleEx.BoldItalic)
                         Dim p3 As New XPen(XColors.Transparent)  'makes border around text box invisible
 
 
@@ -698,7 +698,7 @@ AfterPrint:
                 ' font size.
                 uidTop = spPaperMargin - 20 + 60
                 uidBoxHeight = 40
-                HeadFont = New XFont(spPaperFontName, spPaperFontSizeCompName, XFontStyle.BoldItalic)
+                HeadFont = New XFont(spPaperFontName, spPaperFontSizeCompName, XFontStyleEx.BoldItalic)
 
                 gfx(spPaperPage).DrawString(ValPrtTxt(Me.tbox_HeadingText.Text), HeadFont, XBrushes.Black, PaperWidth / 2, uidTop, XStringFormats.TopCenter)
 
@@ -761,7 +761,7 @@ AfterPrint:
                 EventHeight = TextFontSize * 1.3
                 FontHeight = 25
         End Select
-        TextFont = New XFont(spPaperFontName, TextFontSize, XFontStyle.BoldItalic)
+        TextFont = New XFont(spPaperFontName, TextFontSize, XFontStyleEx.BoldItalic)
 
         TextY1 = StartY + (2 * FontHeight)
         'Rider
@@ -811,7 +811,7 @@ AfterPrint:
                 EventHeight = TextFontSize * 1.7
                 FontHeight = 60
         End Select
-        TextFont = New XFont(spPaperFontName, TextFontSize, XFontStyle.BoldItalic)
+        TextFont = New XFont(spPaperFontName, TextFontSize, XFontStyleEx.BoldItalic)
         TextY1 = StartY + (1 * FontHeight)
         ' Default advance in case neither names option is set. The final total is then StartY +
         ' 160 on A4.
@@ -890,8 +890,8 @@ AfterPrint:
                 EventHeight2 = TextFontSize2 * 1.3
                 FontHeight1 = 25
         End Select
-        TextFont1 = New XFont(spPaperFontName, TextFontSize1, XFontStyle.BoldItalic)
-        TextFont2 = New XFont(spPaperFontName, TextFontSize2, XFontStyle.BoldItalic)
+        TextFont1 = New XFont(spPaperFontName, TextFontSize1, XFontStyleEx.BoldItalic)
+        TextFont2 = New XFont(spPaperFontName, TextFontSize2, XFontStyleEx.BoldItalic)
 
 
         TextY1 = StartY + FontHeight1

@@ -48,8 +48,8 @@ Partial Public Class frm_Label
                 vPadding = 10 * 2.5
         End Select
         'This Addresses Font Sizes
-        fnLarge = New XFont(spPaperFontName, FontSizeLarge, XFontStyle.BoldItalic)
-        fnSmall = New XFont(spPaperFontName, FontSizeSmall, XFontStyle.BoldItalic)
+        fnLarge = New XFont(spPaperFontName, FontSizeLarge, XFontStyleEx.BoldItalic)
+        fnSmall = New XFont(spPaperFontName, FontSizeSmall, XFontStyleEx.BoldItalic)
         'Define Left
         PonyNamesY = StartY + vPadding
         RiderNamesY = StartY + vPadding
@@ -162,9 +162,9 @@ Partial Public Class frm_Label
                 vPadding = 10 * 2.5
         End Select
         'This Addresses Font Sizes
-        fnLarge = New XFont(spPaperFontName, FontSizeLarge, XFontStyle.BoldItalic)
-        fnMedium = New XFont(spPaperFontName, FontSizeMedium, XFontStyle.BoldItalic)
-        fnSmall = New XFont(spPaperFontName, FontSizeSmall, XFontStyle.BoldItalic)
+        fnLarge = New XFont(spPaperFontName, FontSizeLarge, XFontStyleEx.BoldItalic)
+        fnMedium = New XFont(spPaperFontName, FontSizeMedium, XFontStyleEx.BoldItalic)
+        fnSmall = New XFont(spPaperFontName, FontSizeSmall, XFontStyleEx.BoldItalic)
         'Define Left
         TslY = StartY + vPadding
         RslY = StartY + vPadding

@@ -155,13 +155,13 @@ Partial Public Class frm_OSS
 			PrintDoc = New PdfSharp.Pdf.PdfDocument
 			PrintBOrd1 = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(0, 0, 0))
 			PrintBOrd1.Width = 2
-			PrintBaseFont = New PdfSharp.Drawing.XFont(spPaperFontName, PointSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			TBFont = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			PrintFooterFont = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex2, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			XLPaper = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex3, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			GradeFont = New PdfSharp.Drawing.XFont(spPaperFontName, AttrFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			GradeFont2 = New PdfSharp.Drawing.XFont(spPaperFontName, PointSize2, PdfSharp.Drawing.XFontStyle.BoldItalic)
-			PrintCatFont = New PdfSharp.Drawing.XFont(spPaperFontName, AttrFontSizeHD, PdfSharp.Drawing.XFontStyle.BoldItalic)
+			PrintBaseFont = New PdfSharp.Drawing.XFont(spPaperFontName, PointSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			TBFont = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			PrintFooterFont = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex2, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			XLPaper = New PdfSharp.Drawing.XFont(spPaperFontName, GradeSizex3, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			GradeFont = New PdfSharp.Drawing.XFont(spPaperFontName, AttrFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			GradeFont2 = New PdfSharp.Drawing.XFont(spPaperFontName, PointSize2, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+			PrintCatFont = New PdfSharp.Drawing.XFont(spPaperFontName, AttrFontSizeHD, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 			' myView holds one graphics object per session and per page within that session, both
 			' counted from 1. ReDim Preserve can only grow the last dimension, which is why pages
 			' are the second index.
@@ -174,7 +174,7 @@ Partial Public Class frm_OSS
 			PenTransparent = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColors.Transparent)
 			PenTransparent.Width = 0
 
-			PrintBaseFont2 = New PdfSharp.Drawing.XFont(spPaperFontName, spPaperFontSizeDocType, PdfSharp.Drawing.XFontStyle.BoldItalic)
+			PrintBaseFont2 = New PdfSharp.Drawing.XFont(spPaperFontName, spPaperFontSizeDocType, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 			PrintBOrd2 = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(0, 0, 0))
 			PrintBOrd1.Width = 1
 			myPen = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColor.FromArgb(0, 0, 0))
@@ -197,11 +197,11 @@ Partial Public Class frm_OSS
 
 			For ctr = 1 To 12
 				If ctr <= 3 Then
-					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, 48, PdfSharp.Drawing.XFontStyle.BoldItalic)
+					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, 48, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 				ElseIf ctr > 3 And ctr <= 8 Then
-					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, ctr * 16, PdfSharp.Drawing.XFontStyle.BoldItalic)
+					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, ctr * 16, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 				ElseIf ctr > 8 Then
-					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, 128, PdfSharp.Drawing.XFontStyle.BoldItalic)
+					pageFont(ctr) = New PdfSharp.Drawing.XFont(spPaperFontName, 128, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 				End If
 			Next ctr
 

@@ -51,7 +51,7 @@ Partial Public Class frm_OSS
                 MsgBox("Invalid input value for PrintPoints: " & FieldType)
         End Select
 
-        myFont = New XFont(spPaperFontName, fontHeight, XFontStyle.BoldItalic)
+        myFont = New XFont(spPaperFontName, fontHeight, XFontStyleEx.BoldItalic)
         gfx.DrawString(ValPrtTxt(thisCode), myFont, myBrush, i, row, XStringFormats.Center)
 
     End Sub
@@ -97,7 +97,7 @@ Partial Public Class frm_OSS
                 MsgBox("Invalid input value for PrintPoints: " & FieldType)
         End Select
 
-        myFont = New XFont(spPaperFontName, fontHeight, XFontStyle.BoldItalic)
+        myFont = New XFont(spPaperFontName, fontHeight, XFontStyleEx.BoldItalic)
         gfx.DrawString(ValPrtTxt(thisCode), myFont, myBrush, i, row, XStringFormats.Center)
     End Sub
     ''' <summary>
@@ -153,7 +153,7 @@ Partial Public Class frm_OSS
                 MsgBox("Invalid input value for PrintPoints: " & FieldType)
         End Select
 
-        myFont = New XFont(spPaperFontName, fontHeight, XFontStyle.BoldItalic)
+        myFont = New XFont(spPaperFontName, fontHeight, XFontStyleEx.BoldItalic)
         gfx.DrawString(ValPrtTxt(SumNumber), myFont, myBrush, i, row, XStringFormats.Center)
 
     End Sub
@@ -324,16 +324,16 @@ Partial Public Class frm_OSS
 
         'Set the fonts that will be used for text input to the pages
         FontHeadColTitle = New XFont( _
-           spPaperFontName, HeaderHeight, XFontStyle.BoldItalic)
+           spPaperFontName, HeaderHeight, XFontStyleEx.BoldItalic)
 
         FontRows = New XFont( _
-          spPaperFontName, RowHeight, XFontStyle.Italic)
+          spPaperFontName, RowHeight, XFontStyleEx.Italic)
 
         FontHeadSubTitle = New XFont( _
-          spPaperFontName, PedigreeHeight, XFontStyle.BoldItalic)
+          spPaperFontName, PedigreeHeight, XFontStyleEx.BoldItalic)
 
         FontClubs = New XFont( _
-          spPaperFontName, ClubsHeight, XFontStyle.Italic)
+          spPaperFontName, ClubsHeight, XFontStyleEx.Italic)
 
         Dim ystart As Integer = 4
 

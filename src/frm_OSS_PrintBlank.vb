@@ -183,11 +183,11 @@ Partial Public Class frm_OSS
                 Else
                     MsgBox("Invalid number of lines!")
                 End If
-                Dim PaperHeaderFont As New XFont(spPaperFontName, pg_HeaderFontSize, XFontStyle.BoldItalic)
-                Dim EventNameFont As New XFont(spPaperFontName, pg_LineFontSize, XFontStyle.BoldItalic)
-                Dim SubPonyNameFont As New XFont(spPaperFontName, pg_SubLineFontSize, XFontStyle.BoldItalic)
-                Dim RiderNameFont As New XFont(spPaperFontName, pg_RiderFontSize, XFontStyle.BoldItalic)
-                Dim PonyNameFont As New XFont(spPaperFontName, pg_PonyFontSize, XFontStyle.BoldItalic)
+                Dim PaperHeaderFont As New XFont(spPaperFontName, pg_HeaderFontSize, XFontStyleEx.BoldItalic)
+                Dim EventNameFont As New XFont(spPaperFontName, pg_LineFontSize, XFontStyleEx.BoldItalic)
+                Dim SubPonyNameFont As New XFont(spPaperFontName, pg_SubLineFontSize, XFontStyleEx.BoldItalic)
+                Dim RiderNameFont As New XFont(spPaperFontName, pg_RiderFontSize, XFontStyleEx.BoldItalic)
+                Dim PonyNameFont As New XFont(spPaperFontName, pg_PonyFontSize, XFontStyleEx.BoldItalic)
                 Dim LineStart As Integer = LeftSide
                 Dim PgLine As Integer = pg_TopOffset
                 ' Sessions prefix the heat with the session description. Semi-finals and finals
@@ -254,7 +254,7 @@ Partial Public Class frm_OSS
                 ' The rest of the sheet is still drawn beneath it.
                 If Comp.isFinal(p) And Comp.LowerFinals And j = Comp.B_FinalNum Then
                     Dim fonTotalsize As Int32 = 72
-                    Dim myFont = New XFont(spPaperFontName, fonTotalsize, XFontStyle.Bold)
+                    Dim myFont = New XFont(spPaperFontName, fonTotalsize, XFontStyleEx.Bold)
                     Dim rotatevalue As Int32 = -10
                     Dim myCenterPoint As XPoint = New XPoint(200, 400)
                     ' Dispose the page's drawing context and open a fresh one, so the rotation
@@ -283,7 +283,7 @@ Partial Public Class frm_OSS
         Try
             ' Does nothing if the folder already exists. The file name is the folder text followed
             ' by the header name, so the folder text must end with a path separator.
-            IO.Directory.CreateDirectory(spFullPrintFolderName)
+            System.IO.Directory.CreateDirectory(spFullPrintFolderName)
             spFullPrintName = spFullPrintFolderName & HeaderName & ".pdf"
             mysheet.Save(spFullPrintName)
             Call DumpLogosToFile(HeaderName)

@@ -330,8 +330,8 @@ Partial Public Class frm_Race
                             FontSizeRacename = CInt(ScaleFactor * BaseFontSizeRacename)
                             SpaceAfterRaceLine = CInt(ScaleFactor * BaseSpaceAfterRaceLine)
                             SpaceBottomTB = CInt(ScaleFactor * BaseSpaceBottomTB)
-                            SectionFont = New XFont(spPaperFontName, FontSizeSectionHeading, XFontStyle.BoldItalic)
-                            RaceFont = New XFont(spPaperFontName, FontSizeRacename, XFontStyle.BoldItalic)
+                            SectionFont = New XFont(spPaperFontName, FontSizeSectionHeading, XFontStyleEx.BoldItalic)
+                            RaceFont = New XFont(spPaperFontName, FontSizeRacename, XFontStyleEx.BoldItalic)
                             ' Only the heights of these fixed sample strings feed the fit test.
                             ' The real headings and race names are not measured.
                             SectionSize = gfx.MeasureString("Session 1", SectionFont, XStringFormats.Default)
@@ -354,8 +354,8 @@ Partial Public Class frm_Race
 
                 ' Cases 1 and 2 never create fonts, so both fonts are built here for every layout
                 ' from the final sizes.
-                SectionFont = New XFont(spPaperFontName, FontSizeSectionHeading, XFontStyle.BoldItalic)
-                RaceFont = New XFont(spPaperFontName, FontSizeRacename, XFontStyle.BoldItalic)
+                SectionFont = New XFont(spPaperFontName, FontSizeSectionHeading, XFontStyleEx.BoldItalic)
+                RaceFont = New XFont(spPaperFontName, FontSizeRacename, XFontStyleEx.BoldItalic)
 
                 ' CenterX is used only for the tie-break line. Print1Column works out its own
                 ' centre from the page width.

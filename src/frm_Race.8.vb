@@ -151,11 +151,11 @@ Partial Public Class frm_Race
 
         Dim pdfDoc As New PdfDocument
 
-        Dim fontSectionHeadingPage As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderPage, XFontStyle.BoldItalic)
-        Dim fontSectionHeadingSmall As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderSmall, XFontStyle.BoldItalic)
-        Dim fontSectionHeading As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeader, XFontStyle.BoldItalic)
-        Dim fontSectionHeadingBig As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderBig, XFontStyle.BoldItalic)
-        Dim fontRaceLine As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeData, XFontStyle.Regular)
+        Dim fontSectionHeadingPage As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderPage, XFontStyleEx.BoldItalic)
+        Dim fontSectionHeadingSmall As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderSmall, XFontStyleEx.BoldItalic)
+        Dim fontSectionHeading As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeader, XFontStyleEx.BoldItalic)
+        Dim fontSectionHeadingBig As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeHeaderBig, XFontStyleEx.BoldItalic)
+        Dim fontRaceLine As New PdfSharp.Drawing.XFont(spPaperFontName, FontSizeData, XFontStyleEx.Regular)
 
         Dim penEquTable As New PdfSharp.Drawing.XPen(XColors.Black, 1)
 

@@ -90,7 +90,7 @@ Partial Public Class frm_Race
         Dim Swaped As Boolean
 
         ' The file is overwritten on each call, and this only happens in test mode.
-        Using sw As IO.StreamWriter = New IO.StreamWriter("D:\Testing\Temp\JSON2\racelist2.json")
+        Using sw As System.IO.StreamWriter = New System.IO.StreamWriter("D:\Testing\Temp\JSON2\racelist2.json")
             sw.WriteLine("{")
 
             For s = 1 To tmpTotSessions

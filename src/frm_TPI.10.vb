@@ -485,8 +485,8 @@ Partial Public Class frm_TPI
         Dim BdyTitle As String
         Dim tx As Integer
         pdf = New PdfDocument
-        fntHdrTitle = New XFont(spPaperFontName, fhs, XFontStyle.BoldItalic)
-        fntBdy = New XFont(spPaperFontName, fns, XFontStyle.BoldItalic)
+        fntHdrTitle = New XFont(spPaperFontName, fhs, XFontStyleEx.BoldItalic)
+        fntBdy = New XFont(spPaperFontName, fns, XFontStyleEx.BoldItalic)
         myPen = New XPen(XColor.FromArgb(0, 0, 0))
         w = wi
         h = he

@@ -29,8 +29,8 @@ Partial Public Class frm_TPI
         lcBlurb = "Short list"
 
         laPdfDoc = New PdfSharp.Pdf.PdfDocument
-        laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFont, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        laSmallFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnSmallTextFont, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFont, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        laSmallFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnSmallTextFont, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
         ' Measuring "Aj" gives the height of a line holding both a tall letter and a descender in
         ' the small font; names are spaced by it.
         lnLineHeight = FindPrintLineXSize("Aj", laSmallFont).Height
@@ -203,9 +203,9 @@ Partial Public Class frm_TPI
         ' set below change only the spacing arithmetic that adds lnTextFontL and lnTextFontS, not
         ' the fonts actually drawn.
         laPdfDoc = New PdfSharp.Pdf.PdfDocument
-        laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontL, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        laFontM = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontM, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        laFontS = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontS, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontL, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        laFontM = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontM, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        laFontS = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontS, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 
         'Adjust all settable params depending on comp type and paper type
         '==================================================================================

@@ -29,9 +29,9 @@ Partial Public Class frm_TPI
         lmDoc = New PdfSharp.Pdf.PdfDocument
         ' These fonts are built at 20, 16 and 12 points before the paper switch below runs, so the
         ' per-paper sizes change only the vertical advances, never the size of the drawn text.
-        lmXfontHdr20 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmHdrFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        lmXfontHdr16 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmSubHdrFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        lmXfontHdr12 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmTextFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        lmXfontHdr20 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmHdrFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        lmXfontHdr16 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmSubHdrFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        lmXfontHdr12 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmTextFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 
         ' Each competition type has its own layout and entries per page. With no entries or an
         ' unmatched type, no page is added and the header, footer and draw loops do nothing.
@@ -347,8 +347,8 @@ Partial Public Class frm_TPI
         ' Starting True makes the first entry open the first page.
         lmThisIsAPrt = True
         lmDoc = New PdfSharp.Pdf.PdfDocument
-        lmXfontHdr16 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmSubHdrFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
-        lmXfontHdr12 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmTextFontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        lmXfontHdr16 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmSubHdrFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+        lmXfontHdr12 = New PdfSharp.Drawing.XFont(M12.spPaperFontName, lmTextFontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
         lmPen = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColors.Transparent, 1)
 
         ReDim lmPrtNamVertSpcArray(M3b.Comp.TotNumTPIs)

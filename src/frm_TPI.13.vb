@@ -53,8 +53,8 @@ Partial Public Class frm_TPI
         ' fills it for the first page.
         lcNewPageFlag = True
         lcOpPDF = New PdfDocument
-        lcHeaderCtrFont = New XFont(spPaperFontName, lcHeaderCtrFontSize, XFontStyle.BoldItalic)
-        lcFont = New XFont(spPaperFontName, lcFontSize, XFontStyle.BoldItalic)
+        lcHeaderCtrFont = New XFont(spPaperFontName, lcHeaderCtrFontSize, XFontStyleEx.BoldItalic)
+        lcFont = New XFont(spPaperFontName, lcFontSize, XFontStyleEx.BoldItalic)
         ' With a transparent pen the rectangle is not visible. It only gives the bounds that the
         ' text formatter wraps into.
         opPen = New XPen(XColors.Transparent, 1)
@@ -156,7 +156,7 @@ Partial Public Class frm_TPI
         Next lcCurPageNum
 
         Try
-            IO.Directory.CreateDirectory(spFullPrintFolderName)
+            System.IO.Directory.CreateDirectory(spFullPrintFolderName)
             ' The file name is built by plain concatenation, so spFullPrintFolderName must already
             ' end with a path separator. A second print with the same heading targets the same
             ' file name.
@@ -236,10 +236,10 @@ Partial Public Class frm_TPI
         lcF4Size = 10
 
         lcOpPDF = New PdfDocument
-        lcF1 = New XFont(spPaperFontName, lcF1Size, XFontStyle.BoldItalic)
-        lcF2 = New XFont(spPaperFontName, lcF2Size, XFontStyle.Italic)
-        lcF3 = New XFont(spPaperFontName, lcF3Size, XFontStyle.BoldItalic)
-        lcF4 = New XFont(spPaperFontName, lcF4Size, XFontStyle.Italic)
+        lcF1 = New XFont(spPaperFontName, lcF1Size, XFontStyleEx.BoldItalic)
+        lcF2 = New XFont(spPaperFontName, lcF2Size, XFontStyleEx.Italic)
+        lcF3 = New XFont(spPaperFontName, lcF3Size, XFontStyleEx.BoldItalic)
+        lcF4 = New XFont(spPaperFontName, lcF4Size, XFontStyleEx.Italic)
 
         Dim lcRowCount As Integer
         ' The start list prints each rider's start number, so it stops here before any page is
@@ -334,7 +334,7 @@ Partial Public Class frm_TPI
         Next lcCurPageNum
 
         Try
-            IO.Directory.CreateDirectory(spFullPrintFolderName)
+            System.IO.Directory.CreateDirectory(spFullPrintFolderName)
             spFullPrintName = spFullPrintFolderName & lcHdr & ".pdf"
             lcOpPDF.Save(spFullPrintName)
             Call M4.DumpLogosToFile(lcHdr)
@@ -404,10 +404,10 @@ Partial Public Class frm_TPI
         lcF4Size = 10
 
         lcOpPDF = New PdfDocument
-        lcF1 = New XFont(spPaperFontName, lcF1Size, XFontStyle.BoldItalic)
-        lcF2 = New XFont(spPaperFontName, lcF2Size, XFontStyle.Italic)
-        lcF3 = New XFont(spPaperFontName, lcF3Size, XFontStyle.BoldItalic)
-        lcF4 = New XFont(spPaperFontName, lcF4Size, XFontStyle.Italic)
+        lcF1 = New XFont(spPaperFontName, lcF1Size, XFontStyleEx.BoldItalic)
+        lcF2 = New XFont(spPaperFontName, lcF2Size, XFontStyleEx.Italic)
+        lcF3 = New XFont(spPaperFontName, lcF3Size, XFontStyleEx.BoldItalic)
+        lcF4 = New XFont(spPaperFontName, lcF4Size, XFontStyleEx.Italic)
 
         lcSpacing = 4
 
@@ -473,7 +473,7 @@ Partial Public Class frm_TPI
         Next lcCurPageNum
 
         Try
-            IO.Directory.CreateDirectory(spFullPrintFolderName)
+            System.IO.Directory.CreateDirectory(spFullPrintFolderName)
             spFullPrintName = spFullPrintFolderName & lcHdr & ".pdf"
             lcOpPDF.Save(spFullPrintName)
             Call M4.DumpLogosToFile(lcHdr)

@@ -26,7 +26,7 @@ Partial Public Class frm_Worker
         'Initialise the variables
         FontSizet = FontSpaceSession - 10
         BrushColour = XBrushes.Black
-        FontInsideText = New XFont(M12.spPaperFontName, FontSizet, XFontStyle.BoldItalic)
+        FontInsideText = New XFont(M12.spPaperFontName, FontSizet, XFontStyleEx.BoldItalic)
 
         'Print the Session Headings
         '----------------------
@@ -91,8 +91,8 @@ Partial Public Class frm_Worker
         'Initialise the Variables
         FontSizet = FontSpaceHeat - 3
         FontSizet2 = FontSpaceHeat - 5
-        FontInsideTextBiggerBold = New XFont(M12.spPaperFontName, FontSizet, XFontStyle.BoldItalic)
-        FontInsideTextSmallerBold = New XFont(M12.spPaperFontName, FontSizet2, XFontStyle.BoldItalic)
+        FontInsideTextBiggerBold = New XFont(M12.spPaperFontName, FontSizet, XFontStyleEx.BoldItalic)
+        FontInsideTextSmallerBold = New XFont(M12.spPaperFontName, FontSizet2, XFontStyleEx.BoldItalic)
         BrushColour = XBrushes.Black
 
         'Print the Heat Headings

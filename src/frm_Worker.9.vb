@@ -244,7 +244,7 @@ NewFileName:
         TxtWidthSession = 30
         TxtWidthHeat = 15
         objMyPdfDoc = New PdfSharp.Pdf.PdfDocument
-        objMyFont = New PdfSharp.Drawing.XFont(spPaperFontName, FontSize, PdfSharp.Drawing.XFontStyle.BoldItalic)
+        objMyFont = New PdfSharp.Drawing.XFont(spPaperFontName, FontSize, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
         objMyPen = New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColors.Black)
 
         Select Case FormType
@@ -578,7 +578,7 @@ NewFileName:
             ByVal RecWidth1 As Integer, ByVal RecWidth2 As Integer, ByVal RecWidth3 As Integer)
         'RecWidth1 holds text, 2 holds line, 3 holds X.  All vary acording to Session (overall COLUMN)
         Dim objMyPen As New PdfSharp.Drawing.XPen(PdfSharp.Drawing.XColors.Black)
-        Dim objMyFont As New PdfSharp.Drawing.XFont(spPaperFontName, 12, PdfSharp.Drawing.XFontStyle.Italic)
+        Dim objMyFont As New PdfSharp.Drawing.XFont(spPaperFontName, 12, PdfSharp.Drawing.XFontStyleEx.Italic)
 
         'draw the items (session 1)
         'draw the outer rectngle
