@@ -4,7 +4,7 @@ Imports System.IO
 ''' value per line in a fixed order. Each reader must take the lines in exactly the order its writer
 ''' puts them down.
 ''' </summary>
-Public Module M3
+Partial Public Module M3
     '3-3/4 Reading writing Language files ********************************************************************************
     Public Sub WriteLanguageFile(ByVal FileName As String)
         Dim FileOpen As Boolean = False
