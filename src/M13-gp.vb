@@ -29,14 +29,6 @@ Partial Public Module M13
         Public Country As String
     End Structure
 
-    Public Structure xColors
-        Public ColorName As String
-        Public ColorShortCode As String
-        Public CompR As Integer
-        Public CompG As Integer
-        Public CompB As Integer
-    End Structure
-
     ''' <summary>
     ''' One race list: SessionsFinals holds one digit per count (sessions, semi-finals, finals),
     ''' NumRaces(1..) the races in each, Races(1..) all races in turn and then the tie-break race.
@@ -154,8 +146,20 @@ Partial Public Module M13
     Public CurrentLanguage As New Language
     Public LUCs(0) As LastUsedComp
     Public xGP As xGlobalParameters
-    Public xGPColors(0) As xColors
+    Public xGPColors(0) As ColorFiles.xColors
     Public PL(spNumPrintLanguages) As PrintLanguage     'print languages (M3.14, frm_MLP, frm_Race.6/.7), index 0 = default
     Public EL As EquipmentList                          'equipment list (M3.14 ReadAllEquipment, frm_Race.6)
 
 End Module
+
+' xColors lives outside the root namespace: as a module type it would hide PdfSharp's XColors
+' (XColors.Transparent etc.) in every file that imports PdfSharp.Drawing.
+Namespace Global.ColorFiles
+    Public Structure xColors
+        Public ColorName As String
+        Public ColorShortCode As String
+        Public CompR As Integer
+        Public CompG As Integer
+        Public CompB As Integer
+    End Structure
+End Namespace

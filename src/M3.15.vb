@@ -5,6 +5,7 @@ Imports Microsoft.VisualBasic.FileIO.FileSystem
 Imports Microsoft.Win32
 
 Imports System.IO
+Imports ColorFiles
 Imports VB = Microsoft.VisualBasic
 Partial Public Module M3
 
