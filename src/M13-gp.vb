@@ -121,13 +121,6 @@ Partial Public Module M13
         Public LastSaveOfIniFile As String
     End Class
 
-    Public Structure LastUsedComp
-        Public CompID As String
-        Public CompName As String
-        Public CompPlace As String
-        Public CompDate As String
-    End Structure
-
     Public Structure PrintLanguage
         Public LanguageName As String
         Public RL_RaceList As String
@@ -144,7 +137,6 @@ Partial Public Module M13
     End Structure
 
     Public CurrentLanguage As New Language
-    Public LUCs(0) As LastUsedComp
     Public xGP As xGlobalParameters
     Public xGPColors(0) As ColorFiles.xColors
     Public PL(spNumPrintLanguages) As PrintLanguage     'print languages (M3.14, frm_MLP, frm_Race.6/.7), index 0 = default
