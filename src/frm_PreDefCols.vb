@@ -123,10 +123,13 @@ Public Class frm_PreDefCols
                     ColDialog.Color = tbox_Color(iCol).BackColor
                     If ColDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                         tbox_Color(iCol).BackColor = ColDialog.Color
-                        tbox_Name(iCol).Text = txtF32T501
-                        MsgBox(txtF32T502)
-                        tbox_Name(iCol).Focus()
-                        tbox_Name(iCol).SelectAll()
+                        ' A new colour has no name yet.
+                        If tbox_Name(iCol).Text = "" Then
+                            tbox_Name(iCol).Text = txtF32T501
+                            MsgBox(txtF32T502)
+                            tbox_Name(iCol).Focus()
+                            tbox_Name(iCol).SelectAll()
+                        End If
                     End If
                 End Using
         End Select
