@@ -8,6 +8,8 @@ Partial Public Class frm_OSS
 
 #Region "Declarations part 2"
     Private ColorPanelClosed As Color
+    Private ColorPanelOpen As Color
+    Private ColorPanelStart As Color
 
     Private Sub Handler_btn_TieBreakOK2(ByVal Sender As Object, ByVal e As EventArgs)
         Dim ThisButtonName As String = CType(Sender, Button).Name

@@ -141,7 +141,7 @@ Partial Public Class frm_OSS
     End Sub
     Private Sub ChOssFormsPreProcess()
         Dim sessionNum As Integer = 0
-        With ChOss
+        With New ChOss
             .DrawMode = Comp.DrawMode
             .CFtoFinals = Comp.CFtoFinals
             ' ReSeed starts as False on every opening, whatever was set last time.

@@ -278,7 +278,7 @@ Partial Public Class frm_OSS
                                 If tpTB0 AndAlso Comp.OssHS(Race, Heat) = HeatStatus.ClosedSorted Then SortHeat(Race, Heat)  ' So Hdcp DSQ ands Club Members are put at the bottom
                                 If tpAutoTest Then
                                     FinalRecalcDone = True
-                                    Dim chVFN As String = Comp.HeatDesc(Race, Heat, Comp.OssNumHeats(Race), True)
+                                    Dim chVFN As String = Comp.HeatDesc(Race, Heat, Comp.OssNumHeats(Race), True, False, False, False)
                                     If Comp.NumFinals = 1 Then
                                         MsgBox("Recalculating the " & chVFN & ".", , "Recalc_" & chVFN)
 
@@ -497,7 +497,7 @@ Partial Public Class frm_OSS
                     ' Either of the first two flags redoes every heat of the last final.
                     If IsForFinalInSessions Or IsForFinalInFinals Or ChOss.SavedUpdatesInFinal(Heat) And Comp.FinalFinished(Heat) And ChOss.RecalcFinal(Heat) Then
                         If tpAutoTest Then
-                            Dim chVFN As String = Comp.HeatDesc(Comp.LastFinal, Heat, Comp.OssNumHeats(Comp.LastFinal), True)
+                            Dim chVFN As String = Comp.HeatDesc(Comp.LastFinal, Heat, Comp.OssNumHeats(Comp.LastFinal), True, False, False, False)
                             MsgBox("Recalculating TBeF for " & chVFN & ".", , "Recalc_TBeF_" & chVFN)
                         End If
                         ' Cleared before CheckForTBeF so groups from an earlier tie cannot survive

@@ -1,3 +1,4 @@
+Imports CB = BralaRa.M3
 Imports System.Reflection
 Imports System.Drawing.Printing
 Imports System.Math
@@ -9,8 +10,10 @@ Partial Public Class frm_OSS
     Inherits System.Windows.Forms.Form
 
     Dim MaxUsedSessions As Int32
+    Dim TranOss As OnlineScoreSheet
 
     Dim ColorButtonPanelNotViewed As Color
+    Dim ColorButtonPanelViewed As Color
 
     Dim pnl_TB() As Panel
     Dim btn_Session() As Button

@@ -6,6 +6,11 @@ Partial Public Class frm_OSS
 
     Private TB_NumGroups() As Integer
     Private rbtn_TeamID1() As RadioButton
+    Private rbtn_TeamID2() As RadioButton
+    Private rbtn_TeamID3() As RadioButton
+    Private rbtn_TeamID4() As RadioButton
+    Private pnl_TeamID() As Panel
+    Private lbl_TeamID() As Label
 
     ''' <summary>
     ''' This fills the first final's draw (and the last final's, when there are two) from one

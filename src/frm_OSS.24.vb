@@ -73,15 +73,15 @@ Partial Public Class frm_OSS
                     Case "PP"
                         ' A blank entry leaves the cell as it is; other text is stored as a Single
                         ' so the sheet holds a number.
-                        If M3b.Comp.get_OssPP(S, H, n) <> "" Then .Value = CSng(M3b.Comp.get_OssPP(S, H, n))
+                        If M3b.Comp.OssPP(S, H, n) <> "" Then .Value = CSng(M3b.Comp.OssPP(S, H, n))
                     Case "Tot"
-                        If M3b.Comp.get_OssTotal(S, H, n) <> "" Then .Value = CSng(M3b.Comp.get_OssTotal(S, H, n))
+                        If M3b.Comp.OssTotal(S, H, n) <> "" Then .Value = CSng(M3b.Comp.OssTotal(S, H, n))
                     Case "CF"
-                        If M3b.Comp.get_OssCF(S, H, n) <> "" Then .Value = CSng(M3b.Comp.get_OssCF(S, H, n))
+                        If M3b.Comp.OssCF(S, H, n) <> "" Then .Value = CSng(M3b.Comp.OssCF(S, H, n))
                     Case "GT"
-                        If M3b.Comp.get_OssGT(S, H, n) <> "" Then .Value = CSng(M3b.Comp.get_OssGT(S, H, n))
+                        If M3b.Comp.OssGT(S, H, n) <> "" Then .Value = CSng(M3b.Comp.OssGT(S, H, n))
                     Case "Pos"
-                        If M3b.Comp.get_OssPos(S, H, n) <> "" Then .Value = CSng(M3b.Comp.get_OssPos(S, H, n))
+                        If M3b.Comp.OssPos(S, H, n) <> "" Then .Value = CSng(M3b.Comp.OssPos(S, H, n))
                 End Select
             End With
         Next

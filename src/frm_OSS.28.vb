@@ -16,6 +16,7 @@ Partial Public Class frm_OSS
 
     ' Controls
     Private lbl_HeatHeading1 As Label
+    Private lbl_HeatHeading2 As Label
     Private lbl_HS As System.Windows.Forms.Label
 
 #Region " JSON Writing routine "

@@ -1,6 +1,8 @@
 Partial Public Class frm_OSS
     Inherits System.Windows.Forms.Form
 
+    Private OLNO_Mode As Boolean
+
 #Region "Code for Opening a Heat of the Final"
 
     ''' <summary>

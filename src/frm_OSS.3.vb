@@ -5,6 +5,8 @@ Partial Public Class frm_OSS
     ''' Together with CurrentlyDisplayedSession, this picks the heat that is shown.
     ''' </summary>
     Dim CurrentlyDisplayedHeat As Integer
+    Dim CurrentlyDisplayedTB As Integer
+    Dim DisplayedUnit As String
     ''' <summary>
     ''' MaxUsedHeats, MaxUsedRaces and MaxUsedLines bound the loops that clear unused heats and
     ''' assign hat colours.

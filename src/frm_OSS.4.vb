@@ -4,6 +4,12 @@ Imports System.Security.Permissions
 Partial Public Class frm_OSS
     Inherits Form
 
+    Private PreparedOSSLines As Integer
+    Private NumCtrls As Integer
+    Private CtrlInitialVisibleState As Boolean
+    Private X2, X3, X5, X6 As Integer
+    Private Y2, Y3, Y4, Y5, YCL As Integer
+
 #Region "   OSS Form Data Panel"
 
     ''' <summary>

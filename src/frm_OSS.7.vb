@@ -151,8 +151,8 @@ Partial Public Class frm_OSS
                 ' Left cuts the text at 70 characters and X is padded to 10, so X starts at column
                 ' 71 and Y at column 81. For X = 1234 the line holds "1234" followed by six spaces
                 ' before Y.
-                xstr_LineOfText = Left(xstr_LineOfText, 70) & xlng_X_Coordinate(linesInUse).ToString.PadRight(10, " ")
-                xstr_LineOfText = Left(xstr_LineOfText, 80) & xlng_Y_Coordinate(linesInUse).ToString
+                xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xlng_X_Coordinate(linesInUse).ToString.PadRight(10, " ")
+                xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xlng_Y_Coordinate(linesInUse).ToString
                 xstr_Writer.WriteLine(xstr_LineOfText)
             Next
             xstr_Writer.WriteLine()
@@ -165,8 +165,8 @@ Partial Public Class frm_OSS
                 xlng_X_Coordinate(linesInUse) = cbox_TBeF(linesInUse).PointToScreen(xpt_PointToStore).X
                 xlng_Y_Coordinate(linesInUse) = cbox_TBeF(linesInUse).PointToScreen(xpt_PointToStore).Y
                 xstr_LineOfText = "cbox_TBeF(" & linesInUse & ")".PadRight(70, " ")
-                xstr_LineOfText = Left(xstr_LineOfText, 70) & xlng_X_Coordinate(linesInUse).ToString.PadRight(10, " ")
-                xstr_LineOfText = Left(xstr_LineOfText, 80) & xlng_Y_Coordinate(linesInUse).ToString
+                xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xlng_X_Coordinate(linesInUse).ToString.PadRight(10, " ")
+                xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xlng_Y_Coordinate(linesInUse).ToString
                 xstr_Writer.WriteLine(xstr_LineOfText)
             Next
             xstr_Writer.WriteLine()
@@ -211,8 +211,8 @@ Partial Public Class frm_OSS
                             xxlng_Y_Coord(xxx) = cbox_TB_Pos(1, linesInUse, xxx).PointToScreen(xxpt_Point2Store).Y
 
                             xstr_LineOfText = "cbox_TB_Pos(" & linesInUse & "," & xxx & ")".PadRight(70, " ")
-                            xstr_LineOfText = Left(xstr_LineOfText, 70) & xxlng_X_Coord(xxx).ToString.PadRight(10, " ")
-                            xstr_LineOfText = Left(xstr_LineOfText, 80) & xxlng_Y_Coord(xxx).ToString
+                            xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xxlng_X_Coord(xxx).ToString.PadRight(10, " ")
+                            xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xxlng_Y_Coord(xxx).ToString
                             xstr_Writer.WriteLine(xstr_LineOfText)
                         End If
                     Next
@@ -223,8 +223,8 @@ Partial Public Class frm_OSS
                         xlng_YCoorTieBreakOK2 = btn_TieBreakOK2(1, linesInUse).PointToScreen(xxpt_Point2Store).Y
 
                         xstr_LineOfText = "btn_TieBreakOK(" & linesInUse & ")".PadRight(70, " ")
-                        xstr_LineOfText = Left(xstr_LineOfText, 70) & xlng_XCoorTieBreakOK2.ToString.PadRight(10, " ")
-                        xstr_LineOfText = Left(xstr_LineOfText, 80) & xlng_YCoorTieBreakOK2.ToString
+                        xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xlng_XCoorTieBreakOK2.ToString.PadRight(10, " ")
+                        xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xlng_YCoorTieBreakOK2.ToString
                         xstr_Writer.WriteLine(xstr_LineOfText)
                     End If
                 Next
@@ -244,8 +244,8 @@ Partial Public Class frm_OSS
                             xxlng_Y_Coord(xxx) = cbox_TB_Pos(2, linesInUse, xxx).PointToScreen(xxpt_Point2Store).Y
 
                             xstr_LineOfText = "cbox_TB_Pos(" & linesInUse & "," & xxx & ")".PadRight(70, " ")
-                            xstr_LineOfText = Left(xstr_LineOfText, 70) & xxlng_X_Coord(xxx).ToString.PadRight(10, " ")
-                            xstr_LineOfText = Left(xstr_LineOfText, 80) & xxlng_Y_Coord(xxx).ToString
+                            xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xxlng_X_Coord(xxx).ToString.PadRight(10, " ")
+                            xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xxlng_Y_Coord(xxx).ToString
                             xstr_Writer.WriteLine(xstr_LineOfText)
                         End If
                     Next
@@ -255,8 +255,8 @@ Partial Public Class frm_OSS
                         xlng_YCoorTieBreakOK2 = btn_TieBreakOK2(2, linesInUse).PointToScreen(xxpt_Point2Store).Y
 
                         xstr_LineOfText = "btn_TieBreakOK(" & linesInUse & ")".PadRight(70, " ")
-                        xstr_LineOfText = Left(xstr_LineOfText, 70) & xlng_XCoorTieBreakOK2.ToString.PadRight(10, " ")
-                        xstr_LineOfText = Left(xstr_LineOfText, 80) & xlng_YCoorTieBreakOK2.ToString
+                        xstr_LineOfText = Strings.Left(xstr_LineOfText, 70) & xlng_XCoorTieBreakOK2.ToString.PadRight(10, " ")
+                        xstr_LineOfText = Strings.Left(xstr_LineOfText, 80) & xlng_YCoorTieBreakOK2.ToString
                         xstr_Writer.WriteLine(xstr_LineOfText)
                     End If
                 Next

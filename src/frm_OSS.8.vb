@@ -5,16 +5,22 @@ Partial Public Class frm_OSS
 
     Private ColorInputBoxOpen As Color
     Private ColorInputBoxClosed As Color
+    Private ColorInputBoxStart As Color
+    Private ColorSumBoxStart As Color
+    Private ColorSumBoxOpen As Color
+    Private ColorSumBoxClosed As Color
     Private RacePointsEntered As Boolean
     Private pnl_PaintS As Integer
     Private pnl_PaintH As Integer
     Private pnl_PaintInc As Integer
     Private tbox_TeamID1() As TextBox
+    Private tbox_TeamID2() As TextBox
     Private tbox_RRE(,) As TextBox
     Private tbox_TRRE() As TextBox
     Private tbox_RRS(,) As TextBox
     Private tbox_PP() As TextBox
     Private tbox_Totals() As TextBox
+    Private tbox_CF() As TextBox
     Private tbox_GT() As TextBox
     Private tbox_Pos() As TextBox
     Private xbtn_ViewResults() As Button
