@@ -350,7 +350,7 @@ Partial Public Class frm_OSS
         Next
 
     End Sub
-    Private Sub frm_OSS_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_OSS_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         If sp_CompIsClosing Then
             Exit Sub
         End If
@@ -442,7 +442,7 @@ Partial Public Class frm_OSS
 
     End Sub
 
-    Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
         ' Keys.Next is Page Down and Keys.Prior is Page Up. SuppressKeyPress keeps the key from
         ' reaching the focused control.

@@ -557,7 +557,7 @@ Partial Public Class frm_OSS
 
 #Region " Form_Closed, FindSessionResults "
 
-    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         M4x.SetThisFormToNothing(5)
     End Sub
 

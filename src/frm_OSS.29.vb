@@ -390,7 +390,7 @@ Partial Public Class frm_OSS
         Exit Sub
     End Sub
 
-    Private Sub frm_OSS_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frm_OSS_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         PaintLaptopBottomLine(e)
     End Sub
 

@@ -37,7 +37,7 @@ Partial Public Class frm_OSS
     Private TB_Exists() As Boolean
     Private TB_Status() As TBStatus
 
-    Private Sub frm_OSS_Shown(sender As Object, e As EventArgs)
+    Private Sub frm_OSS_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.ControlBox = False
         Me.WindowState = FormWindowState.Minimized
         ' Going through Minimized forces a real state change, so the maximized layout is applied
@@ -326,7 +326,7 @@ Partial Public Class frm_OSS
         Next
     End Sub
 
-    Private Sub frm_OSS_Activated(sender As Object, e As EventArgs)
+    Private Sub frm_OSS_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         ' Marks this form as active before the main menu items are updated for it.
         sp_ActiveFormNum = 5
         F0.UpdateMainMenuItems9()

@@ -295,4 +295,116 @@ Partial Public Class frm_OSS
 
     End Sub
 
+    ''' <summary>
+    ''' Writes the paper score sheets, one landscape page per heat: unit names, a column per race,
+    ''' then PP, Totals, CF, GT and Pos. PrintType is "All Sessions and Finals", "SemiFinals Only",
+    ''' "Finals Only" or "Including Results" (all, with the entered results filled in).
+    ''' </summary>
+    Private Sub CommenPrintPaperScoreSheet(ByVal PrintType As String)
+        Dim mysheet As New PdfDocument
+        Dim Page() As XGraphics
+        Dim mypage As PdfPage
+        Dim page_index, MyNumPages As Integer
+        Dim pgx_Width, pgy_Height, TopMargin, LeftMargin As Integer
+        Dim heatFirst, HeatLast As Integer
+        Dim HeaderName As String
+        Dim WithResults As Boolean = False
+        Dim SumNames() As String = {"Penalty Points", "Totals", "Carried Forward", "Grand Totals", "Position"}
+        Dim SumTitles() As String = {"PP", "Total", "CF", "GT", "Pos"}
+
+        Select Case PrintType
+            Case "All Sessions and Finals"
+                heatFirst = Comp.FirstSession
+                HeatLast = Comp.LastFinal
+                HeaderName = "Paper Score Sheets"
+            Case "SemiFinals Only"
+                heatFirst = Comp.FirstSemiFinal
+                HeatLast = Comp.LastSemiFinal
+                HeaderName = "Paper Score Sheets SemiFinals"
+            Case "Finals Only"
+                heatFirst = Comp.FirstFinal
+                HeatLast = Comp.LastFinal
+                HeaderName = "Paper Score Sheets Finals"
+            Case "Including Results"
+                heatFirst = Comp.FirstSession
+                HeatLast = Comp.LastFinal
+                HeaderName = "Score Sheets with Results"
+                WithResults = True
+            Case Else
+                MsgBox("Wrong input to CommenPrintPaperScoreSheet" & PrintType)
+                Exit Sub
+        End Select
+
+        Dim myPen As New XPen(XColors.Gray, 1)
+        Dim HeadFont As New XFont(spPaperFontName, 16, XFontStyleEx.BoldItalic)
+        Dim NameFont As New XFont(spPaperFontName, 11, XFontStyleEx.BoldItalic)
+        Dim ColFont As New XFont(spPaperFontName, 8, XFontStyleEx.Bold)
+        For p = heatFirst To HeatLast
+            For j = 1 To Comp.OssNumHeats(p)
+                page_index = page_index + 1
+                mypage = mysheet.AddPage
+                ReDim Preserve Page(page_index)
+                Page(page_index) = XGraphics.FromPdfPage(mypage)
+                DefinePaper2(mypage, "Landscape", pgx_Width, pgy_Height, TopMargin, LeftMargin)
+                Dim gfx As XGraphics = Page(page_index)
+                Dim NumRaces As Integer = Comp.OsxNumRaces(p, j)
+                Dim NameWidth As Integer = 180
+                Dim RowHeight As Integer = 30
+                ' The name column is fixed; the race and sum columns share the rest of the width.
+                Dim ColWidth As Integer = (pgx_Width - 2 * spPaperMargin - NameWidth) / (NumRaces + 5)
+                Dim Y As Integer = TopMargin + 10
+                Dim myHeatDesc As String = Comp.HeatDesc(p, j, Comp.OssNumHeats(p), True, False, True, False)
+                If Comp.isSession(p) Then myHeatDesc = Comp.SessionDesc(p, False, False) & ", " & myHeatDesc
+                gfx.DrawString(ValPrtTxt(myHeatDesc), HeadFont, XBrushes.Black, spPaperMargin, Y, XStringFormats.TopLeft)
+                Y = Y + 30
+
+                Dim X As Integer = spPaperMargin + NameWidth
+                For r = 1 To NumRaces + 5
+                    gfx.DrawRectangle(myPen, X, Y, ColWidth, RowHeight)
+                    If r <= NumRaces Then
+                        gfx.DrawString(ValPrtTxt(Comp.OsxRaces(p, j, r)), ColFont, XBrushes.Black, X + ColWidth / 2, Y + RowHeight / 2, XStringFormats.Center)
+                    Else
+                        gfx.DrawString(SumTitles(r - NumRaces - 1), ColFont, XBrushes.Black, X + ColWidth / 2, Y + RowHeight / 2, XStringFormats.Center)
+                    End If
+                    X = X + ColWidth
+                Next
+                Y = Y + RowHeight
+
+                For L = 1 To Comp.OssNumLines(p, j)
+                    gfx.DrawRectangle(myPen, spPaperMargin, Y, NameWidth, RowHeight)
+                    gfx.DrawString(ValPrtTxt(Comp.OssUnitName(p, j, L)), NameFont, XBrushes.Black, spPaperMargin + 4, Y + RowHeight / 2, XStringFormats.CenterLeft)
+                    X = spPaperMargin + NameWidth
+                    For r = 1 To NumRaces + 5
+                        gfx.DrawRectangle(myPen, X, Y, ColWidth, RowHeight)
+                        If WithResults Then
+                            If r <= NumRaces Then
+                                PrintPoints2(gfx, "Race Result", p, j, r, L, X, Y, ColWidth, RowHeight)
+                                PrintPoints2(gfx, "Race Sum", p, j, r, L, X, Y, ColWidth, RowHeight)
+                            Else
+                                PrintSums(gfx, SumNames(r - NumRaces - 1), p, j, 0, L, X, Y, ColWidth, RowHeight)
+                            End If
+                        End If
+                        X = X + ColWidth
+                    Next
+                    Y = Y + RowHeight
+                Next
+            Next
+        Next
+
+        MyNumPages = page_index
+        For page_index = 1 To MyNumPages
+            WritePaperHeader5(Page(page_index), HeaderName, True, True)
+            WritePaperFooter2(Page(page_index), page_index, MyNumPages, pgx_Width, pgy_Height)
+        Next
+        Try
+            System.IO.Directory.CreateDirectory(spFullPrintFolderName)
+            spFullPrintName = spFullPrintFolderName & HeaderName & ".pdf"
+            mysheet.Save(spFullPrintName)
+            Call DumpLogosToFile(HeaderName)
+            MsgBox("The " & HeaderName & " has been printed to " & spFullPrintName)
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
 End Class
