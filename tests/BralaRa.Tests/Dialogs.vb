@@ -1,0 +1,28 @@
+Imports System.Windows.Forms
+
+''' <summary>
+''' The program answers many steps with a message box. While a test runs program code through
+''' Answered, a timer on the same thread closes every window that opens and keeps its title and text.
+''' </summary>
+Public Module Dialogs
+
+    Public Function Answered(action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   seen.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                   f.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+End Module
