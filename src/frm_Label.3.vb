@@ -586,7 +586,7 @@ Partial Public Class frm_Label
 
     End Sub
 
-    Private Sub frm_Label_SizeChanged(sender As Object, e As System.EventArgs)
+    Private Sub frm_Label_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
         If sp_CompIsClosing Then Exit Sub
         ' The literal 6 is this form's number and must match FormNum.
         If sp_FormIsLoading(6) Then Exit Sub
@@ -624,7 +624,7 @@ Partial Public Class frm_Label
     ''' PageDown (Keys.Next) moves the data panel low and PageUp (Keys.Prior) moves it high.
     ''' SuppressKeyPress keeps the key from also reaching the focused control.
     ''' </summary>
-    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Next Then
             e.SuppressKeyPress = True
             ReConfigureFormPanels2(False, "Low")

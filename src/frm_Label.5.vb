@@ -203,7 +203,7 @@ Partial Public Class frm_Label
             StartY = StartY + (2 * vPadding)
         End If
     End Sub
-    Private Sub frm_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub frm_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Call SetThisFormToNothing(6)
     End Sub
     ''' <summary>

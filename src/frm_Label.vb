@@ -9,7 +9,7 @@ Partial Public Class frm_Label
     Friend WithEvents btn_Ctrl As System.Windows.Forms.Button
     Friend WithEvents ttip_CtrlButton As System.Windows.Forms.ToolTip
 
-    Private Sub frm_Label_Load(sender As Object, e As System.EventArgs)
+    Private Sub frm_Label_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
 
         ' Drawing of the MDI client is switched off here and only switched back on near the end of
         ' frm_Label_Shown. Every path through Load and Shown must reach that later call, or the
@@ -35,7 +35,7 @@ Partial Public Class frm_Label
         End If
 
     End Sub
-    Private Sub frm_Label_Shown(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frm_Label_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Shown
 
         ' Align Heading Label 
         lbl_Heading.Location = New Drawing.Point(20, 20)
@@ -265,7 +265,7 @@ Partial Public Class frm_Label
 
         Me.lbl_Heading.Focus()
     End Sub
-    Private Sub frm_Label_Activated(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frm_Label_Activated(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Activated
         ' Form number 6 is fixed here and matches the FormIsSaved(6) test in Load.
         sp_ActiveFormNum = 6
         Call F0.UpdateMainMenuItems9()

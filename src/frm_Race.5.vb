@@ -21,7 +21,7 @@ Partial Public Class frm_Race
         Next
 
         '=================================  Save Data to xxx.Comp file  ======================================================
-        WriteCompFile(mod_Globals.sp_CompFileName)
+        WriteCompFile(M12.sp_CompFileName)
 
         'Update Status Variables
         Comp.FormIsSaved(2) = True

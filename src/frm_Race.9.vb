@@ -371,11 +371,7 @@ Partial Public Class frm_Race
         Else
         End If
     End Sub
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler. The same holds
-    ''' for Me_KeyDown, frm_FormClosed and frm_Race_Paint.
-    ''' </summary>
-    Private Sub frm_Race_SizeChanged(sender As Object, e As EventArgs)
+    Private Sub frm_Race_SizeChanged(sender As Object, e As EventArgs) Handles Me.SizeChanged
         ' WhenSub ReConfigureFormPanels is executet it also do a resize (for some reason) also flocks
         ' us up in a repetative loop, so this works.
 
@@ -409,7 +405,7 @@ Partial Public Class frm_Race
     ''' The form only sees these keys while a child control has focus if KeyPreview is True.
     ''' SuppressKeyPress also stops the key reaching that control.
     ''' </summary>
-    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.PageDown Then
             e.SuppressKeyPress = True
             ReConfigureFormPanels2(False, "Low")
@@ -419,7 +415,7 @@ Partial Public Class frm_Race
             ReConfigureFormPanels2(False, "High")
         End If
     End Sub
-    Private Sub frm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         SetThisFormToNothing(2)
     End Sub
     Private Sub test()
@@ -462,7 +458,7 @@ Partial Public Class frm_Race
         If Not tpAutoTest Then Exit Sub
         MsgBox(spFormPanelsResetCounter(2))
     End Sub
-    Private Sub frm_Race_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frm_Race_Paint(sender As Object, e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         PaintLaptopBottomLine(e)
     End Sub
 

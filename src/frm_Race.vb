@@ -5,7 +5,7 @@ Partial Public Class frm_Race
     Friend WithEvents rbtn_Swap As System.Windows.Forms.RadioButton
     Friend WithEvents ttip_CtrlButton As System.Windows.Forms.ToolTip
 
-    Private Sub frm_Race_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Race_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.ControlBox = False
         ' Going through Minimized makes the Maximized assignment a real state change, even when
         ' the form is already maximized.
@@ -20,7 +20,7 @@ Partial Public Class frm_Race
         End If
     End Sub
 
-    Private Sub frm_Race_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Race_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         sp_ActiveFormNum = 2                'Setting the module level variable that hold the ID of the last active form.
         F0.UpdateMainMenuItems9()           'Updating all MainMenuItems (Depending on the information on "Me")
         If tpAutoTest Then
