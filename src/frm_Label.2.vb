@@ -1,6 +1,8 @@
 Partial Class frm_Label
     Inherits System.Windows.Forms.Form
 
+    Private chbox_xxxx_ExecuteCode As Boolean
+
     ''' <summary>
     ''' This lays out both Pair groups side by side, each as a grid of three columns, then disables
     ''' the options that depend on other boxes.

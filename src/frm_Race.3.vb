@@ -1,6 +1,11 @@
 Partial Public Class frm_Race
     Inherits Form
 
+    Private cbox_ChooseRaceList_ExecuteCode2 As Boolean
+    Private cbox_NumRaceSes_ExecuteCode2 As Boolean
+    Private cbox_NumRaceSemiFin_ExecuteCode2 As Boolean
+    Private cbox_NumRaceFin_ExecuteCode2 As Boolean
+
 #Region "Process User Input"
 
     ''' <summary>

@@ -400,6 +400,26 @@ Partial Public Class frm_Race
         End If
     End Sub
 
+    Public Sub ReadRacesFromFile(ByVal FileName As String)
+        'This Sub reads a Raceslist dat file (full path) into the race boxes, the reverse of SaveRacesToFile.
+        Dim i As Integer = 0
+        Dim j, k As Integer
+        Dim FileReadOK As Boolean
+        Dim FileContents As New xRaceListStore
+
+        xReadRaceListStore(FindFileName(FileName, False), FileContents, FileReadOK)
+        If Not FileReadOK Then Exit Sub
+        For k = 1 To Comp.NumSessions + Comp.NumSemiFinals + Comp.NumFinals Step 1
+            For j = 1 To FileContents.NumRaces(k) Step 1
+                i = i + 1
+                cbox_Race(k, j).Text = FileContents.Races(i)
+            Next j
+        Next k
+
+        'The TB-TieBreak Race follows the last race
+        i = i + 1
+        cbox_TieBreakRace(1).Text = FileContents.Races(i)
+    End Sub
     Public Sub ReadRacesFromFile_OLD(ByVal FileName As String)
         'has been replaced with code in frm_Form to reade an ascci file
 
