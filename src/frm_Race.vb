@@ -5,7 +5,7 @@ Partial Public Class frm_Race
     Friend WithEvents rbtn_Swap As System.Windows.Forms.RadioButton
     Friend WithEvents ttip_CtrlButton As System.Windows.Forms.ToolTip
 
-    Private Sub frm_Race_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Race_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.ControlBox = False
         ' Going through Minimized makes the Maximized assignment a real state change, even when
         ' the form is already maximized.
@@ -20,7 +20,7 @@ Partial Public Class frm_Race
         End If
     End Sub
 
-    Private Sub frm_Race_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Race_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         sp_ActiveFormNum = 2                'Setting the module level variable that hold the ID of the last active form.
         F0.UpdateMainMenuItems9()           'Updating all MainMenuItems (Depending on the information on "Me")
         If tpAutoTest Then
@@ -400,6 +400,26 @@ Partial Public Class frm_Race
         End If
     End Sub
 
+    Public Sub ReadRacesFromFile(ByVal FileName As String)
+        'This Sub reads a Raceslist dat file (full path) into the race boxes, the reverse of SaveRacesToFile.
+        Dim i As Integer = 0
+        Dim j, k As Integer
+        Dim FileReadOK As Boolean
+        Dim FileContents As New xRaceListStore
+
+        xReadRaceListStore(FindFileName(FileName, False), FileContents, FileReadOK)
+        If Not FileReadOK Then Exit Sub
+        For k = 1 To Comp.NumSessions + Comp.NumSemiFinals + Comp.NumFinals Step 1
+            For j = 1 To FileContents.NumRaces(k) Step 1
+                i = i + 1
+                cbox_Race(k, j).Text = FileContents.Races(i)
+            Next j
+        Next k
+
+        'The TB-TieBreak Race follows the last race
+        i = i + 1
+        cbox_TieBreakRace(1).Text = FileContents.Races(i)
+    End Sub
     Public Sub ReadRacesFromFile_OLD(ByVal FileName As String)
         'has been replaced with code in frm_Form to reade an ascci file
 
