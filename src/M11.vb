@@ -3,17 +3,31 @@ Partial Public Module M11
 
     Public F0 As frm_Start                  'the main window (MDI parent)
     Public F7 As frm_OpnComp                'the open-competition dialog
-    Public Frm(1, 8) As Form                'form slots: Frm(SlotNum, FormNum), FormNum 1..8 = Comp, Races, TPI, Draw, OSS, Signs, AP, AR
+    Public Frm As New FormSlots             'form slots: Frm(SlotNum, FormNum)
     Public CC() As CompetitionData          'the competition read from file: CC(1)
     Public MyMdiClient As MdiClient         'the MDI client area of F0
 
-    'the first five forms of a slot (Frm(SlotNum, frm.A) ..., Comp.FormIsSaved(frm.A) ...)
-    Public Enum frm
-        A = 1
-        B = 2
-        C = 3
-        D = 4
-        E = 5
-    End Enum
+    ''' <summary>
+    ''' The open screens of a slot, FormNum 1..8 = Comp, Races, TPI, Draw, OSS, Signs, AP, AR.
+    ''' Frm.A .. Frm.E name the first five (Frm(Frm.A, 1), Comp.FormIsSaved(Frm.A) ...).
+    ''' </summary>
+    Public Class FormSlots
+        Public Const A As Integer = 1
+        Public Const B As Integer = 2
+        Public Const C As Integer = 3
+        Public Const D As Integer = 4
+        Public Const E As Integer = 5
+
+        Private ReadOnly _forms(1, 8) As Form
+
+        Default Public Property Item(slotNum As Integer, formNum As Integer) As Form
+            Get
+                Return _forms(slotNum, formNum)
+            End Get
+            Set(value As Form)
+                _forms(slotNum, formNum) = value
+            End Set
+        End Property
+    End Class
 
 End Module
