@@ -5,7 +5,7 @@ Imports System.IO
 Partial Public Class frm_GlobalParameters
     Inherits Form
 
-    Private Sub frm_GlobalParameters_Load(sender As Object, e As EventArgs)
+    Private Sub frm_GlobalParameters_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ApplyLanguage()
         ' The heading goes behind and the tab control in front, so the tab control covers the
         ' heading wherever they overlap.
@@ -634,7 +634,7 @@ Partial Public Class frm_GlobalParameters
     ''' ResizeEnd is raised once, when a resize or move of the form ends, not for each step of
     ''' the drag.
     ''' </summary>
-    Private Sub frm_GlobalParameters_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub frm_GlobalParameters_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         ReSizeEverything()
     End Sub
 

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports ColorFiles
 ''' <summary>
 ''' The predefined colours, kept in the colour file PreDefCols.dat in spSystemFolder.
 ''' Mode "Config" edits and saves the list. Mode "Choose" is a picker: a click writes the colour's
