@@ -117,7 +117,7 @@ Public Class frm_Conv34
 
         ' The loops below index from 1 to CompCount. Later steps append .dat to each entry, so
         ' entries are used as bare names without folder or extension.
-        Call DatFil.ReturnFileList(spCompFolder, "*", CompFileList, CompCount, OverflowFiles)
+        Call M3.ReturnFileList(spCompFolder, "*", CompFileList, CompCount, OverflowFiles)
 
         For i = 1 To CompCount
             CompFileList(i) = FindFileName(CompFileList(i), True)
@@ -134,14 +134,14 @@ Public Class frm_Conv34
                     If Not Strings.Left(CompFileList(i), 4) = "Comp" Then
                         FileCount += 1
                         LogFileW.WriteLine("Moving <" & CompFileList(i) & ">")
-                        Call DatFil.MoveOneFile(spCompFolder & CompFileList(i) & ".dat", ConvCompFolder & CompFileList(i) & ".dat")
+                        Call M3.MoveOneFile(spCompFolder & CompFileList(i) & ".dat", ConvCompFolder & CompFileList(i) & ".dat")
                     End If
 
                 Case "Del"
                     If Not Strings.Left(CompFileList(i), 4) = "Comp" Then
                         FileCount += 1
                         LogFileW.WriteLine("Deleting <" & CompFileList(i) & ">")
-                        Call DatFil.DeleteOneFile(spCompFolder & CompFileList(i) & ".dat")
+                        Call M3.DeleteOneFile(spCompFolder & CompFileList(i) & ".dat")
                     End If
                 ' Any action other than "Conv" or "Del" shows this message once per file and
                 ' processes nothing.
@@ -294,7 +294,7 @@ Public Class frm_Conv34
                                 IO.File.Move(FileList(ListCount), RLFolder & NewFileName1)
                             Else
                                 LogFileW.WriteLine("Deleting " & FindFileName(FileList(ListCount), False))
-                                Call DatFil.DeleteOneFile(FileList(ListCount))
+                                Call M3.DeleteOneFile(FileList(ListCount))
                             End If
                         Next
                         LogFileW.WriteLine("Deleting Folder Racelists\" & gg & "\" & mm & "\" & tt)
@@ -360,7 +360,7 @@ Public Class frm_Conv34
                         For ListCount = 0 To FileList.Length - 1
                             FileCount += 1
                             LogFileW.WriteLine("Deleting " & FindFileName(FileList(ListCount), False))
-                            Call DatFil.DeleteOneFile(FileList(ListCount))
+                            Call M3.DeleteOneFile(FileList(ListCount))
                         Next
                         FileCount += 1
                         LogFileW.WriteLine("Deleting Folder Racelists\" & gg & "\" & mm & "\" & tt)
@@ -724,10 +724,10 @@ Public Class frm_Conv34
             Case "Convert"
                 ' Convert keeps the stored settings. GP.dat is read, only RaceType and
                 ' spFtpPwdVisible are reset, and the result is written back.
-                Call DatFil.xReadGP("GP.dat", xGP, error_found)
+                Call M3.xReadGP("GP.dat", xGP, error_found)
                 xGP.RaceType = GP_RaceType_FD
                 xGP.spFtpPwdVisible = spFtpPwdVisible_FD
-                Call DatFil.xWriteGP("GP.dat", xGP, write_error_found)
+                Call M3.xWriteGP("GP.dat", xGP, write_error_found)
             Case "Delete"
                 ' Delete does not read GP.dat. Only the fields listed below are set to defaults;
                 ' every other field keeps whatever xGP already holds when it is written.
@@ -757,7 +757,7 @@ Public Class frm_Conv34
                 xGP.spFtpKeepAlive = spFtpKeepAlive_FD
                 xGP.spFtpTimeout = spFtpTimeout_FD
                 xGP.Country = GP_Country_FD
-                Call DatFil.xWriteGP("GP.dat", xGP, write_error_found)
+                Call M3.xWriteGP("GP.dat", xGP, write_error_found)
             Case Else
                 MsgBox("Invalid value")
         End Select
@@ -765,7 +765,7 @@ Public Class frm_Conv34
 
     Private Sub Delete_LUC()
         ' Runs on both the Convert and the Delete path.
-        Call DatFil.DeleteOneFile(spSystemFolder & "LUCs.dat")
+        Call M3.DeleteOneFile(spSystemFolder & "LUCs.dat")
     End Sub
 
     ''' <summary>

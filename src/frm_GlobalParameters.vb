@@ -5,6 +5,9 @@ Imports System.IO
 Partial Public Class frm_GlobalParameters
     Inherits Form
 
+    Private Const TabControlMargin As Integer = 10
+    Private Const TabControlMarginTop As Integer = 80    'below the Save and Close buttons
+
     Private Sub frm_GlobalParameters_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ApplyLanguage()
         ' The heading goes behind and the tab control in front, so the tab control covers the
