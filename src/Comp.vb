@@ -964,20 +964,33 @@ Partial Module M3b
 
         ''' <summary>
         ''' Uses the same key as OssRRS(u, s, r), so the value follows the unit drawn in this slot.
+        ''' If units are redrawn, the stored value follows the unit to its new lane.
         ''' </summary>
-        Public Shared ReadOnly Property OssRRS(s As Integer, h As Integer, r As Integer, l As Integer) As String
+        Public Shared Property OssRRS(s As Integer, h As Integer, r As Integer, l As Integer) As String
             Get
+                ' The lane is turned into the unit held there in session s. Heat h only helps find
+                ' that unit and is not part of the key.
                 Dim u As String = OssDraw(s, h, l)
                 If u = Nothing Or u = "" Then Return ""
 
                 Dim k As String = Key(u, s, r)
 
+                ' A missing entry reads as "", so an unset value and a stored empty value look the
+                ' same to callers.
                 If _ossRRS.ContainsKey(k) Then Return _ossRRS(k)
 
                 ' if it is still a SecChekcer, nothing has been entered for OSS-order, apart of the number of heats
                 ' signal that race is not started
                 Return ""
             End Get
+            Set(value As String)
+                Dim hLn As String, k As String
+                hLn = OssDraw(s, h, l)
+                k = Key(hLn, s, r)
+                ' Add-or-replace, so setting the same unit, session and r twice overwrites and
+                ' never throws on a duplicate key.
+                If Not _ossRRS.ContainsKey(k) Then _ossRRS.Add(k, value) Else _ossRRS(k) = value
+            End Set
         End Property
 
 

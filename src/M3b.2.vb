@@ -7,22 +7,6 @@ Partial Public Module M3b
 
         '===COMP-460--Start-Display-Form5-(-Module-)==============================================
 
-        Public Shared WriteOnly Property TBeFGroup(h As Integer, l As Integer) As String
-            Set(value As String)
-                ' The key is the draw entry found for heat h and line l of the last final, not h
-                ' and l themselves. Two heat/line pairs that map to the same draw entry write to
-                ' one shared value. A later write to that entry replaces the earlier one.
-                Dim dictKey As String
-                Dim drawEntry As String = OssDraw(LastFinal(), h, l)
-                dictKey = Key(drawEntry)
-                If Not _tbeFGroup.ContainsKey(dictKey) Then
-                    _tbeFGroup.Add(dictKey, value)
-                Else
-                    _tbeFGroup(dictKey) = value
-                End If
-            End Set
-        End Property
-
         ''' <summary>
         ''' The old entries are cleared before the new ones are copied. So newValues must not be the
         ''' dictionary returned by AllTBeF(): it would be emptied by the Clear and nothing would be
@@ -75,8 +59,7 @@ Partial Public Module M3b
         End Function
 
         ''' <summary>
-        ''' This returns the stored dictionary itself. It is the only way to read values written
-        ''' through the write-only TBeFGroup.
+        ''' This returns the stored dictionary itself.
         ''' </summary>
         Public Shared Function AllTBeFGroup() As Dictionary(Of String, String)
             Return _tbeFGroup

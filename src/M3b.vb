@@ -34,10 +34,21 @@ Partial Public Module M3b
 
 
         ''' <summary>
-        ''' No getter is declared. For an individual entry, the name can be read back through
-        ''' RiderName(u, 1).
+        ''' For an individual entry, the name can also be read back through RiderName(u, 1).
         ''' </summary>
-        Public Shared WriteOnly Property UnitName(ByVal u As String) As String
+        Public Shared Property UnitName(ByVal u As String) As String
+            Get
+                If tpAutoTest AndAlso IsNumeric(u) Then MsgBox("UnitName: UnitID is NOT prefixed with a 'u'")
+
+                If u = Nothing Or u = "" Then Return ""
+
+                Dim itemKey = u
+                If _unitName.ContainsKey(itemKey) Then
+                    Return _unitName(itemKey)
+                Else
+                    Return ""
+                End If
+            End Get
             Set(ByVal value As String)
                 ' Test mode only flags an id made entirely of digits. The message is advisory, and
                 ' the value is stored anyway.

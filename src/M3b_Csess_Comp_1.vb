@@ -9,30 +9,6 @@ Partial Public Module M3b
 #Region "**** OssRRS() ****"
         'Heat Placements Elements by Rank of Race (OssRRS)
         Private Shared _ossRRS As Dictionary(Of String, String)
-        ''' <summary>
-        ''' Values are keyed by the unit drawn into lane l, not by the lane itself. If units are
-        ''' redrawn, the stored value follows the unit to its new lane.
-        ''' </summary>
-        Public Shared Property OssRRS(s As Integer, h As Integer, r As Integer, l As Integer) As String
-            Get
-                Dim hLn As String, k As String
-                ' The lane is turned into the unit held there in session s. Heat h only helps find
-                ' that unit and is not part of the key.
-                hLn = OssDraw(s, h, l)
-                k = Key(hLn, s, r)
-                ' A missing entry reads as "", so an unset value and a stored empty value look the
-                ' same to callers.
-                If _ossRRS.ContainsKey(k) Then Return _ossRRS(k) Else Return ""
-            End Get
-            Set(value As String)
-                Dim hLn As String, k As String
-                hLn = OssDraw(s, h, l)
-                k = Key(hLn, s, r)
-                ' Add-or-replace, so setting the same unit, session and r twice overwrites and
-                ' never throws on a duplicate key.
-                If Not _ossRRS.ContainsKey(k) Then _ossRRS.Add(k, value) Else _ossRRS(k) = value
-            End Set
-        End Property
 #End Region
 
 #Region "**** OssUsePP() ****"
@@ -1050,6 +1026,9 @@ Partial Public Module M3b
                 If _tbeFGroup.ContainsKey(k) Then Return _tbeFGroup(k) Else Return ""
             End Get
             Set(value As String)
+                ' The key is the draw entry found for heat h and line l of the last final, not h
+                ' and l themselves. Two heat/line pairs that map to the same draw entry write to
+                ' one shared value. A later write to that entry replaces the earlier one.
                 Dim hLn As String, k As String
                 hLn = OssDraw(LastFinal, h, l)
                 ' The same entry as TBeFGroup(u) for the unit drawn in that lane of the last
