@@ -37,6 +37,7 @@ Partial Public Class frm_Draw
             ' Bold is applied on top of the box's own default font family and size.
             tbox2_DrawNumber(cKey(cS, cH, cL)).Font = New Font(tbox2_DrawNumber(cKey(cS, cH, cL)).Font.FontFamily, tbox2_DrawNumber(cKey(cS, cH, cL)).Font.Size, FontStyle.Bold)
             tbox2_DrawNumber(cKey(cS, cH, cL)).Visible = True
+            AddHandler tbox2_DrawNumber(cKey(cS, cH, cL)).MouseDown, AddressOf CommonHandler_tbox_DrawNumber_MouseDown
             ' Add an event handler to perform any Action Code specified for this text box
             AddHandler tbox2_DrawNumber(cKey(cS, cH, cL)).KeyPress, AddressOf CommonHandler_tbox_DrawNumber_KeyPress
             AddHandler tbox2_DrawNumber(cKey(cS, cH, cL)).Leave, AddressOf CommonHandler_tbox_DrawNumber_Leave

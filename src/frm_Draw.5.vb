@@ -694,7 +694,7 @@ Partial Public Class frm_Draw
 
     End Sub
 
-    Private Sub btn_SelectHighQualityDraw_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_SelectHighQualityDraw_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_SelectHighQualityDraw.Click
 
         MsgBox("btn_SelectHighQualityDraw_Click is Not Used!")
         End

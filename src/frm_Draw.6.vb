@@ -578,7 +578,7 @@ Partial Public Class frm_Draw
 
     End Function
 
-    Private Sub tmr_NewDrawCompleted_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tmr_NewDrawCompleted_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmr_NewDrawCompleted.Tick
     End Sub
 
 

@@ -512,7 +512,7 @@ Partial Public Class frm_Draw
 
     End Sub
 
-    Private Sub cbox_ChooseSavedDraw_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub cbox_ChooseSavedDraw_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cbox_SavedDraws.MouseDown
 
     End Sub
 
@@ -530,7 +530,7 @@ Partial Public Class frm_Draw
         Me.rbtn_NumLines_ExecuteCode2 = True
     End Sub
 
-    Private Sub cbox_NumHeats_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbox_NumHeats_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbox_NumHeats.GotFocus
         'no code required
     End Sub
 

@@ -4,6 +4,11 @@ Imports System.Windows.Forms
 Partial Public Class frm_Draw
     Inherits System.Windows.Forms.Form
 
+    Private DrawNumTot As Integer
+    Private Weight2times As Integer, Weight3times As Integer, Weight4times As Integer
+    Private tbox_Millions_ExecuteCode As Boolean
+    Private cbox_ChooseSavedDraw_ExecuteCode2 As Boolean
+
     Private Sub ProcessUserInputNumLines(ByVal newValue As String)
 
         '    -------------------------------------------------------------------------
@@ -186,7 +191,7 @@ Partial Public Class frm_Draw
     ''' Fast mode sets a fixed number of draws to search and locks the millions box, which only
     ''' Extensive mode uses.
     ''' </summary>
-    Private Sub rbtn_DrawFast_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbtn_DrawFast_CheckedChanged(sender As Object, e As EventArgs) Handles rbtn_DrawFast.CheckedChanged
         '----------------------------------------------------------------------
         ' There are two ways this event can be triggered:
         '
@@ -218,7 +223,7 @@ Partial Public Class frm_Draw
         tbox_Millions.Enabled = False
 
     End Sub
-    Private Sub rbtn_DrawBestKnown_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbtn_DrawBestKnown_CheckedChanged(sender As Object, e As EventArgs) Handles rbtn_DrawBestKnown.CheckedChanged
         '----------------------------------------------------------------------
         ' There are two ways this event can be triggered:
         '
@@ -244,7 +249,7 @@ Partial Public Class frm_Draw
         tbox_Millions.Enabled = False
 
     End Sub
-    Private Sub rbtn_DrawExtensive_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbtn_DrawExtensive_CheckedChanged(sender As Object, e As EventArgs) Handles rbtn_DrawExtensive.CheckedChanged
         '----------------------------------------------------------------------
         ' There are two ways this event can be triggered:
         '
@@ -275,7 +280,7 @@ Partial Public Class frm_Draw
         DrawNumTot = GPC_StrToInt(tbox_Millions.Text) * 1000000
 
     End Sub
-    Private Sub tbox_Millions_TextChanged(sender As Object, e As EventArgs)
+    Private Sub tbox_Millions_TextChanged(sender As Object, e As EventArgs) Handles tbox_Millions.TextChanged
         '----------------------------------------------------------------------
         ' There are two ways this event can be triggered:
         '
@@ -344,14 +349,14 @@ Partial Public Class frm_Draw
     ''' <summary>
     ''' The combo text is converted implicitly to the weight's type on assignment.
     ''' </summary>
-    Private Sub cbox_2times_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbox_2times_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbox_2times.SelectedIndexChanged
         Weight2times = cbox_2times.Text
     End Sub
-    Private Sub cbox_3times_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbox_3times_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbox_3times.SelectedIndexChanged
         Weight3times = cbox_3times.Text
     End Sub
 
-    Private Sub cbox_4times_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbox_4times_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbox_4times.SelectedIndexChanged
         Weight4times = cbox_4times.Text
     End Sub
 

@@ -505,7 +505,7 @@ Partial Public Class frm_Draw
 
 
 #Region "frm_Draw_SizeChanged"
-    Private Sub frm_Draw_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Draw_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
         'Developed 02/03/2014
 
         If sp_CompIsClosing Then Exit Sub
@@ -547,7 +547,7 @@ Partial Public Class frm_Draw
 #End Region
 
 #Region "Me_KeyDown"
-    Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         'Developed 02/03/2014
         If (e.KeyCode = Keys.PageDown) Then
             ' Stops the page key from also reaching the focused control.
@@ -568,7 +568,7 @@ Partial Public Class frm_Draw
 #End Region
 
 #Region "frm_FormClosed"
-    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         'Developed 02/03/2014
         Call M4x.SetThisFormToNothing(4)
     End Sub
@@ -607,7 +607,7 @@ Partial Public Class frm_Draw
     End Function
 
 #Region "frm_Draw_Paint"
-    Private Sub frm_Draw_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frm_Draw_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         Call PaintLaptopBottomLine(e)
     End Sub
 #End Region

@@ -40,6 +40,7 @@ Partial Class frm_Draw
     Friend WithEvents gbox_DrawQuality As System.Windows.Forms.GroupBox
     Friend WithEvents rbtn_DrawExtensive As System.Windows.Forms.RadioButton
     Friend WithEvents lbl_Million As System.Windows.Forms.Label
+    Friend WithEvents tbox_Millions As System.Windows.Forms.TextBox
     Friend WithEvents rbtn_DrawBestKnown As System.Windows.Forms.RadioButton
     Friend WithEvents rbtn_DrawFast As System.Windows.Forms.RadioButton
     Friend WithEvents btn_AnalyzeDrawOLD As System.Windows.Forms.Button

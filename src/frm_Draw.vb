@@ -57,7 +57,7 @@ Partial Public Class frm_Draw
 #End Region
 
 #Region "Form and Printing Handlers"
-    Private Sub frm_Draw_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Draw_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Suspends repainting of the MDI area. It stays frozen until frm_Draw_Shown sends
         ' WM_SETREDRAW again, so these two calls must stay paired.
@@ -239,7 +239,7 @@ Partial Public Class frm_Draw
         Me.DumpNewUserInputControlInfoDraw("BEFORE")
     End Sub
 
-    Private Sub frm_Draw_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frm_Draw_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
 
         Me.gbox_DrawQuality.Visible = False
@@ -271,7 +271,7 @@ Partial Public Class frm_Draw
         pnl_FormData.Focus()
     End Sub
 
-    Private Sub frm_Draw_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frm_Draw_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         ' The number 4 matches the slot used for this form in FormIsSaved and sp_FormIsLoading.
         sp_ActiveFormNum = 4
         F0.UpdateMainMenuItems9()
