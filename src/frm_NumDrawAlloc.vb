@@ -64,7 +64,7 @@ Public Class frm_NumDrawAlloc
         Dim ItemIndex As Integer
 
         ' Get the draw numbers from the development
-        For Phase = 1 To comp.NumPhases
+        For Phase = 1 To comp.NumSessions
             For Heat = 1 To comp.NumHeats(Phase)
                 For Lane = 1 To comp.NumLines(Phase, Heat)
                     ' Each draw number is expected once. A repeat would give it two rows that
