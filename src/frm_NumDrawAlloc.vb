@@ -315,7 +315,7 @@ Public Class frm_NumDrawAlloc
             ' Bump up the Y coordinate for the next control       
         Next
 
-        Me.lbl_Heading.Text = "Populate the BRADANEX Draw Numbers with " & DisplayTypeSingel(False) & " Names"
+        Me.lbl_Heading.Text = "Populate the BRADANEX Draw Numbers with " & comp.DisplayTypeSingel(False) & " Names"
         Me.lbl_Heading.Location = New Point(20, 20)
         Me.lbl_Heading.Font = New Font(spScreenFontName, 20, FontStyle.Bold Or FontStyle.Italic)
 
@@ -326,7 +326,7 @@ Public Class frm_NumDrawAlloc
         '
 
         Me.tbox_Info.Size = New Size(Me.ClientRectangle.Width - 20 - 20, Me.tbox_Info.Height)
-        Info1 = "Select the correct " & DisplayTypeSingel(False) & " names from the drop down lists to the right of each drawn number." & vbCrLf
+        Info1 = "Select the correct " & comp.DisplayTypeSingel(False) & " names from the drop down lists to the right of each drawn number." & vbCrLf
         Info2 = "Press Save when finished and you want to save your choices." & vbCrLf
         Info3 = "Press Cancel if you do not want to save your choices." & vbCrLf
         Info4 = "You may return to this screen as many times you want and make changes."
