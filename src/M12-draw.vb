@@ -1,0 +1,3 @@
+Partial Public Module M12
+    Public spCompTypeTextS As String    'frm_SelectDraw: singular of spCompTypeText ("Rider", "Pair", "Team")
+End Module
