@@ -153,7 +153,7 @@ Public Class frm_ChOssConf2
         Me.Close()
     End Sub
 
-    Private Sub chbox_DisFutureSaveMsgs_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chbox_DisFutureSaveMsgs_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chbox_DisFutureSaveMsgs.CheckedChanged
         wrkDisFutureSaveMsgs(0) = chbox_DisFutureSaveMsgs.Checked
     End Sub
 
