@@ -1,3 +1,4 @@
+Imports BralaRa.M3b.ChOss
 Imports System.Resources
 Imports System.IO
 

@@ -1,6 +1,8 @@
 Imports System.Math
 Imports BralaRa.M1
 Imports BralaRa.M3b
+Imports BralaRa.M3b.Comp
+Imports BralaRa.M3b.ChOss
 Imports BralaRa.M9
 Imports BralaRa.M12
 Imports System.IO
@@ -15,7 +17,7 @@ Partial Public Class frm_ChOss2
         InitDisabledFunctionsGroups()
 
         lbl_Session.Text = SessionDesc(cS, False, False)
-        lbl_Heat.Text = HeatDesc(cS, cH, NumHeats(cS), True, False, False, False)
+        lbl_Heat.Text = HeatDesc(cS, cH, ChOss.NumHeats(cS), True, False, False, False)
 
         ' Special option for automatic testing
         If tpAutoTest Then
@@ -50,7 +52,7 @@ Partial Public Class frm_ChOss2
         ' every session and heat.
         For k As Integer = 1 To TotNumSessions()
             btn_Session(k).Enabled = True
-            For kk As Integer = 1 To NumHeats(k)
+            For kk As Integer = 1 To ChOss.NumHeats(k)
                 btn_Heat(k, kk).Enabled = True
             Next   ' kk = 1 To NumHeats(k)
         Next      ' k = 1 To TotNumSessions()
@@ -191,7 +193,7 @@ Partial Public Class frm_ChOss2
 
         For k As Integer = 1 To TotNumSessions()
             btn_Session(k).Enabled = False
-            For kk As Integer = 1 To NumHeats(k)
+            For kk As Integer = 1 To ChOss.NumHeats(k)
                 btn_Heat(k, kk).Enabled = False
             Next   ' kk = 1 To NumHeats(k)
         Next      ' k = 1 To TotNumSessions()
