@@ -1,7 +1,6 @@
 Imports System.Math
 Imports BralaRa.M1
 Imports BralaRa.M3b
-Imports BralaRa.M3b.Comp
 Imports BralaRa.M3b.ChOss
 Imports BralaRa.M9
 Imports BralaRa.M12
@@ -16,8 +15,8 @@ Partial Public Class frm_ChOss2
         '----------------------------------------------------------------------------------------------
         InitDisabledFunctionsGroups()
 
-        lbl_Session.Text = SessionDesc(cS, False, False)
-        lbl_Heat.Text = HeatDesc(cS, cH, ChOss.NumHeats(cS), True, False, False, False)
+        lbl_Session.Text = Comp.SessionDesc(cS, False, False)
+        lbl_Heat.Text = Comp.HeatDesc(cS, cH, NumHeats(cS), True, False, False, False)
 
         ' Special option for automatic testing
         If tpAutoTest Then
@@ -34,12 +33,12 @@ Partial Public Class frm_ChOss2
         btn_Close.Enabled = True
 
         ' If the session is none of these kinds, both Add buttons keep their previous visibility.
-        If isSession(cS) Or isSemiFinal(cS) Then
+        If Comp.isSession(cS) Or Comp.isSemiFinal(cS) Then
             btn_AddRaceH.Visible = False
             btn_AddRaceS.Visible = True
             btn_AddRaceS.Enabled = True
 
-        ElseIf isFinal(cS) Then
+        ElseIf Comp.isFinal(cS) Then
             btn_AddRaceS.Visible = False
             btn_AddRaceH.Visible = True
             btn_AddRaceH.Enabled = True
@@ -50,9 +49,9 @@ Partial Public Class frm_ChOss2
 
         ' These buttons are switched off by DisableAllControls, so they are turned back on for
         ' every session and heat.
-        For k As Integer = 1 To TotNumSessions()
+        For k As Integer = 1 To Comp.TotNumSessions()
             btn_Session(k).Enabled = True
-            For kk As Integer = 1 To ChOss.NumHeats(k)
+            For kk As Integer = 1 To NumHeats(k)
                 btn_Heat(k, kk).Enabled = True
             Next   ' kk = 1 To NumHeats(k)
         Next      ' k = 1 To TotNumSessions()
@@ -89,7 +88,7 @@ Partial Public Class frm_ChOss2
             lbl_RaceNameH(k).Enabled = True
             lbl_RaceNameH(k).Text = Races(cS, cH, k)
 
-            If isSession(cS) Or isSemiFinal(cS) Then
+            If Comp.isSession(cS) Or Comp.isSemiFinal(cS) Then
                 btn_DelRaceH(k).Visible = False
                 btn_DelRaceH(k).Enabled = False
                 ' In sessions and semi-finals the Delete button is hidden, so the race name starts
@@ -99,7 +98,7 @@ Partial Public Class frm_ChOss2
                     + LengthButton2 + SpaceBetweenControlsXXX + LengthButton3 +
                     SpaceBetweenControlsXXX), lbl_RaceNameH(k).Location.Y)
 
-            ElseIf isFinal(cS) Then
+            ElseIf Comp.isFinal(cS) Then
                 btn_DelRaceH(k).Visible = True
                 btn_DelRaceH(k).Enabled = True
                 btn_DelRaceH(k).Name = cS & "." & cH & "." & k
@@ -191,9 +190,9 @@ Partial Public Class frm_ChOss2
         btn_SwapFirstLastRacesH.Enabled = False
         btn_ReverseAllRacesH.Enabled = False
 
-        For k As Integer = 1 To TotNumSessions()
+        For k As Integer = 1 To Comp.TotNumSessions()
             btn_Session(k).Enabled = False
-            For kk As Integer = 1 To ChOss.NumHeats(k)
+            For kk As Integer = 1 To NumHeats(k)
                 btn_Heat(k, kk).Enabled = False
             Next   ' kk = 1 To NumHeats(k)
         Next      ' k = 1 To TotNumSessions()
