@@ -247,6 +247,7 @@ Partial Class frm_Race
         '
         'rbtn_RaceType_Int
         '
+        Me.rbtn_RaceType_Int.AccessibleName = "Int"
         Me.rbtn_RaceType_Int.AutoSize = True
         Me.rbtn_RaceType_Int.Location = New System.Drawing.Point(10, 30)
         Me.rbtn_RaceType_Int.Name = "rbtn_RaceType_Int"
@@ -258,6 +259,7 @@ Partial Class frm_Race
         '
         'rbtn_RaceType_Dom
         '
+        Me.rbtn_RaceType_Dom.AccessibleName = "Dom"
         Me.rbtn_RaceType_Dom.AutoSize = True
         Me.rbtn_RaceType_Dom.Location = New System.Drawing.Point(10, 55)
         Me.rbtn_RaceType_Dom.Name = "rbtn_RaceType_Dom"
@@ -269,6 +271,7 @@ Partial Class frm_Race
         '
         'rbtn_RaceType_Pony
         '
+        Me.rbtn_RaceType_Pony.AccessibleName = "Pony"
         Me.rbtn_RaceType_Pony.AutoSize = True
         Me.rbtn_RaceType_Pony.Location = New System.Drawing.Point(10, 80)
         Me.rbtn_RaceType_Pony.Name = "rbtn_RaceType_Pony"
@@ -280,6 +283,7 @@ Partial Class frm_Race
         '
         'rbtn_RaceType_Cust
         '
+        Me.rbtn_RaceType_Cust.AccessibleName = "Cust"
         Me.rbtn_RaceType_Cust.AutoSize = True
         Me.rbtn_RaceType_Cust.Location = New System.Drawing.Point(10, 105)
         Me.rbtn_RaceType_Cust.Name = "rbtn_RaceType_Cust"
@@ -303,6 +307,7 @@ Partial Class frm_Race
         '
         'rbtn_NumTBRaces0
         '
+        Me.rbtn_NumTBRaces0.AccessibleName = "0"
         Me.rbtn_NumTBRaces0.AutoSize = True
         Me.rbtn_NumTBRaces0.Location = New System.Drawing.Point(10, 30)
         Me.rbtn_NumTBRaces0.Name = "rbtn_NumTBRaces0"
@@ -314,6 +319,7 @@ Partial Class frm_Race
         '
         'rbtn_NumTBRaces1
         '
+        Me.rbtn_NumTBRaces1.AccessibleName = "1"
         Me.rbtn_NumTBRaces1.AutoSize = True
         Me.rbtn_NumTBRaces1.Location = New System.Drawing.Point(10, 55)
         Me.rbtn_NumTBRaces1.Name = "rbtn_NumTBRaces1"
@@ -325,6 +331,7 @@ Partial Class frm_Race
         '
         'rbtn_NumTBRaces2
         '
+        Me.rbtn_NumTBRaces2.AccessibleName = "2"
         Me.rbtn_NumTBRaces2.AutoSize = True
         Me.rbtn_NumTBRaces2.Location = New System.Drawing.Point(10, 80)
         Me.rbtn_NumTBRaces2.Name = "rbtn_NumTBRaces2"
@@ -336,6 +343,7 @@ Partial Class frm_Race
         '
         'rbtn_NumTBRaces3
         '
+        Me.rbtn_NumTBRaces3.AccessibleName = "3"
         Me.rbtn_NumTBRaces3.AutoSize = True
         Me.rbtn_NumTBRaces3.Location = New System.Drawing.Point(10, 105)
         Me.rbtn_NumTBRaces3.Name = "rbtn_NumTBRaces3"
@@ -368,6 +376,7 @@ Partial Class frm_Race
         '
         'rbtn_Swap
         '
+        Me.rbtn_Swap.AccessibleName = "1"
         Me.rbtn_Swap.AutoSize = True
         Me.rbtn_Swap.Location = New System.Drawing.Point(10, 70)
         Me.rbtn_Swap.Name = "rbtn_Swap"
@@ -379,6 +388,7 @@ Partial Class frm_Race
         '
         'rbtn_ReverseOrder
         '
+        Me.rbtn_ReverseOrder.AccessibleName = "2"
         Me.rbtn_ReverseOrder.AutoSize = True
         Me.rbtn_ReverseOrder.Location = New System.Drawing.Point(10, 95)
         Me.rbtn_ReverseOrder.Name = "rbtn_ReverseOrder"

@@ -5,6 +5,124 @@ Partial Public Class frm_Race
     Friend WithEvents rbtn_Swap As System.Windows.Forms.RadioButton
     Friend WithEvents ttip_CtrlButton As System.Windows.Forms.ToolTip
 
+    Private Sub frm_Race_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim i, j As Integer
+
+        SendMessage(MyMdiClient.Handle, WM_SETREDRAW, 0, 0)
+        lbl_CompName.Font = New Font(spScreenFontName, spFormHeaderFontSizeLine1, FontStyle.Bold Or FontStyle.Italic)
+        lbl_CompPlaceDate.Font = New Font(spScreenFontName, spFormHeaderFontSizeLine2, FontStyle.Bold Or FontStyle.Italic)
+        Me.KeyPreview = True
+        If sp_FormIsLoading(2) = False Then
+            MsgBox("Internal ERROR, sp_FormIsLoading = False while loading!")
+        End If
+        Me.Text = ""
+        ReConfigureFormPanels2(True, "Low")
+        ApplyLanguage()
+        ConfigCtrlArea()
+
+        'Race box layout
+        FirstRaceBoxIndentX = 20
+        FirstRaceBoxIndentY = 100
+        RaceBoxLength = 100
+        RaceBoxInterval = 20
+        RaceboxChboxInterval = 10
+        AfinalChboxLength = 40
+        TotSessions = Comp.NumSessions + Comp.NumSemiFinals + Comp.NumFinals
+        ReDim lbl_RaceColumnHeading(TotSessions)
+        ReDim cbox_NumRacesIndividualy(TotSessions)
+        ReDim chbox_SwapRacesInEvenHeats(TotSessions)
+        ReDim lbl_TieBreakRaceSub(3)
+        ReDim cbox_Race_ExecuteCode2(6, sp_MaxNumRaces)
+        ReDim chbox_AfinalOnly_ExecuteCode2(6, sp_MaxNumRaces)
+        ReDim cbox_RaceTB_ExecuteCode2(3)
+        ReDim rbtn_NumTBRaces_ExecuteCode2(4)
+        ReDim chbox_SwapRacesInEvenHeats_ExecuteCode2(TotSessions)
+        ReDim cbox_NumRacesIndividualy_ExecuteCode2(TotSessions)
+
+        CreateRaceBoxes()
+        Define_gbox_NumRacesIndividualy()
+        ApplyLanguage2()
+
+        'Number of races
+        For i = sp_MinNumRaces To sp_MaxNumRaces
+            cbox_NumRaceSes.Items.Add(i.ToString)
+            cbox_NumRaceSemiFin.Items.Add(i.ToString)
+            cbox_NumRaceFin.Items.Add(i.ToString)
+        Next
+        SpecifyRacesIndividualy = Comp.SpecifyRacesIndividualy
+        chbox_SpecifyIndividualy.Checked = Comp.SpecifyRacesIndividualy
+        If Comp.SpecifyRacesIndividualy Then
+            For i = 1 To TotSessions
+                cbox_NumRacesIndividualy(i).Visible = True
+                cbox_NumRacesIndividualy(i).Text = CStr(Comp.NumRaces(i))
+            Next
+            cbox_NumRaceSes.Enabled = False
+            cbox_NumRaceSemiFin.Enabled = False
+            cbox_NumRaceFin.Enabled = False
+        Else
+            cbox_NumRaceSes.Text = CStr(Comp.NumRaces(1))
+            cbox_NumRaceSemiFin.Text = CStr(Comp.NumRaces(Comp.FirstSemiFinal))
+            cbox_NumRaceFin.Text = CStr(Comp.NumRaces(Comp.FirstFinal))
+        End If
+
+        Select Case Comp.RaceType
+            Case "Int"
+                rbtn_RaceType_Int.Checked = True
+            Case "Dom"
+                rbtn_RaceType_Dom.Checked = True
+            Case "Pony"
+                rbtn_RaceType_Pony.Checked = True
+            Case "Cust"
+                rbtn_RaceType_Cust.Checked = True
+        End Select
+        Select Case Comp.NumTBRaces
+            Case 0
+                rbtn_NumTBRaces0.Checked = True
+            Case 1
+                rbtn_NumTBRaces1.Checked = True
+            Case 2
+                rbtn_NumTBRaces2.Checked = True
+            Case 3
+                rbtn_NumTBRaces3.Checked = True
+        End Select
+
+        'Swap / Reverse races in even heats: shown through the same routines the check box uses
+        chbox_UseSwapRacesInEvenHeats.Checked = Comp.UseSwapRacesInEvenHeats > 0
+        rbtn_Swap.Enabled = chbox_UseSwapRacesInEvenHeats.Checked
+        rbtn_ReverseOrder.Enabled = chbox_UseSwapRacesInEvenHeats.Checked
+        chbox_UseSwapRacesInEvenHeats_ExecuteCode2 = True
+        If Comp.UseSwapRacesInEvenHeats = 1 Then
+            rbtn_Swap.Checked = True
+            rbtn_Swap_ExecuteCode2 = True
+            ProcessUserInputSwap()
+        ElseIf Comp.UseSwapRacesInEvenHeats = 2 Then
+            rbtn_ReverseOrder.Checked = True
+            rbtn_ReverseOrder_ExecuteCode2 = True
+            ProcessUserInputReverse()
+        End If
+        chbox_UseSwapRacesInEvenHeats_ExecuteCode2 = False
+
+        'Races
+        ReLoadRaceBoxItems(Comp.RaceType)
+        For j = 1 To TotSessions
+            For i = 1 To Comp.NumRaces(j)
+                cbox_Race(j, i).Text = Comp.RaceName(j, i)
+                If Comp.isFinal(j) Then chbox_AfinalOnly(j, i).Checked = Comp.AfinalOnly(j, i)
+            Next
+        Next
+        For i = 1 To Comp.NumTBRaces
+            cbox_TieBreakRace(i).Text = Comp.TB_Race(i)
+        Next
+        Read_All_Stored_RaceList_Names()
+        Sett_RaceBokser_Visible()
+        VerifyData()
+
+        If Not Comp.FormIsSaved(2) Then
+            SaveDefaultMandentoryValues()
+        End If
+        DumpControlCoordinates()
+    End Sub
+
     Private Sub frm_Race_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Me.ControlBox = False
         ' Going through Minimized makes the Maximized assignment a real state change, even when
