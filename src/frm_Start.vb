@@ -625,6 +625,14 @@ Partial Public Class frm_Start
         frm_ConfHatCols.Dispose()
     End Sub
 
+    Private Sub M0_GlobalParameters_Click(sender As Object, e As EventArgs) Handles M0_GlobalParameters.Click
+        ' FC2 holds the open form until its Close button clears it, so the form is disposed through M.
+        Dim M As New frm_GlobalParameters
+        FC2 = M
+        M.ShowDialog()
+        M.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Change the standard logos that should be printed arround on the prints.
     ''' </summary>
