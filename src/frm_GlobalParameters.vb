@@ -557,7 +557,7 @@ Partial Public Class frm_GlobalParameters
         Me.chbox_FtpOptions_UsePassive.Checked = spFtpUsePassive_FD
         Me.chbox_FtpOptions_UseBinary.Checked = spFtpUseBinary_FD
         Me.chbox_FtpOptions_KeepAlive.Checked = spFtpKeepAlive_FD
-        Me.cbox_FtpOptions_TimeOut.Text = CStr(spFtpTimeout_FD)
+        Me.cbox_FtpOptions_TimeOut.Text = CStr(spFtpTimeout_FD / 1000)
 
     End Sub
 
