@@ -5,6 +5,11 @@ Partial Public Module M11
 
     Public Const WM_SETREDRAW As Integer = 11      'frm_Draw, frm_Label, frm_OSS, frm_TPI, frm_Worker: MDI client redraw off (0) / on (-1)
     'frm_Draw, frm_Label, frm_OSS, frm_Race, frm_TPI, frm_Worker: SendMessage(MyMdiClient.Handle, WM_SETREDRAW, ...)
-    Public Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+    '  (no Windows DLL here: redraw off needs nothing, redraw on repaints the control)
+    Public Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+        Dim Ctl As Control = Control.FromHandle(hWnd)
+        If Msg = WM_SETREDRAW AndAlso wParam <> 0 AndAlso Ctl IsNot Nothing Then Ctl.Refresh()
+        Return 0
+    End Function
 
 End Module
