@@ -66,17 +66,6 @@ Partial Public Class frm_TPI
     Partial Private NotInheritable Class RF
 
         ''' <summary>
-        ''' Write-only, so this value cannot be read back through this class. An empty value is
-        ''' ignored.
-        ''' </summary>
-        Public Shared WriteOnly Property ArenaPartyName(ByVal x As Int32) As String
-            Set(ByVal value As String)
-                If String.IsNullOrEmpty(value) Then Exit Property
-                _arenaPartyName(x) = value
-            End Set
-        End Property
-
-        ''' <summary>
         ''' Setting "" or Nothing leaves any earlier value in place, so an entry cannot be cleared
         ''' one at a time.
         ''' </summary>

@@ -2,7 +2,6 @@ Partial Public Class frm_TPI
     Inherits System.Windows.Forms.Form
 
     Private lbl2_NationalFlag As Label
-    Private tbox2_NationalFlag() As TextBox
     Private pbox2_NationalFlag() As PictureBox
 
 #Region " Attach Flags "

@@ -12,13 +12,8 @@ Partial Public Class frm_TPI
     '  If any of these array are not used then it's just assigned to the first element of the array.
     '
     'These textbox are used to capture data from the operator on the main Data entry panel.
-    Dim tbox2_UnitColor As TextBox
-    Dim tbox2_TrainerName As TextBox
-    Dim tbox2_TrainerAge, tbox2_TrainerPhone, tbox2_TrainerEmail As TextBox
     'These arrays capture the Rider Data lines
-    Dim tbox2_RiderName(), tbox2_RiderAge(), tbox2_RiderPhone(), tbox2_RiderEmail(), tbox2_PonyName() As TextBox
     'These arrays capture the Parent/Guardian Data lines
-    Dim tbox2_ParentName(), tbox2_ParentPhone(), tbox2_ParentEmail(), tbox2_AddInfo As TextBox
 
 #Region "DevelopmentOption"
 
