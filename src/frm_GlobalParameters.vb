@@ -5,7 +5,10 @@ Imports System.IO
 Partial Public Class frm_GlobalParameters
     Inherits Form
 
-    Private Sub frm_GlobalParameters_Load(sender As Object, e As EventArgs)
+    Private Const TabControlMargin As Integer = 10
+    Private Const TabControlMarginTop As Integer = 80    'below the Save and Close buttons
+
+    Private Sub frm_GlobalParameters_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ApplyLanguage()
         ' The heading goes behind and the tab control in front, so the tab control covers the
         ' heading wherever they overlap.
@@ -554,7 +557,7 @@ Partial Public Class frm_GlobalParameters
         Me.chbox_FtpOptions_UsePassive.Checked = spFtpUsePassive_FD
         Me.chbox_FtpOptions_UseBinary.Checked = spFtpUseBinary_FD
         Me.chbox_FtpOptions_KeepAlive.Checked = spFtpKeepAlive_FD
-        Me.cbox_FtpOptions_TimeOut.Text = CStr(spFtpTimeout_FD)
+        Me.cbox_FtpOptions_TimeOut.Text = CStr(spFtpTimeout_FD / 1000)
 
     End Sub
 
@@ -634,7 +637,7 @@ Partial Public Class frm_GlobalParameters
     ''' ResizeEnd is raised once, when a resize or move of the form ends, not for each step of
     ''' the drag.
     ''' </summary>
-    Private Sub frm_GlobalParameters_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub frm_GlobalParameters_ResizeEnd(sender As Object, e As EventArgs) Handles MyBase.ResizeEnd
         ReSizeEverything()
     End Sub
 

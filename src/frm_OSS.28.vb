@@ -16,6 +16,7 @@ Partial Public Class frm_OSS
 
     ' Controls
     Private lbl_HeatHeading1 As Label
+    Private lbl_HeatHeading2 As Label
     Private lbl_HS As System.Windows.Forms.Label
 
 #Region " JSON Writing routine "
@@ -556,7 +557,7 @@ Partial Public Class frm_OSS
 
 #Region " Form_Closed, FindSessionResults "
 
-    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         M4x.SetThisFormToNothing(5)
     End Sub
 
