@@ -37,6 +37,72 @@ Partial Public Class frm_OSS
     Private TB_Exists() As Boolean
     Private TB_Status() As TBStatus
 
+    Private Sub frm_OSS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' Redraw of the MDI client stays off until Shown turns it back on.
+        SendMessage(MyMdiClient.Handle, WM_SETREDRAW, 0, 0)
+        lbl_CompName.Font = New Font(spScreenFontName, spFormHeaderFontSizeLine1, FontStyle.Bold Or FontStyle.Italic)
+        lbl_CompPlaceDate.Font = New Font(spScreenFontName, spFormHeaderFontSizeLine2, FontStyle.Bold Or FontStyle.Italic)
+        Me.KeyPreview = True
+        If sp_FormIsLoading(5) = False Then
+            MsgBox("Internal ERROR, sp_FormIsLoading = False while loading!")
+        End If
+        Me.Text = ""
+        FirstTimeLoad = Not Comp.FormIsSaved(5)
+        LoadInProgres = True
+
+        ' Score sheet layout: X/Y in pixels, Z1/Z3 font sizes of the headings and the unit names.
+        X1 = 10 : X2 = 10 : X3 = 165 : X4 = 20
+        X5 = 20 : X6 = 10 : X7 = X5 + X6 + X5 : X8 = 10
+        Y1 = 10 : Y2 = 50 : Y3 = 50 : Y4 = 60 : Y5 = 30
+        Z1 = 16 : Z3 = 12
+        RaceNamesIndentX = 5 : RaceNamesIndentY = 20
+        CtrlInitialVisibleState = False
+        PreparedOSSLines = GP_MaxNumLines
+        PreparedOSSRaces = sp_MaxNumRaces
+
+        ColorButtonPanelNotViewed = Color.White
+        ColorButtonPanelViewed = Color.Aqua
+        ColorPanelStart = spFormDataBackColour
+        ColorPanelOpen = spFormDataDataBackColour
+        ColorPanelClosed = Color.LightGray
+        ColorInputBoxStart = Color.White
+        ColorInputBoxOpen = Color.White
+        ColorInputBoxClosed = Color.LightGray
+        ColorSumBoxStart = spFormDataBackColour
+        ColorSumBoxOpen = spFormCtrlBackColour
+        ColorSumBoxClosed = Color.Gainsboro
+
+        InitLocalVarFromPrevForms()
+        MaxUsedSessions = TotNumSessions
+        MaxUsedHeats = Comp.MaxUsedHeats()
+        MaxUsedLines = Comp.MaxNumLines
+        MaxUsedRaces = Comp.MaxNumRaces
+
+        ' Index 1 is the tie-break before the semi-finals, 2 the one before the finals.
+        ReDim TB_Exists(2), TB_Status(2), TB_NumGroups(2), pnl_TB(2)
+        ReDim lbl_TieBreak1(2), lbl_TieBreak2(2), lbl_TB_Status(2), btn_TieBreakPrint(2)
+        ReDim tbox_RRE_ExecuteCode(PreparedOSSRaces, PreparedOSSLines)
+        ReDim tbox_TRRE_ExecuteCode(PreparedOSSLines), tbox_PP_ExecuteCode(PreparedOSSLines)
+
+        ReConfigureFormPanels2(True, "Low")
+        ApplyLanguage()
+        DefinePrintBoxes()
+        ReSetCtrlButtons()
+
+        If Comp.SFPopMethod = SFPopulationMethod.Seeding Then rbtn_SFSeeding.Checked = True Else rbtn_SFDraw.Checked = True
+        chbox_TotalsOnly.Checked = Comp.TotalsOnly
+        chbox_PosMode.Checked = Comp.PosMode
+        chbox_CountBack.Checked = Comp.OSSCountBack
+        chbox_AutoUploadCurHeat.Checked = Comp.OSSAutoUploadMode
+        chbox_AssistLiveStream.Checked = Comp.AssistLiveStream
+        chbox_OSSTestMode.Checked = Comp.OSSTestMode
+        chbox_AlwaysCF.Checked = Comp.CFtoFinals
+
+        If Not Comp.FormIsSaved(5) Then
+            SaveDefaultMandentoryValues()
+        End If
+    End Sub
+
     Private Sub frm_OSS_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         Me.ControlBox = False
         Me.WindowState = FormWindowState.Minimized
