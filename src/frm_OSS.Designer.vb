@@ -606,7 +606,7 @@ Partial Class frm_OSS
         Me.pnl_ChBoxes.Controls.Add(Me.chbox_AutoSave)
         Me.pnl_ChBoxes.Location = New System.Drawing.Point(560, 162)
         Me.pnl_ChBoxes.Name = "pnl_ChBoxes"
-        Me.pnl_ChBoxes.Size = New System.Drawing.Size(570, 70)
+        Me.pnl_ChBoxes.Size = New System.Drawing.Size(440, 70)
         Me.pnl_ChBoxes.TabIndex = 4
         '
         'chbox_TotalsOnly
@@ -642,7 +642,7 @@ Partial Class frm_OSS
         'chbox_AutoUploadCurHeat
         '
         Me.chbox_AutoUploadCurHeat.AutoSize = True
-        Me.chbox_AutoUploadCurHeat.Location = New System.Drawing.Point(190, 3)
+        Me.chbox_AutoUploadCurHeat.Location = New System.Drawing.Point(165, 3)
         Me.chbox_AutoUploadCurHeat.Name = "chbox_AutoUploadCurHeat"
         Me.chbox_AutoUploadCurHeat.Size = New System.Drawing.Size(83, 17)
         Me.chbox_AutoUploadCurHeat.TabIndex = 3
@@ -652,7 +652,7 @@ Partial Class frm_OSS
         'chbox_AssistLiveStream
         '
         Me.chbox_AssistLiveStream.AutoSize = True
-        Me.chbox_AssistLiveStream.Location = New System.Drawing.Point(190, 25)
+        Me.chbox_AssistLiveStream.Location = New System.Drawing.Point(165, 25)
         Me.chbox_AssistLiveStream.Name = "chbox_AssistLiveStream"
         Me.chbox_AssistLiveStream.Size = New System.Drawing.Size(115, 17)
         Me.chbox_AssistLiveStream.TabIndex = 4
@@ -662,7 +662,7 @@ Partial Class frm_OSS
         'chbox_OSSTestMode
         '
         Me.chbox_OSSTestMode.AutoSize = True
-        Me.chbox_OSSTestMode.Location = New System.Drawing.Point(190, 47)
+        Me.chbox_OSSTestMode.Location = New System.Drawing.Point(165, 47)
         Me.chbox_OSSTestMode.Name = "chbox_OSSTestMode"
         Me.chbox_OSSTestMode.Size = New System.Drawing.Size(91, 17)
         Me.chbox_OSSTestMode.TabIndex = 5
@@ -672,7 +672,7 @@ Partial Class frm_OSS
         'chbox_UsePP
         '
         Me.chbox_UsePP.AutoSize = True
-        Me.chbox_UsePP.Location = New System.Drawing.Point(377, 3)
+        Me.chbox_UsePP.Location = New System.Drawing.Point(330, 3)
         Me.chbox_UsePP.Name = "chbox_UsePP"
         Me.chbox_UsePP.Size = New System.Drawing.Size(98, 17)
         Me.chbox_UsePP.TabIndex = 6
@@ -682,7 +682,7 @@ Partial Class frm_OSS
         'chbox_AlwaysCF
         '
         Me.chbox_AlwaysCF.AutoSize = True
-        Me.chbox_AlwaysCF.Location = New System.Drawing.Point(377, 25)
+        Me.chbox_AlwaysCF.Location = New System.Drawing.Point(330, 25)
         Me.chbox_AlwaysCF.Name = "chbox_AlwaysCF"
         Me.chbox_AlwaysCF.Size = New System.Drawing.Size(104, 17)
         Me.chbox_AlwaysCF.TabIndex = 7
@@ -692,7 +692,7 @@ Partial Class frm_OSS
         'chbox_AutoSave
         '
         Me.chbox_AutoSave.AutoSize = True
-        Me.chbox_AutoSave.Location = New System.Drawing.Point(377, 47)
+        Me.chbox_AutoSave.Location = New System.Drawing.Point(330, 47)
         Me.chbox_AutoSave.Name = "chbox_AutoSave"
         Me.chbox_AutoSave.Size = New System.Drawing.Size(74, 17)
         Me.chbox_AutoSave.TabIndex = 8
