@@ -6,6 +6,501 @@ Partial Module M3b
 
     Partial Public NotInheritable Class Comp
 
+        '********* following are items in Form1 and Form2 ******************************************************
+
+        Private Shared _formIsSaved As New Dictionary(Of String, Boolean)
+        Private Shared _formHasMandentoryData As New Dictionary(Of String, Boolean)
+
+        Private Shared _id As String
+        Private Shared _name As String
+        Private Shared _location As String
+        Private Shared _duration As String
+        Private Shared _oneDayComp As Boolean
+        Private Shared _numSemiFinals As Integer
+        Private Shared _numFinals As Integer
+        Private Shared _useMultiLguPrints As Boolean
+        Private Shared _startDate As String
+        Private Shared _endDate As String
+        Private Shared _upperLeftLogo As String
+        Private Shared _upperRightLogo As String
+        Private Shared _hostName As String
+        Private Shared _eventLevel As String
+        Private Shared _classLevel As String
+
+        Private Shared _specifyRacesIndividualy As Boolean
+        Private Shared _maxNumRaces As Integer
+        Private Shared _raceType As String
+        Private Shared _numRaces As New Dictionary(Of String, Integer)
+        Private Shared _raceName As New Dictionary(Of String, String)
+        Private Shared _afinalOnly As New Dictionary(Of String, Boolean)
+        Private Shared _numTBRaces As Integer
+        Private Shared _tB_Race As New Dictionary(Of String, String)
+        Private Shared _useSwapRacesInEvenHeats As Integer
+        Private Shared _swapRacesInThisSession As New Dictionary(Of String, Boolean)
+        Private Shared _raceOnlyPrintEmptySS As Boolean
+
+        Private Shared _lastAddedUnitID As Integer
+        Private Shared _lastAddedRiderStartNumber As Integer
+        Private Shared _layout3 As LayoutForm3
+        Private Shared _useF3TrainerPanel As Boolean
+        Private Shared _useF3ParentPanel As Boolean
+        Private Shared _useGroom As Boolean
+        Private Shared _useArenaParty As Boolean
+        Private Shared _useAssRef As Boolean
+        Private Shared _useAddInfo As Boolean
+        Private Shared _useNationalFlags As Boolean
+        Private Shared _useRiderStartNumbers As Boolean
+        Private Shared _f3BulkReadConfig As New Dictionary(Of String, String)
+
+        Private Shared _drawNumber As New Dictionary(Of String, Integer)
+        Private Shared _draw As New Dictionary(Of String, String)
+        Private Shared _maxNumLines As Integer
+        Private Shared _drawMode As String
+        Private Shared _imgaDrawPartsDone As Integer
+        Private Shared _assistantRefereesType As New Dictionary(Of String, String)
+        Private Shared _arenaPartyType As New Dictionary(Of String, String)
+        Private Shared _drawOnlyPrintEmptySS As Boolean
+
+        Private Shared _ossStatus As Integer
+        Private Shared _ossNumHeats As New Dictionary(Of String, Integer)
+        Private Shared _ossNumRaces As New Dictionary(Of String, Integer)
+        Private Shared _osxNumRaces As New Dictionary(Of String, Integer)
+        Private Shared _ossNumLines As New Dictionary(Of String, Integer)
+        Private Shared _ossHS As New Dictionary(Of String, HeatStatus)
+        Private Shared _ossRS As New Dictionary(Of String, RaceStatus)
+        Private Shared _ossRaces As New Dictionary(Of String, String)
+        Private Shared _osxAdvancedRacesMode As New Dictionary(Of String, Boolean)
+        Private Shared _osxRaces As New Dictionary(Of String, String)
+        Private Shared _ossRRE As New Dictionary(Of String, String)
+        Private Shared _ossTRRE As New Dictionary(Of String, String)
+
+        Public Shared Property FormIsSaved(f As Integer) As Boolean
+            Get
+                Dim k As String = Key(f)
+                If _formIsSaved.ContainsKey(k) Then Return _formIsSaved(k)
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+                Dim k As String = Key(f)
+                If _formIsSaved.ContainsKey(k) = False Then
+                    _formIsSaved.Add(k, value)
+                Else
+                    _formIsSaved(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property FormHasMandentoryData(x As Integer, f As Integer) As Boolean
+            Get
+                Dim k As String = Key(x, f)
+                If _formHasMandentoryData.ContainsKey(k) Then Return _formHasMandentoryData(k)
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+                Dim k As String = Key(x, f)
+                If _formHasMandentoryData.ContainsKey(k) = False Then
+                    _formHasMandentoryData.Add(k, value)
+                Else
+                    _formHasMandentoryData(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property ID() As String
+            Get
+                Return _id
+            End Get
+            Set(ByVal value As String)
+                _id = value
+            End Set
+        End Property
+
+        Public Shared Property Name() As String
+            Get
+                Return _name
+            End Get
+            Set(ByVal value As String)
+                _name = value
+            End Set
+        End Property
+
+        Public Shared Property Location() As String
+            Get
+                Return _location
+            End Get
+            Set(ByVal value As String)
+                _location = value
+            End Set
+        End Property
+
+        Public Shared Property Duration() As String
+            Get
+                Return _duration
+            End Get
+            Set(ByVal value As String)
+                _duration = value
+            End Set
+        End Property
+
+        Public Shared Property OneDayComp() As Boolean
+            Get
+                Return _oneDayComp
+            End Get
+            Set(ByVal value As Boolean)
+                _oneDayComp = value
+            End Set
+        End Property
+
+        Public Shared Property StartDate() As String
+            Get
+                Return _startDate
+            End Get
+            Set(ByVal value As String)
+                _startDate = value
+            End Set
+        End Property
+
+        Public Shared Property EndDate() As String
+            Get
+                Return _endDate
+            End Get
+            Set(ByVal value As String)
+                _endDate = value
+            End Set
+        End Property
+
+        ' possible values: Ind / Pair / Team
+        Public Shared Property Type() As String
+            Get
+                Return _type
+            End Get
+            Set(ByVal value As String)
+                _type = value
+            End Set
+        End Property
+
+        Public Shared Property NumSemiFinals() As Integer
+            Get
+                Return _numSemiFinals
+            End Get
+            Set(ByVal value As Integer)
+                _numSemiFinals = value
+            End Set
+        End Property
+
+        Public Shared Property NumFinals() As Integer
+            Get
+                Return _numFinals
+            End Get
+            Set(ByVal value As Integer)
+                _numFinals = value
+            End Set
+        End Property
+
+        Public Shared Property UseMultiLguPrints() As Boolean
+            Get
+                Return _useMultiLguPrints
+            End Get
+            Set(ByVal value As Boolean)
+                _useMultiLguPrints = value
+            End Set
+        End Property
+
+        Public Shared Property UpperLeftLogo() As String
+            Get
+                Return _upperLeftLogo
+            End Get
+            Set(ByVal value As String)
+                _upperLeftLogo = value
+            End Set
+        End Property
+
+        Public Shared Property UpperRightLogo() As String
+            Get
+                Return _upperRightLogo
+            End Get
+            Set(ByVal value As String)
+                _upperRightLogo = value
+            End Set
+        End Property
+
+        Public Shared Property HostName() As String
+            Get
+                Return _hostName
+            End Get
+            Set(ByVal value As String)
+                _hostName = value
+            End Set
+        End Property
+
+        Public Shared Property EventLevel() As String
+            Get
+                Return _eventLevel
+            End Get
+            Set(ByVal value As String)
+                _eventLevel = value
+            End Set
+        End Property
+
+        Public Shared Property ClassLevel() As String
+            Get
+                Return _classLevel
+            End Get
+            Set(ByVal value As String)
+                _classLevel = value
+            End Set
+        End Property
+
+        Public Shared Property SpecifyRacesIndividualy() As Boolean
+            Get
+                Return _specifyRacesIndividualy
+            End Get
+            Set(ByVal value As Boolean)
+                _specifyRacesIndividualy = value
+            End Set
+        End Property
+
+        Public Shared Property MaxNumRaces() As Integer
+            Get
+                Return _maxNumRaces
+            End Get
+            Set(ByVal value As Integer)
+                _maxNumRaces = value
+            End Set
+        End Property
+
+        ' possible values: Trot / Canter / Gallop
+        Public Shared Property RaceType() As String
+            Get
+                Return _raceType
+            End Get
+            Set(ByVal value As String)
+                _raceType = value
+            End Set
+        End Property
+
+        Public Shared Property NumRaces(s As Integer) As Integer
+            Get
+                Dim k As String = Key(s)
+                If _numRaces.ContainsKey(k) Then Return _numRaces(k)
+                Return Nothing
+            End Get
+            Set(ByVal value As Integer)
+                Dim k As String = Key(s)
+                If _numRaces.ContainsKey(k) = False Then
+                    _numRaces.Add(k, value)
+                Else
+                    _numRaces(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property RaceName(s As Integer, r As Integer) As String
+            Get
+                Dim k As String = Key(s, r)
+                If _raceName.ContainsKey(k) Then Return _raceName(k)
+                Return ""
+            End Get
+            Set(ByVal value As String)
+                Dim k As String = Key(s, r)
+                If _raceName.ContainsKey(k) = False Then
+                    _raceName.Add(k, value)
+                Else
+                    _raceName(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property AfinalOnly(s As Integer, r As Integer) As Boolean
+            Get
+                Dim k As String = Key(s, r)
+                If _afinalOnly.ContainsKey(k) Then Return _afinalOnly(k)
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+                Dim k As String = Key(s, r)
+                If _afinalOnly.ContainsKey(k) = False Then
+                    _afinalOnly.Add(k, value)
+                Else
+                    _afinalOnly(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property NumTBRaces() As Integer
+            Get
+                Return _numTBRaces
+            End Get
+            Set(ByVal value As Integer)
+                _numTBRaces = value
+            End Set
+        End Property
+
+        Public Shared Property TB_Race(i As Integer) As String
+            Get
+                Dim k As String = Key(i)
+                If _tB_Race.ContainsKey(k) Then Return _tB_Race(k)
+                Return ""
+            End Get
+            Set(ByVal value As String)
+                Dim k As String = Key(i)
+                If _tB_Race.ContainsKey(k) = False Then
+                    _tB_Race.Add(k, value)
+                Else
+                    _tB_Race(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property UseSwapRacesInEvenHeats() As Integer
+            Get
+                Return _useSwapRacesInEvenHeats
+            End Get
+            Set(ByVal value As Integer)
+                _useSwapRacesInEvenHeats = value
+            End Set
+        End Property
+
+        Public Shared Property SwapRacesInThisSession(s As Integer) As Boolean
+            Get
+                Dim k As String = Key(s)
+                If _swapRacesInThisSession.ContainsKey(k) Then Return _swapRacesInThisSession(k)
+                Return False
+            End Get
+            Set(ByVal value As Boolean)
+                Dim k As String = Key(s)
+                If _swapRacesInThisSession.ContainsKey(k) = False Then
+                    _swapRacesInThisSession.Add(k, value)
+                Else
+                    _swapRacesInThisSession(k) = value
+                End If
+            End Set
+        End Property
+
+        Public Shared Property RaceOnlyPrintEmptySS() As Boolean
+            Get
+                Return _raceOnlyPrintEmptySS
+            End Get
+            Set(ByVal value As Boolean)
+                _raceOnlyPrintEmptySS = value
+            End Set
+        End Property
+
+        Public Shared Property Layout3() As LayoutForm3
+            Get
+                Return _layout3
+            End Get
+            Set(ByVal value As LayoutForm3)
+                _layout3 = value
+            End Set
+        End Property
+
+        Public Shared Property UseF3TrainerPanel() As Boolean
+            Get
+                Return _useF3TrainerPanel
+            End Get
+            Set(ByVal value As Boolean)
+                _useF3TrainerPanel = value
+            End Set
+        End Property
+
+        Public Shared Property UseF3ParentPanel() As Boolean
+            Get
+                Return _useF3ParentPanel
+            End Get
+            Set(ByVal value As Boolean)
+                _useF3ParentPanel = value
+            End Set
+        End Property
+
+        Public Shared Property UseGroom() As Boolean
+            Get
+                Return _useGroom
+            End Get
+            Set(ByVal value As Boolean)
+                _useGroom = value
+            End Set
+        End Property
+
+        Public Shared Property UseArenaParty() As Boolean
+            Get
+                Return _useArenaParty
+            End Get
+            Set(ByVal value As Boolean)
+                _useArenaParty = value
+            End Set
+        End Property
+
+        Public Shared Property UseAssRef() As Boolean
+            Get
+                Return _useAssRef
+            End Get
+            Set(ByVal value As Boolean)
+                _useAssRef = value
+            End Set
+        End Property
+
+        Public Shared Property UseAddInfo() As Boolean
+            Get
+                Return _useAddInfo
+            End Get
+            Set(ByVal value As Boolean)
+                _useAddInfo = value
+            End Set
+        End Property
+
+        Public Shared Property UseNationalFlags() As Boolean
+            Get
+                Return _useNationalFlags
+            End Get
+            Set(ByVal value As Boolean)
+                _useNationalFlags = value
+            End Set
+        End Property
+
+        Public Shared Property UseRiderStartNumbers() As Boolean
+            Get
+                Return _useRiderStartNumbers
+            End Get
+            Set(ByVal value As Boolean)
+                _useRiderStartNumbers = value
+            End Set
+        End Property
+
+        Public Shared Sub ClearComp460_Form1()
+            _id = Nothing
+            _name = Nothing
+            _location = Nothing
+            _duration = Nothing
+            _oneDayComp = False
+            _startDate = Nothing
+            _endDate = Nothing
+            _type = Nothing
+            NumSessions = 0
+            _numSemiFinals = 0
+            _numFinals = 0
+            _useMultiLguPrints = False
+            _upperLeftLogo = Nothing
+            _upperRightLogo = Nothing
+            _hostName = Nothing
+            _eventLevel = Nothing
+            _classLevel = Nothing
+        End Sub
+
+        Public Shared Sub ClearComp460_Form2()
+            _specifyRacesIndividualy = False
+            _maxNumRaces = 0
+            _raceType = Nothing
+            _numRaces.Clear()
+            _raceName.Clear()
+            _afinalOnly.Clear()
+            _numTBRaces = 0
+            _tB_Race.Clear()
+            _useSwapRacesInEvenHeats = 0
+            _swapRacesInThisSession.Clear()
+            _raceOnlyPrintEmptySS = False
+        End Sub
+
         '********* following are items in Form3 ****************************************************************
 
         ' returns the index of unitID 'u' in the list of unitIDs

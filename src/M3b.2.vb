@@ -5,6 +5,89 @@ Imports GemBox.Spreadsheet
 Partial Public Module M3b
     Partial Public NotInheritable Class Comp
 
+        Private Shared _sesPreResCreated As Integer
+        Private Shared _ossTestMode As Boolean
+        Private Shared _ossAutoUploadMode As Boolean
+        Private Shared _assistLiveStream As Boolean
+        Private Shared _sfPopMethod As M14.SFPopulationMethod
+        Private Shared _ossCountBack As Boolean
+        Private Shared _cftoFinals As Boolean
+        Private Shared _posMode As Boolean
+        Private Shared _totalsOnly As Boolean
+        Private Shared _lowerFinals As Boolean
+        Private Shared _numUpperFinals As Integer
+        Private Shared _numLowerFinals As Integer
+        Private Shared _b_FinalNum As Integer
+        Private Shared _ossTPIIDType As Integer
+        Private Shared _ossTPIHatColName As New Dictionary(Of String, String)
+        Private Shared _ossTPIHatColShortCode As New Dictionary(Of String, String)
+        Private Shared _ossTPIHatColor As New Dictionary(Of String, Color)
+        Private Shared _ossTPICustomIDUsed As Boolean
+        Private Shared _ossTPICustomID As New Dictionary(Of String, String)
+        Private Shared _defaultStartWeekday As String
+        Private Shared _defaultStartTime As DateTime
+        Private Shared _defaultArena As String
+        Private Shared _heatStartWeekday As New Dictionary(Of String, String)
+        Private Shared _heatStartTime As New Dictionary(Of String, DateTime)
+        Private Shared _heatArena As New Dictionary(Of String, String)
+        Private Shared _numRaceNameOverrides As Integer
+        Private Shared _f6PrintType As String
+        Private Shared _f6Heading As Boolean
+        Private Shared _f6HeadingStd As Boolean
+        Private Shared _f6HeadingCust As Boolean
+        Private Shared _f6Header As Boolean
+        Private Shared _f6Footer As Boolean
+        Private Shared _f6AddText1 As Boolean
+        Private Shared _f6AddText2 As Boolean
+        Private Shared _f6GroupName As Boolean
+        Private Shared _f6TrainerName As Boolean
+        Private Shared _f6TrainerPhone As Boolean
+        Private Shared _f6RiderName As Boolean
+        Private Shared _f6RiderPhone As Boolean
+        Private Shared _f6PonyName As Boolean
+        Private Shared _f6CustHeadingText As String
+        Private Shared _f6AddInfoText1 As String
+        Private Shared _f6AddInfoText2 As String
+        Private Shared _apWarnUserAboutTpiUpdates As Boolean
+        Private Shared _apLinesSes As String
+        Private Shared _apLinesSF As String
+        Private Shared _apLinesFin As String
+        Private Shared _apDistSesNormal As Integer
+        Private Shared _apDistSfNormal As Integer
+        Private Shared _apDistFinNormal As Integer
+        Private Shared _apDistSesDouble As Integer
+        Private Shared _apDistSfDouble As Integer
+        Private Shared _apDistFinDouble As Integer
+        Private Shared _apNumHeats As New Dictionary(Of String, Integer)
+        Private Shared _apNumLines As New Dictionary(Of String, Integer)
+        Private Shared _apMaxNumHeats As Integer
+        Private Shared _apMaxGenLines As Integer
+        Private Shared _apMaxNumLines As Integer
+        Private Shared _apMaxNumLinesSes As Integer
+        Private Shared _apMaxNumLinesSF As Integer
+        Private Shared _apMaxNumLinesFin As Integer
+        Private Shared _ap As New Dictionary(Of String, String)
+        Private Shared _arWarnUserAboutTpiUpdates As Boolean
+        Private Shared _arLinesSes As String
+        Private Shared _arLinesSF As String
+        Private Shared _arLinesFin As String
+        Private Shared _arDistSesNormal As Integer
+        Private Shared _arDistSfNormal As Integer
+        Private Shared _arDistFinNormal As Integer
+        Private Shared _arDistSesDouble As Integer
+        Private Shared _arDistSfDouble As Integer
+        Private Shared _arDistFinDouble As Integer
+        Private Shared _arNumHeats As New Dictionary(Of String, Integer)
+        Private Shared _arNumLines As New Dictionary(Of String, Integer)
+        Private Shared _arMaxNumHeats As Integer
+        Private Shared _arMaxGenLines As Integer
+        Private Shared _arMaxNumLines As Integer
+        Private Shared _arMaxNumLinesSes As Integer
+        Private Shared _arMaxNumLinesSF As Integer
+        Private Shared _arMaxNumLinesFin As Integer
+        Private Shared _ar As New Dictionary(Of String, String)
+        Private Shared _totNumTPIs As Integer
+
         '===COMP-460--Start-Display-Form5-(-Module-)==============================================
 
         ''' <summary>
