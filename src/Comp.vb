@@ -26,6 +26,7 @@ Partial Module M3b
         Private Shared _hostName As String
         Private Shared _eventLevel As String
         Private Shared _classLevel As String
+        Private Shared _ageGroup As String
 
         Private Shared _specifyRacesIndividualy As Boolean
         Private Shared _maxNumRaces As Integer
@@ -485,6 +486,7 @@ Partial Module M3b
             _hostName = Nothing
             _eventLevel = Nothing
             _classLevel = Nothing
+            _ageGroup = Nothing
         End Sub
 
         Public Shared Sub ClearComp460_Form2()
