@@ -18,11 +18,11 @@ Partial Public Module M3b
         ''' </summary>
         Public Shared Property NumSessions As Integer
 
-        Public Shared _numHeats As Dictionary(Of String, Integer)
-        Public Shared _numLines As Dictionary(Of String, Integer)
+        Public Shared _numHeats As New Dictionary(Of String, Integer)
+        Public Shared _numLines As New Dictionary(Of String, Integer)
 
-        Private Shared _unitID As List(Of String)
-        Private Shared _ossDraw As Dictionary(Of String, String)
+        Private Shared _unitID As New List(Of String)
+        Private Shared _ossDraw As New Dictionary(Of String, String)
 #End Region
 
 #End Region

@@ -7,30 +7,28 @@ Partial Public Module M3b
         ''' </summary>
         Private Shared _type As String
         ''' <summary>
-        ''' These dictionaries are Shared, so the whole process holds one set of entry details. They
-        ''' are declared without New, so any property used before they are assigned throws
-        ''' NullReferenceException.
+        ''' These dictionaries are Shared, so the whole process holds one set of entry details.
         ''' </summary>
-        Private Shared _unitName As Dictionary(Of String, String)
-        Private Shared _ridingColor As Dictionary(Of String, String)
-        Private Shared _unitClub As Dictionary(Of String, String)
-        Private Shared _unitPhone As Dictionary(Of String, String)
-        Private Shared _unitEmail As Dictionary(Of String, String)
-        Private Shared _trainerName As Dictionary(Of String, String)
-        Private Shared _trainerClub As Dictionary(Of String, String)
-        Private Shared _trainerLicence As Dictionary(Of String, String)
-        Private Shared _trainerAge As Dictionary(Of String, String)
-        Private Shared _trainerPhone As Dictionary(Of String, String)
-        Private Shared _trainerEmail As Dictionary(Of String, String)
-        Private Shared _riderName As Dictionary(Of String, String)
-        Private Shared _riderClub As Dictionary(Of String, String)
-        Private Shared _riderLicence As Dictionary(Of String, String)
-        Private Shared _riderAge As Dictionary(Of String, String)
-        Private Shared _riderPhone As Dictionary(Of String, String)
-        Private Shared _riderEmail As Dictionary(Of String, String)
-        Private Shared _riderHeight As Dictionary(Of String, String)
-        Private Shared _riderWeight As Dictionary(Of String, String)
-        Private Shared _ponyName As Dictionary(Of String, String)
+        Private Shared _unitName As New Dictionary(Of String, String)
+        Private Shared _ridingColor As New Dictionary(Of String, String)
+        Private Shared _unitClub As New Dictionary(Of String, String)
+        Private Shared _unitPhone As New Dictionary(Of String, String)
+        Private Shared _unitEmail As New Dictionary(Of String, String)
+        Private Shared _trainerName As New Dictionary(Of String, String)
+        Private Shared _trainerClub As New Dictionary(Of String, String)
+        Private Shared _trainerLicence As New Dictionary(Of String, String)
+        Private Shared _trainerAge As New Dictionary(Of String, String)
+        Private Shared _trainerPhone As New Dictionary(Of String, String)
+        Private Shared _trainerEmail As New Dictionary(Of String, String)
+        Private Shared _riderName As New Dictionary(Of String, String)
+        Private Shared _riderClub As New Dictionary(Of String, String)
+        Private Shared _riderLicence As New Dictionary(Of String, String)
+        Private Shared _riderAge As New Dictionary(Of String, String)
+        Private Shared _riderPhone As New Dictionary(Of String, String)
+        Private Shared _riderEmail As New Dictionary(Of String, String)
+        Private Shared _riderHeight As New Dictionary(Of String, String)
+        Private Shared _riderWeight As New Dictionary(Of String, String)
+        Private Shared _ponyName As New Dictionary(Of String, String)
 
 
         ''' <summary>

@@ -8,12 +8,12 @@ Partial Public Module M3b
 
 #Region "**** OssRRS() ****"
         'Heat Placements Elements by Rank of Race (OssRRS)
-        Private Shared _ossRRS As Dictionary(Of String, String)
+        Private Shared _ossRRS As New Dictionary(Of String, String)
 #End Region
 
 #Region "**** OssUsePP() ****"
         'Flag to Force Use of PPs even if PPs have been previously calculated
-        Private Shared _ossUsePP As Dictionary(Of String, Boolean)
+        Private Shared _ossUsePP As New Dictionary(Of String, Boolean)
         ''' <summary>
         ''' Keyed by session and heat only, so one flag covers every lane in the heat.
         ''' </summary>
@@ -34,7 +34,7 @@ Partial Public Module M3b
 
 #Region "**** OssPP() ****"
         'Prelim Points by Lane (OssPP)
-        Private Shared _ossPP As Dictionary(Of String, String)
+        Private Shared _ossPP As New Dictionary(Of String, String)
         ''' <summary>
         ''' Unit-based access. It reads and writes the same store as the lane overload below, so
         ''' both reach one entry when the draw for that lane returns this unit string.
@@ -79,7 +79,7 @@ Partial Public Module M3b
 
 #Region "**** OssTotal() ****"
         'Points/Time by Lane (OssTotal)
-        Private Shared _ossTotal As Dictionary(Of String, String)
+        Private Shared _ossTotal As New Dictionary(Of String, String)
         ''' <summary>
         ''' Same keying and add-or-replace scheme as OssPP, with a separate store.
         ''' </summary>
@@ -118,7 +118,7 @@ Partial Public Module M3b
 
 #Region "**** OssCF() ****"
         'Passing etc (OssCF)
-        Private Shared _ossCF As Dictionary(Of String, String)
+        Private Shared _ossCF As New Dictionary(Of String, String)
         ''' <summary>
         ''' Same unit-and-session keying as OssPP, with a separate store.
         ''' </summary>
@@ -157,7 +157,7 @@ Partial Public Module M3b
 
 #Region "**** OssGT() ****"
         'Group Total by Lane (OssGT)
-        Private Shared _ossGT As Dictionary(Of String, String)
+        Private Shared _ossGT As New Dictionary(Of String, String)
         ''' <summary>
         ''' Group totals use the same keying as OssTotal, so OssGTorTotal can look up either store
         ''' with one key.
@@ -197,7 +197,7 @@ Partial Public Module M3b
 
 #Region "**** OssPos() ****"
         'Plcsements between Heats by Rank of Finishers (OssPos)
-        Private Shared _ossPos As Dictionary(Of String, String)
+        Private Shared _ossPos As New Dictionary(Of String, String)
         ''' <summary>
         ''' Same unit-and-session keying as OssPP, with a separate store.
         ''' </summary>
@@ -554,7 +554,7 @@ Partial Public Module M3b
 
 #Region "**** TPIName by TPI ****"
         'the name to use for Champ ( or Final) for a given Session
-        Private Shared _ossTPIName As Dictionary(Of String, String)
+        Private Shared _ossTPIName As New Dictionary(Of String, String)
         ''' <summary>
         ''' Keyed by the session number alone. An unnamed session reads as "".
         ''' </summary>
@@ -618,7 +618,7 @@ Partial Public Module M3b
 
 
         'Number of TPIs in a TB Group
-        Private Shared _tb1_NumTPIinGroups As Dictionary(Of String, Integer)
+        Private Shared _tb1_NumTPIinGroups As New Dictionary(Of String, Integer)
         ''' <summary>
         ''' An unknown group reads as 0 TPIs.
         ''' </summary>
@@ -641,7 +641,7 @@ Partial Public Module M3b
 
 
         'Description of TB Group
-        Private Shared _tb1_GroupDescription As Dictionary(Of String, String)
+        Private Shared _tb1_GroupDescription As New Dictionary(Of String, String)
         ''' <summary>
         ''' An unknown group reads as "".
         ''' </summary>
@@ -663,7 +663,7 @@ Partial Public Module M3b
         End Property
 
         'Startlowest Final or GT
-        Private Shared _tb1_StartLowestFinal As Dictionary(Of String, String)
+        Private Shared _tb1_StartLowestFinal As New Dictionary(Of String, String)
         Public Shared Property TB1_StartLowestFinal(tbg As Integer) As String
             Get
                 Dim k As String
@@ -683,7 +683,7 @@ Partial Public Module M3b
 
 
         'Flag that a TB Unit has been processed (not failed or not resolvable)
-        Private Shared _tb1_Processed As Dictionary(Of String, Boolean)
+        Private Shared _tb1_Processed As New Dictionary(Of String, Boolean)
         ''' <summary>
         ''' An unset group reads as False, the same as not processed.
         ''' </summary>
@@ -706,7 +706,7 @@ Partial Public Module M3b
 
 
         'Pos of Tied Units by TPI and TBG
-        Private Shared _tb1_Pos As Dictionary(Of String, String)
+        Private Shared _tb1_Pos As New Dictionary(Of String, String)
         ''' <summary>
         ''' Two-level key by group and the tied unit's index within the group. Each pair holds its
         ''' own position.
@@ -730,7 +730,7 @@ Partial Public Module M3b
 
 
         'UnitID of Tied Units by TPI and TBG
-        Private Shared _tb1_UnitID As Dictionary(Of String, String)
+        Private Shared _tb1_UnitID As New Dictionary(Of String, String)
         ''' <summary>
         ''' Uses the same group-and-index key as TB1_Pos, so index tb pairs a unit with its
         ''' position.
@@ -789,7 +789,7 @@ Partial Public Module M3b
 
 
         'Number of TPIs in a TB Group
-        Private Shared _tb2_NumTPIinGroups As Dictionary(Of String, Integer)
+        Private Shared _tb2_NumTPIinGroups As New Dictionary(Of String, Integer)
         ''' <summary>
         ''' An unknown group reads as 0 TPIs, as for TB1.
         ''' </summary>
@@ -812,7 +812,7 @@ Partial Public Module M3b
 
 
         'Description of TB Group
-        Private Shared _tb2_GroupDescription As Dictionary(Of String, String)
+        Private Shared _tb2_GroupDescription As New Dictionary(Of String, String)
         Public Shared Property TB2_GroupDescription(tbg As Integer) As String
             Get
                 Dim k As String
@@ -831,7 +831,7 @@ Partial Public Module M3b
         End Property
 
         'Startlowest Final or GT
-        Private Shared _tb2_StartLowestFinal As Dictionary(Of String, String)
+        Private Shared _tb2_StartLowestFinal As New Dictionary(Of String, String)
         Public Shared Property TB2_StartLowestFinal(tbg As Integer) As String
             Get
                 Dim k As String
@@ -851,7 +851,7 @@ Partial Public Module M3b
 
 
         'Flag that a TB Unit has been processed (not failed or not resolvable)
-        Private Shared _tb2_Processed As Dictionary(Of String, Boolean)
+        Private Shared _tb2_Processed As New Dictionary(Of String, Boolean)
         ''' <summary>
         ''' An unset group reads as False, the same as not processed.
         ''' </summary>
@@ -874,7 +874,7 @@ Partial Public Module M3b
 
 
         'Pos of Tied Units by TPI and TBG
-        Private Shared _tb2_Pos As Dictionary(Of String, String)
+        Private Shared _tb2_Pos As New Dictionary(Of String, String)
         ''' <summary>
         ''' Keyed by group and index like TB1_Pos, but in _tb2_Pos.
         ''' </summary>
@@ -897,7 +897,7 @@ Partial Public Module M3b
 
 
         'UnitID of Tied Units by TPI and TBG
-        Private Shared _tb2_UnitID As Dictionary(Of String, String)
+        Private Shared _tb2_UnitID As New Dictionary(Of String, String)
         Public Shared Property TB2_UnitID(tbg As Integer, tb As Integer) As String
             Get
                 Dim k As String
@@ -918,7 +918,7 @@ Partial Public Module M3b
 #End Region
 
 #Region "TBeF..."
-        Private Shared _tbeF As Dictionary(Of String, Boolean)
+        Private Shared _tbeF As New Dictionary(Of String, Boolean)
         ''' <summary>
         ''' Keyed by heat number alone, with no session, so one flag per heat number is shared by
         ''' every session. An unset heat reads as False.
@@ -943,7 +943,7 @@ Partial Public Module M3b
 
         'TBeFPos() is used in Final Tie Breaks when the Step is TBeF
         'It saves the position element of a Unit, used by frmTBeF
-        Private Shared _tbeFPos As Dictionary(Of String, String)
+        Private Shared _tbeFPos As New Dictionary(Of String, String)
         ''' <summary>
         ''' Keyed by unit alone, with no session, so each unit holds only one TBeF position at a
         ''' time.
@@ -994,7 +994,7 @@ Partial Public Module M3b
         'TBeFGroup() is used in Final Tie Breaks when the Step is TBeF
         '(Tie Break Expressed as Finals)
         'It saves the Tie Break Group to group Units that can use the frmTBeF
-        Private Shared _tbeFGroup As Dictionary(Of String, String)
+        Private Shared _tbeFGroup As New Dictionary(Of String, String)
         ''' <summary>
         ''' Keyed by unit alone, with no session, like TBeFPos(u).
         ''' </summary>

@@ -72,33 +72,31 @@ Partial Module M3b
 #Region "Import Riders"
         ''' <summary>
         ''' Each dictionary below holds one field, keyed by the string Key builds from UnitId and
-        ''' year, so a unit keeps separate values for each year. None of them is created in this
-        ''' part of the class. Every accessor reads its dictionary directly and throws
-        ''' NullReferenceException if it has not been created before first use.
+        ''' year, so a unit keeps separate values for each year.
         ''' </summary>
-        Private Shared _riderStartNumber As Dictionary(Of String, String)
-        Private Shared _ponyLicence As Dictionary(Of String, String)
-        Private Shared _ponyAge As Dictionary(Of String, String)
-        Private Shared _ponyHeight As Dictionary(Of String, String)
-        Private Shared _ponySex As Dictionary(Of String, String)
-        Private Shared _ponyOwner As Dictionary(Of String, String)
-        Private Shared _guardianName As Dictionary(Of String, String)
-        Private Shared _guardianPhone As Dictionary(Of String, String)
-        Private Shared _guardianEmail As Dictionary(Of String, String)
-        Private Shared _groomName As Dictionary(Of String, String)
-        Private Shared _groomPhone As Dictionary(Of String, String)
-        Private Shared _groomEmail As Dictionary(Of String, String)
+        Private Shared _riderStartNumber As New Dictionary(Of String, String)
+        Private Shared _ponyLicence As New Dictionary(Of String, String)
+        Private Shared _ponyAge As New Dictionary(Of String, String)
+        Private Shared _ponyHeight As New Dictionary(Of String, String)
+        Private Shared _ponySex As New Dictionary(Of String, String)
+        Private Shared _ponyOwner As New Dictionary(Of String, String)
+        Private Shared _guardianName As New Dictionary(Of String, String)
+        Private Shared _guardianPhone As New Dictionary(Of String, String)
+        Private Shared _guardianEmail As New Dictionary(Of String, String)
+        Private Shared _groomName As New Dictionary(Of String, String)
+        Private Shared _groomPhone As New Dictionary(Of String, String)
+        Private Shared _groomEmail As New Dictionary(Of String, String)
 
-        Private Shared _arenaPartyName As Dictionary(Of String, String)
-        Private Shared _arenaPartyClub As Dictionary(Of String, String)
+        Private Shared _arenaPartyName As New Dictionary(Of String, String)
+        Private Shared _arenaPartyClub As New Dictionary(Of String, String)
 
-        Private Shared _assRefName As Dictionary(Of String, String)
-        Private Shared _assRefClub As Dictionary(Of String, String)
-        Private Shared _assRefLevel As Dictionary(Of String, String)
-        Private Shared _assRefAge As Dictionary(Of String, String)
+        Private Shared _assRefName As New Dictionary(Of String, String)
+        Private Shared _assRefClub As New Dictionary(Of String, String)
+        Private Shared _assRefLevel As New Dictionary(Of String, String)
+        Private Shared _assRefAge As New Dictionary(Of String, String)
 
-        Private Shared _addInfo As Dictionary(Of String, String)
-        Private Shared _nationality As Dictionary(Of String, String)
+        Private Shared _addInfo As New Dictionary(Of String, String)
+        Private Shared _nationality As New Dictionary(Of String, String)
 
         ''' <summary>
         ''' All the per-unit properties below follow one pattern. The getter returns "" for an empty
