@@ -25,4 +25,11 @@ Public Module Dialogs
         Return seen
     End Function
 
+    ''' <summary>A new empty folder for a test's files.</summary>
+    Public Function TempFolder() As String
+        Dim folder = Path.Combine(Path.GetTempPath(), "BralaRaTests", Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Return folder
+    End Function
+
 End Module
