@@ -6,6 +6,8 @@ Partial Public Module M11
     Public Frm As New FormSlots             'form slots: Frm(SlotNum, FormNum)
     Public CC() As CompetitionData          'the competition read from file: CC(1)
     Public MyMdiClient As MdiClient         'the MDI client area of F0
+    Public LogFileForms As IO.StreamWriter  'the forms log (M4x LogActiveSub*), open while sp_FormsTest
+    Public AutoUpdateOfImgaRacesInProgress As Boolean   'frm_Start: the download of new official races is running
 
     ''' <summary>
     ''' The open screens of a slot, FormNum 1..8 = Comp, Races, TPI, Draw, OSS, Signs, AP, AR.

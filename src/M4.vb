@@ -3394,7 +3394,7 @@ Public Module M4
 
         'Purpose : Stops the saving of pre-forms when it is used for updates instead of online scoresheets.
 
-        If Not Comp.FormIsSaved(CompLevel) Then Return True
+        If Not Comp.FormIsSaved(SN) Then Return True
 
         Dim H As Integer
         Dim L As Integer
@@ -3402,10 +3402,10 @@ Public Module M4
         If Comp.TotalsOnly = False Then
 
             'Check at least one the Round 1
-            For H = 1 To Comp.OssNumHeats(SessionNum)
-                For R = 1 To Comp.OsxNumRaces(SessionNum, H)
-                    For L = 1 To Comp.OssNumLines(SessionNum, H)
-                        If Comp.OssRRE(SessionNum, H, R, L) <> "" Then
+            For H = 1 To Comp.OssNumHeats(SN)
+                For R = 1 To Comp.OsxNumRaces(SN, H)
+                    For L = 1 To Comp.OssNumLines(SN, H)
+                        If Comp.OssRRE(SN, H, R, L) <> "" Then
                             Return True
                         End If
                     Next L
@@ -3415,9 +3415,9 @@ Public Module M4
         ElseIf Comp.TotalsOnly = True Then
 
             'Check at least one the Round 1
-            For H = 1 To Comp.OssNumHeats(SessionNum)
-                For L = 1 To Comp.OssNumLines(SessionNum, H)
-                    If Comp.OssTRRE(SessionNum, H, L) <> "" Then
+            For H = 1 To Comp.OssNumHeats(SN)
+                For L = 1 To Comp.OssNumLines(SN, H)
+                    If Comp.OssTRRE(SN, H, L) <> "" Then
                         Return True
                     End If
                 Next L

@@ -10,7 +10,7 @@ Module M4x
     Public Function CreateCompID() As String
         Dim tpDT As Date = Now
         CreateCompID = "Comp" & Year(tpDT) & PrefixInteger(Month(tpDT), 2, "0"c) _
-                                    & PrefixInteger(Day(tpDT), 2, "0"c) _
+                                    & PrefixInteger(DateAndTime.Day(tpDT), 2, "0"c) _
                                     & PrefixInteger(Hour(tpDT), 2, "0"c) _
                                     & PrefixInteger(Minute(tpDT), 2, "0"c) _
                                     & PrefixInteger(Second(tpDT), 2, "0"c) _

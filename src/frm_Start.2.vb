@@ -267,7 +267,7 @@ Partial Public Class frm_Start
         frmLicence.Dispose()
     End Sub
 
-    Private Sub frm_Start_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub frm_Start_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' The competition is closed before the logos are saved.
         CloseComp()
 
@@ -284,6 +284,9 @@ Partial Public Class frm_Start
 
     Private Sub tsmi_FileCloseComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_FileCloseComp.Click
         CloseComp()
+    End Sub
+    Private Sub mnu_File_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_File_Exit.Click
+        Me.Close()
     End Sub
     Private Sub tsmi_FileCreateNewComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_FileCreateNewComp.Click
         ' The current competition is closed first, so nothing from it carries into the new one.
@@ -349,6 +352,41 @@ Partial Public Class frm_Start
             ReSetUserInfo(False, "")
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Shows LUCs (index 1 = newest, index 0 unused) as items of the File menu above
+    ''' tss_BeforeFileExit, each item's Name being its index. "InsertNewEntryAtTop" first puts the
+    ''' open competition at index 1 and drops its older entry.
+    ''' </summary>
+    Public Sub Create_LUC_MenuItems2(ByVal Action As String)
+        Const MaxLUCs As Integer = 5
+        Dim NewLUCs As New List(Of CompetitionData)
+        Dim Entry As CompetitionData
+        Dim Item As ToolStripMenuItem
+
+        NewLUCs.Add(Entry)
+        If Action = "InsertNewEntryAtTop" Then
+            Entry.CompID = sp_CompID
+            Entry.CompName = Comp.Name
+            Entry.CompPlace = Comp.Location
+            Entry.CompDate = Comp.Duration
+            NewLUCs.Add(Entry)
+        End If
+        For i As Integer = 1 To LUCs.Length - 1
+            If NewLUCs.Count <= MaxLUCs And LUCs(i).CompID <> Entry.CompID Then NewLUCs.Add(LUCs(i))
+        Next
+        LUCs = NewLUCs.ToArray()
+
+        For i As Integer = M0.DropDownItems.Count - 1 To 0 Step -1
+            If IsNumeric(M0.DropDownItems(i).Name) Then M0.DropDownItems.RemoveAt(i)
+        Next
+        For i As Integer = 1 To LUCs.Length - 1
+            Item = New ToolStripMenuItem(i & "  " & LUCs(i).CompName & ", " & LUCs(i).CompPlace & ", " & LUCs(i).CompDate)
+            Item.Name = CStr(i)
+            AddHandler Item.Click, AddressOf Handler_LUCMenuItem_Click
+            M0.DropDownItems.Insert(M0.DropDownItems.IndexOf(tss_BeforeFileExit), Item)
+        Next
     End Sub
 
     Private Sub CloseComp()

@@ -134,7 +134,7 @@ Partial Public Class frm_Start
         For FileCount = 0 To thisFiles.Length - 1
             ' Compares CompID with the first 21 characters of each file name, so a shorter CompID
             ' only matches a file name of exactly that length.
-            If CompID = Left(FindFileName(thisFiles(FileCount), False), 21) Then
+            If CompID = Strings.Left(FindFileName(thisFiles(FileCount), False), 21) Then
                 ' Every match is counted; with duplicates, the one listed last by GetFiles is
                 ' returned.
                 xNoOfComps += 1
@@ -158,11 +158,11 @@ KeepStartData:
         Return xCompFileName
     End Function
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles btn_ExitSyveVel.Click
         Application.Exit()
     End Sub
 
-    Private Sub TestToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub TestToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles TestToolStripMenuItem1.Click
         MsgBox("Running TestIntegrity1()")
     End Sub
 

@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_Start
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTA BENE: The following proccedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -817,4 +833,9 @@ Partial Class frm_Start
         Me.PerformLayout()
 
     End Sub
+    Friend WithEvents DefaultLogosToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmi_LogosThisCompOnly As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btn_ExitSyveVel As System.Windows.Forms.Button
 End Class

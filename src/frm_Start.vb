@@ -642,10 +642,7 @@ Partial Public Class frm_Start
     Private Sub tsmi_ConfigureLogos_Click(sender As Object, e As EventArgs) Handles tsmi_ConfigureLogos.Click
     End Sub
 
-    ''' <summary>
-    ''' This sub has no Handles clause, so it runs only when attached with AddHandler.
-    ''' </summary>
-    Private Sub DefaultLogosToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DefaultLogosToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DefaultLogosToolStripMenuItem.Click
         'Will Change the Logos menus
         Dim frm_LogoAdmin1 As frm_LogoAdmin1 = New frm_LogoAdmin1
         ' The two logo handlers differ only in the AccessibleName string set on frm_LogoAdmin1.
@@ -654,7 +651,7 @@ Partial Public Class frm_Start
         frm_LogoAdmin1.Dispose()
     End Sub
 
-    Private Sub tsmi_LogosThisCompOnly_Click(sender As Object, e As EventArgs)
+    Private Sub tsmi_LogosThisCompOnly_Click(sender As Object, e As EventArgs) Handles tsmi_LogosThisCompOnly.Click
         'Will change the Logos of the current competition
         Dim frm_LogoAdmin1 As frm_LogoAdmin1 = New frm_LogoAdmin1
         frm_LogoAdmin1.AccessibleName = "ThisCompOnly"

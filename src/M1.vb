@@ -1,0 +1,58 @@
+Imports System.IO
+
+''' <summary>
+''' The program's start: one instance only, the start-up steps, then the main window F0.
+''' </summary>
+Public Module M1
+
+    Public Sub Main()
+        Application.EnableVisualStyles()
+        Application.SetCompatibleTextRenderingDefault(False)
+
+        If PrevInstance() Then
+            MsgBox("The program is already running.", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+
+        StartUp()
+
+        F0 = New frm_Start
+        MyMdiClient = F0.Controls.OfType(Of MdiClient)().First()
+        F0.Create_LUC_MenuItems2("CreateAll")
+        ReSetUserInfo(True, "Welcome")
+        Application.Run(F0)
+    End Sub
+
+    ''' <summary>
+    ''' What the program needs before its main window: PDF fonts, folders, GP.dat (written with the
+    ''' factory defaults when missing), the FTP password, the chosen language, the default hat
+    ''' colours and the last used competitions.
+    ''' </summary>
+    Public Sub StartUp()
+        PdfSharp.Fonts.GlobalFontSettings.FontResolver = New PdfFontResolver
+        SetFolderParameters()
+        ReadGPFile()
+        spFtpPwdEncrypted = EncryptFtpPassword(spFtpPwdVisible)
+        If GP_LanguageChoise = 2 Then ReadLanguageFile(GP_DefaultLanguageFile, False)
+        ReadPreDefHatColSeq()
+        If sp_FormsTest Then LogFileForms = New StreamWriter(spLogDir & "FormsLog.txt") With {.AutoFlush = True}
+        ReDim LUCs(0)
+        ReadyLastUsedComps()
+    End Sub
+
+    ''' <summary>
+    ''' The default hat colour sequence, as frm_ConfHatCols (Default) writes it to PreDefHatColSeq.dat.
+    ''' </summary>
+    Private Sub ReadPreDefHatColSeq()
+        Dim ReadOK As Boolean
+        ' A first run has no file yet and starts without hat colours.
+        If Not File.Exists(spSystemFolder & "PreDefHatColSeq.dat") Then Exit Sub
+        xReadColorFile("PreDefHatColSeq.dat", xGPColors, ReadOK)
+        For lcX As Integer = 1 To xGPColors.Length - 1
+            spPreDefHatColSeqName(lcX) = xGPColors(lcX).ColorName
+            spPreDefHatColSeqShortCode(lcX) = xGPColors(lcX).ColorShortCode
+            spPreDefHatColSeqColour(lcX) = Color.FromArgb(xGPColors(lcX).CompR, xGPColors(lcX).CompG, xGPColors(lcX).CompB)
+        Next lcX
+    End Sub
+
+End Module
