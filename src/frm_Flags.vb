@@ -10,6 +10,7 @@ Public Class frm_Flags
     Dim NationalFlag() As PictureBox
     Dim NationName() As String
     Dim FlagFileName() As String
+    Dim MembersOfIMGA As New Dictionary(Of String, String)
 
     Private Sub frm_Flags_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         AutoScroll = True

@@ -500,17 +500,17 @@ Partial Public Class frm_TPI
             Case "Ind"
                 BdyTitle = "riders"
                 For n = 1 To comp.TotNumTPIs
-                    UnitName(n) = comp.get_UnitName(comp.UnitIdFromIndex(n, 1))
+                    UnitName(n) = comp.UnitName(comp.UnitIdFromIndex(n, 1))
                 Next
             Case "Pair"
                 BdyTitle = "pairs"
                 For n = 1 To comp.TotNumTPIs
-                    UnitName(n) = comp.get_UnitName(comp.UnitIdFromIndex(n, 1))
+                    UnitName(n) = comp.UnitName(comp.UnitIdFromIndex(n, 1))
                 Next
             Case "Team"
                 BdyTitle = "teams"
                 For n = 1 To comp.TotNumTPIs
-                    UnitName(n) = comp.get_UnitName(comp.UnitIdFromIndex(n, 1))
+                    UnitName(n) = comp.UnitName(comp.UnitIdFromIndex(n, 1))
                 Next
         End Select
 
@@ -552,20 +552,20 @@ Partial Public Class frm_TPI
 
             Select Case comp.Type
                 Case "Ind"
-                    If Not String.IsNullOrEmpty(comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
-                        tfn1 = comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
+                    If Not String.IsNullOrEmpty(comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
+                        tfn1 = comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
                     Else
                         tfn1 = ""
                     End If
                 Case "Pair"
-                    If Not String.IsNullOrEmpty(comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
-                        tfn1 = comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
+                    If Not String.IsNullOrEmpty(comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
+                        tfn1 = comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
                     Else
                         tfn1 = ""
                     End If
                 Case "Team"
-                    If Not String.IsNullOrEmpty(comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
-                        tfn1 = comp.get_Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
+                    If Not String.IsNullOrEmpty(comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1)) Then
+                        tfn1 = comp.Nationality(comp.UnitIdFromIndex(tpi, 1), 1) & ".png"
                     Else
                         tfn1 = ""
                     End If

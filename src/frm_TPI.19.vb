@@ -52,6 +52,51 @@ Partial Public Class frm_TPI
     tbox2_AssRefLevel(), _
     tbox2_AssRefAge(), _
     tbox2_NationalFlag() As TextBox
+    Dim lbl2_UnitName, _
+    lbl2_UnitClub, _
+    lbl2_UnitColor, _
+    lbl2_UnitPhone, _
+    lbl2_UnitEmail, _
+    lbl2_Trainer, _
+    lbl2_TrainerName, _
+    lbl2_TrainerClub, _
+    lbl2_TrainerLicence, _
+    lbl2_TrainerAge, _
+    lbl2_TrainerPhone, _
+    lbl2_TrainerEmail, _
+    lbl2_Riders, _
+    lbl2_RiderStartNum, _
+    lbl2_RiderName, _
+    lbl2_RiderClub, _
+    lbl2_RiderLicence, _
+    lbl2_RiderAge, _
+    lbl2_RiderPhone, _
+    lbl2_RiderEmail, _
+    lbl2_RiderHeight, _
+    lbl2_RiderWeight, _
+    lbl2_Ponies, _
+    lbl2_PonyName, _
+    lbl2_PonyLicence, _
+    lbl2_PonyAge, _
+    lbl2_PonySex, _
+    lbl2_PonyHeight, _
+    lbl2_PonyOwner, _
+    lbl2_Parents, _
+    lbl2_ParentName, _
+    lbl2_ParentPhone, _
+    lbl2_ParentEmail, _
+    lbl2_Grooms, _
+    lbl2_GroomName, _
+    lbl2_GroomPhone, _
+    lbl2_GroomEmail, _
+    lbl2_ArenaParty, _
+    lbl2_ArenaPartyName, _
+    lbl2_ArenaPartyClub, _
+    lbl2_AssRef, _
+    lbl2_AssRefName, _
+    lbl2_AssRefClub, _
+    lbl2_AssRefLevel, _
+    lbl2_AssRefAge As Label
 #End Region
 #Region "TPI Populate"
     ''' <summary>

@@ -436,7 +436,7 @@ Partial Public Class frm_TPI
                 ' shown is 0.
                 Select Case M3b.Comp.Type
                     Case "Ind" : Read_Ind_RegForms(sFile, Messages)
-                    Case "Pair" : Read_Pair_RegForms(sFile, Messages)
+                    Case "Pair" : Read_All_RegForms(sFile, Messages)
                     Case "Team" : Read_Team_RegForms(sFile, Messages)
                 End Select
 
@@ -544,7 +544,7 @@ Partial Public Class frm_TPI
             End If
             Select Case M3b.Comp.Type
                 Case "Ind" : Read_Ind_RegForms(sFile, Messages)
-                Case "Pair" : Read_Pair_RegForms(sFile, Messages)
+                Case "Pair" : Read_All_RegForms(sFile, Messages)
                 Case "Team" : Read_Team_RegForms(sFile, Messages)
             End Select
             MessageBox.Show(M3b.Comp.TotNumTPIs() - NumTpisBeforeBulkRead & " " & txtF03T500, "Reg Forms read", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -2,6 +2,7 @@ Partial Public Class frm_TPI
     Inherits System.Windows.Forms.Form
 
     Private lbl2_NationalFlag As Label
+    Private btn2_AttachFlagManually As Button
     Private pbox2_NationalFlag() As PictureBox
 
 #Region " Attach Flags "

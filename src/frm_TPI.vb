@@ -24,6 +24,8 @@ Partial Public Class frm_TPI
     Friend WithEvents btn_PrintMasterList As System.Windows.Forms.Button
     Friend WithEvents chbox_UseStartNumbers As System.Windows.Forms.CheckBox
     Friend WithEvents btn_ReconfigureStartNumbers As System.Windows.Forms.Button
+    Private btn_AHK1 As Button, btn_AHK2 As Button 'Used by Automatic Testing only
+    Private FirstTimeLoad As Boolean
 
 #Region "The Form Itself"
     Private Sub frm_TPI_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
