@@ -574,7 +574,7 @@ Partial Public Class frm_TPI
 
     End Sub
 
-    Private Sub frm_TPI_MouseWheel(sender As Object, e As MouseEventArgs)
+    Private Sub frm_TPI_MouseWheel(sender As Object, e As MouseEventArgs) Handles Me.MouseWheel
 
     End Sub
 

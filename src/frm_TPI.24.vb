@@ -913,7 +913,7 @@ Partial Public Class frm_TPI
 
     End Sub
 
-    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' reset form parameters
         M4x.SetThisFormToNothing(3)
     End Sub
@@ -939,7 +939,7 @@ Partial Public Class frm_TPI
 
 #End Region
 
-    Private Sub frm_TPI_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub frm_TPI_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         PaintLaptopBottomLine(e)
     End Sub
 

@@ -564,7 +564,7 @@ Partial Public Class frm_TPI
 
 
     '-------------------------------------------------------------------------------------------
-    Private Sub frm_TPI_SizeChanged(sender As Object, e As System.EventArgs)
+    Private Sub frm_TPI_SizeChanged(sender As Object, e As System.EventArgs) Handles Me.SizeChanged
 
         ' A resize rebuilds panels only when the competition is open, rebuilds are not suppressed,
         ' form 3 has finished loading, and form 3 is the active form.
@@ -631,7 +631,7 @@ Partial Public Class frm_TPI
         pnl_FormDataInfo.Refresh()
     End Sub
 
-    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub Me_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.PageDown Then
             ' Suppressing the key stops PageDown from also scrolling or editing the focused
             ' control.

@@ -1,6 +1,17 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frm_TPI
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -397,6 +408,108 @@ Partial Class frm_TPI
         Me.ResumeLayout(False)
 
     End Sub
+    Public Sub New()
+        ' This call is required by the designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        ' The entry panels, their labels and the unit and additional info boxes are used by CreateControlsInd/PairTeam without New.
+        pnl2_Unit = New Panel
+        pnl2_Trainer = New Panel
+        pnl2_Riders = New Panel
+        pnl2_Ponies = New Panel
+        pnl2_Parents = New Panel
+        pnl2_Grooms = New Panel
+        pnl2_ArenaParty = New Panel
+        pnl2_AssRef = New Panel
+        pnl2_AddInfo = New Panel
+        pnl2_NationalFlag = New Panel
+        lbl2_UnitName = New Label
+        lbl2_UnitClub = New Label
+        lbl2_UnitColor = New Label
+        lbl2_UnitPhone = New Label
+        lbl2_UnitEmail = New Label
+        lbl2_Trainer = New Label
+        lbl2_TrainerName = New Label
+        lbl2_TrainerClub = New Label
+        lbl2_TrainerLicence = New Label
+        lbl2_TrainerAge = New Label
+        lbl2_TrainerPhone = New Label
+        lbl2_TrainerEmail = New Label
+        lbl2_Riders = New Label
+        lbl2_RiderStartNum = New Label
+        lbl2_RiderName = New Label
+        lbl2_RiderClub = New Label
+        lbl2_RiderLicence = New Label
+        lbl2_RiderAge = New Label
+        lbl2_RiderPhone = New Label
+        lbl2_RiderEmail = New Label
+        lbl2_RiderHeight = New Label
+        lbl2_RiderWeight = New Label
+        lbl2_Ponies = New Label
+        lbl2_PonyName = New Label
+        lbl2_PonyLicence = New Label
+        lbl2_PonyAge = New Label
+        lbl2_PonySex = New Label
+        lbl2_PonyHeight = New Label
+        lbl2_PonyOwner = New Label
+        lbl2_Parents = New Label
+        lbl2_ParentName = New Label
+        lbl2_ParentPhone = New Label
+        lbl2_ParentEmail = New Label
+        lbl2_Grooms = New Label
+        lbl2_GroomName = New Label
+        lbl2_GroomPhone = New Label
+        lbl2_GroomEmail = New Label
+        lbl2_ArenaParty = New Label
+        lbl2_ArenaPartyName = New Label
+        lbl2_ArenaPartyClub = New Label
+        lbl2_AssRef = New Label
+        lbl2_AssRefName = New Label
+        lbl2_AssRefClub = New Label
+        lbl2_AssRefLevel = New Label
+        lbl2_AssRefAge = New Label
+        lbl2_AddInfo = New Label
+        lbl2_NationalFlag = New Label
+        tbox2_UnitName = New TextBox
+        tbox2_UnitClub = New TextBox
+        tbox2_UnitColor = New TextBox
+        tbox2_UnitPhone = New TextBox
+        tbox2_UnitEmail = New TextBox
+        tbox2_AddInfo = New TextBox
+        btn2_AttachFlagManually = New Button
+        ' The row boxes are created there; index 1 to 5 (riders in a team), 1 to 2 for officials and flags.
+        ReDim tbox2_RiderStartNum(5)
+        ReDim tbox2_RiderName(5)
+        ReDim tbox2_RiderClub(5)
+        ReDim tbox2_RiderLicence(5)
+        ReDim tbox2_RiderAge(5)
+        ReDim tbox2_RiderPhone(5)
+        ReDim tbox2_RiderEmail(5)
+        ReDim tbox2_RiderHeight(5)
+        ReDim tbox2_RiderWeight(5)
+        ReDim tbox2_PonyName(5)
+        ReDim tbox2_PonyLicence(5)
+        ReDim tbox2_PonyAge(5)
+        ReDim tbox2_PonySex(5)
+        ReDim tbox2_PonyHeight(5)
+        ReDim tbox2_PonyOwner(5)
+        ReDim tbox2_ParentName(5)
+        ReDim tbox2_ParentPhone(5)
+        ReDim tbox2_ParentEmail(5)
+        ReDim tbox2_GroomName(5)
+        ReDim tbox2_GroomPhone(5)
+        ReDim tbox2_GroomEmail(5)
+        ReDim tbox2_ArenaPartyName(2)
+        ReDim tbox2_ArenaPartyClub(2)
+        ReDim tbox2_AssRefName(2)
+        ReDim tbox2_AssRefClub(2)
+        ReDim tbox2_AssRefLevel(2)
+        ReDim tbox2_AssRefAge(2)
+        ReDim tbox2_NationalFlag(2)
+        ReDim pbox2_NationalFlag(2)
+    End Sub
+
     Friend WithEvents pnl_FormData As System.Windows.Forms.Panel
     Friend WithEvents pnl_FormDataInfo As System.Windows.Forms.Panel
     Friend WithEvents pnl_FormDataButtons As System.Windows.Forms.Panel
