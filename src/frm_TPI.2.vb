@@ -584,6 +584,93 @@ Partial Public Class frm_TPI
     Private Sub btn_ReadUKForm_Click_OLD(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub
+    ''' <summary>
+    ''' Reads riders, pairs or teams from a list in a spreadsheet, one unit a row. frm_UKread gives
+    ''' the column of each detail and the rows to read; the read is then confirmed or rolled back as
+    ''' a bulk read.
+    ''' </summary>
+    Private Sub btn_ReadUKForm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ReadUKForm.Click
+        ' From index 1, as frm_UKread fills them: DataType(I) = detail I is read, ColunmLetter(I) = its
+        ' column. 1 = name (column A), 2 = riding colour, 3.. = pony (Ind), riders and ponies (Pair),
+        ' or trainer, riders and ponies (Team). WhatRowsToRead(1) = 1: read to the first empty name
+        ' after WhatRowsToRead(2) header rows; = 2: rows WhatRowsToRead(2) to WhatRowsToRead(3).
+        Dim DataType(13) As Boolean
+        Dim ColunmLetter(13) As String
+        Dim WhatRowsToRead(3) As Integer
+        Dim Cell(13) As String
+        Dim Row, Col, I As Integer
+        Dim FirstRider As Integer   ' detail index of rider 1; pony n follows rider n
+        Dim UnitID As String
+
+        If PreFormsClosed(1) Then
+            PreFormsClosedMsg()
+            Exit Sub
+        End If
+
+        DataType(1) = True
+        ColunmLetter(1) = "A"
+        Dim myform As New frm_UKread(DataType, ColunmLetter, WhatRowsToRead)
+        If myform.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        If ofd_ReadUKSheet.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+
+        NumTpisBeforeBulkRead = M3b.Comp.TotNumTPIs
+        If M3b.Comp.Type = "Pair" Then FirstRider = 3
+        If M3b.Comp.Type = "Team" Then FirstRider = 4
+        Try
+            Using fs As IO.FileStream = IO.File.Open(ofd_ReadUKSheet.FileName, IO.FileMode.Open, IO.FileAccess.Read)
+                Using ExcelReader As Excel.IExcelDataReader = Excel.ExcelReaderFactory.CreateReader(fs)
+                    Row = 0
+                    Do While ExcelReader.Read()
+                        Row = Row + 1
+                        If WhatRowsToRead(1) = 1 And Row <= WhatRowsToRead(2) Then Continue Do
+                        If WhatRowsToRead(1) = 2 And Row < WhatRowsToRead(2) Then Continue Do
+                        If WhatRowsToRead(1) = 2 And Row > WhatRowsToRead(3) Then Exit Do
+                        For I = 1 To 13
+                            Cell(I) = ""
+                            Col = If(DataType(I), Asc(UCase(ColunmLetter(I))) - Asc("A"), -1)
+                            If Col >= 0 And Col < ExcelReader.FieldCount Then Cell(I) = Trim(Convert.ToString(ExcelReader.GetValue(Col)))
+                        Next
+                        If Cell(1) = "" Then
+                            If WhatRowsToRead(1) = 1 Then Exit Do Else Continue Do
+                        End If
+
+                        UnitID = M3b.Comp.NextFreeUnitID()
+                        M3b.Comp.AddNewUniqueUnitID(UnitID)
+                        If M3b.Comp.UseRiderStartNumbers Then
+                            For I = 1 To M3b.Comp.NumRidersInUnit
+                                M3b.Comp.RiderStartNumber(UnitID, I) = M3b.Comp.NextFreeRiderStartNumber
+                            Next
+                        End If
+                        M3b.Comp.UnitName(UnitID) = Cell(1)
+                        M3b.Comp.RidingColor(UnitID) = Cell(2)
+                        If M3b.Comp.Type = "Ind" Then M3b.Comp.PonyName(UnitID, 1) = Cell(3)
+                        If M3b.Comp.Type = "Team" Then M3b.Comp.TrainerName(UnitID) = Cell(3)
+                        If FirstRider > 0 Then
+                            For I = 1 To M3b.Comp.NumRidersInUnit
+                                M3b.Comp.RiderName(UnitID, I) = Cell(FirstRider + 2 * I - 2)
+                                M3b.Comp.PonyName(UnitID, I) = Cell(FirstRider + 2 * I - 1)
+                            Next
+                        End If
+                    Loop
+                End Using
+            End Using
+        Catch ex As Exception
+            MsgBox("The list could not be read: " & ex.Message)
+        End Try
+
+        MessageBox.Show(M3b.Comp.TotNumTPIs() - NumTpisBeforeBulkRead & " " & txtF03T500, _
+                        "List read", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If M3b.Comp.TotNumTPIs > 0 Then
+            CreateTpiButtonPanel()
+            RePos_FormDataButtonsPanel()
+        End If
+
+        ' Confirms and saves the added units, or removes them again on Cancel.
+        ProcessUserInputBulkInput()
+
+        VerifyUnitNamesIntegrity()
+        If M3b.Comp.TotNumTPIs > 0 Then btn_TpiNum(1).Focus() Else lbl_Heading.Focus()
+    End Sub
 #End Region
 
 
