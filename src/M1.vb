@@ -31,6 +31,9 @@ Public Module M1
     Public Sub StartUp()
         PdfSharp.Fonts.GlobalFontSettings.FontResolver = New PdfFontResolver
         SetFolderParameters()
+        CopyMissingFiles("Races", spRacesFolder)
+        CopyMissingFiles("Equipment", spEquipmentFolder)
+        CopyMissingFiles("NationalFlags", spNationalFlagsFolder)
         ReadGPFile()
         spFtpPwdEncrypted = EncryptFtpPassword(spFtpPwdVisible)
         If GP_LanguageChoise = 2 Then ReadLanguageFile(GP_DefaultLanguageFile, False)
@@ -38,6 +41,18 @@ Public Module M1
         If sp_FormsTest Then LogFileForms = New StreamWriter(spLogDir & "FormsLog.txt") With {.AutoFlush = True}
         ReDim LUCs(0)
         ReadyLastUsedComps()
+    End Sub
+
+    ''' <summary>
+    ''' The race lists, equipment lists and national flags shipped beside the program (Data\...)
+    ''' go to the user's folders where a file of that name is not there yet; nothing is overwritten.
+    ''' </summary>
+    Private Sub CopyMissingFiles(ByVal DataFolder As String, ByVal ToFolder As String)
+        Dim FromFolder As String = spInstalledFolder & "Data\" & DataFolder
+        If Not Directory.Exists(FromFolder) Then Exit Sub
+        For Each FromFile As String In Directory.GetFiles(FromFolder)
+            If Not File.Exists(ToFolder & Path.GetFileName(FromFile)) Then File.Copy(FromFile, ToFolder & Path.GetFileName(FromFile))
+        Next
     End Sub
 
     ''' <summary>

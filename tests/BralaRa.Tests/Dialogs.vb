@@ -1,5 +1,8 @@
 Imports System.Windows.Forms
 
+' The program's windows and message boxes share one display: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The program answers many steps with a message box. While a test runs program code through
 ''' Answered, a timer on the same thread closes every window that opens and keeps its title and text.
