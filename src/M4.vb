@@ -2075,6 +2075,8 @@ Public Module M4
 
         Dim X1, X2, X3 As Integer
 
+        ' Under Mono, Directory.GetFiles gives "/" separators.
+        PathFile = PathFile.Replace("/", "\")
         If PathFile.IndexOf("\") < 0 Then      'PathFile = "CompInfo.txt"
             X2 = Len(PathFile)
         Else                                   'PathFile = "\GF.org\Norway\CompInfo.txt"

@@ -662,8 +662,9 @@ Partial Public Class frm_Start
     Private Sub ForAllCompetToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ForAllCompetToolStripMenuItem.Click
         'Will show where all prints are made
         If Directory.Exists(GP_PrintFolder) Then
-            ' explorer.exe opens a new window on the folder each time.
-            System.Diagnostics.Process.Start("explorer.exe", GP_PrintFolder)
+            ' explorer.exe opens a new window on the folder each time. The full path, quoted, is
+            ' what Mono's argument split also keeps whole (its separators and spaces).
+            System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(GP_PrintFolder) & """")
         Else
             MsgBox("No prints found.")
         End If
@@ -672,13 +673,13 @@ Partial Public Class frm_Start
     Private Sub ThisCompetitionOnlyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ThisCompetitionOnlyToolStripMenuItem.Click
         'Will show where prints for selected competition are made
         If Directory.Exists(spFullPrintFolderName) Then
-            System.Diagnostics.Process.Start("explorer.exe", spFullPrintFolderName)
+            System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spFullPrintFolderName) & """")
         Else
             ' When the competition folder does not exist, this message is shown first. The root
             ' print folder is then opened if it exists.
             MsgBox("No prints made for this competition. Will display the root print folder instead.")
             If Directory.Exists(GP_PrintFolder) Then
-                System.Diagnostics.Process.Start("explorer.exe", GP_PrintFolder)
+                System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(GP_PrintFolder) & """")
             Else
                 MsgBox("No prints found.")
             End If
