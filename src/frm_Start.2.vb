@@ -285,7 +285,7 @@ Partial Public Class frm_Start
     Private Sub tsmi_FileCloseComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_FileCloseComp.Click
         CloseComp()
     End Sub
-    Private Sub mnu_File_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_File_Exit.Click
+    Private Sub mnu_File_Exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_File_Exit.Click, ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
     Private Sub tsmi_FileCreateNewComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_FileCreateNewComp.Click
