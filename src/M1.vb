@@ -20,6 +20,9 @@ Public Module M1
         MyMdiClient = F0.Controls.OfType(Of MdiClient)().First()
         F0.Create_LUC_MenuItems2("CreateAll")
         ReSetUserInfo(True, "Welcome")
+        ' Both downloads run in the background while the main window opens.
+        F0.bgw_DownloadNewestVersion.RunWorkerAsync()
+        If Not AutoUpdateOfImgaRacesInProgress Then F0.bgw_DownloadUpdateOfficialRaces.RunWorkerAsync()
         Application.Run(F0)
     End Sub
 
@@ -37,6 +40,7 @@ Public Module M1
         ReadGPFile()
         spFtpPwdEncrypted = EncryptFtpPassword(spFtpPwdVisible)
         If GP_LanguageChoise = 2 Then ReadLanguageFile(GP_DefaultLanguageFile, False)
+        ReadPrintLanguages()
         ReadPreDefHatColSeq()
         If sp_FormsTest Then LogFileForms = New StreamWriter(spLogDir & "FormsLog.txt") With {.AutoFlush = True}
         ReDim LUCs(0)
@@ -52,6 +56,19 @@ Public Module M1
         If Not Directory.Exists(FromFolder) Then Exit Sub
         For Each FromFile As String In Directory.GetFiles(FromFolder)
             If Not File.Exists(ToFolder & Path.GetFileName(FromFile)) Then File.Copy(FromFile, ToFolder & Path.GetFileName(FromFile))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Every print language file in spPrintLanguageFolder becomes PL(1), PL(2) ... for the printouts.
+    ''' </summary>
+    Private Sub ReadPrintLanguages()
+        spNumPrintLanguages = 0
+        For Each PrintLanguageFile As String In Directory.GetFiles(spPrintLanguageFolder)
+            spNumPrintLanguages = spNumPrintLanguages + 1
+            ReDim Preserve PL(spNumPrintLanguages)
+            ReDim Preserve spUseThisLanguage(spNumPrintLanguages)
+            ReadPrintLanguageFile(FindFileName(PrintLanguageFile, True), spNumPrintLanguages)
         Next
     End Sub
 

@@ -43,37 +43,37 @@ Public Class frm_Comp
 
     Private Sub ApplyLanguage()
         Me.Text = txtF01T011
-        lbl_Heading.Text = txtF01T011
-        btn_Save.Text = txtComT001
-        btn_Close.Text = txtComT002
+        lbl_Heading.Text = CurrentLanguage.F1_lbl_Heading_Text
+        btn_Save.Text = CurrentLanguage.CV_btn_Save_Text
+        btn_Close.Text = CurrentLanguage.CV_btn_Close_Text
 
-        gbox_CompKeyInfo.Text = txtF01T011
-        lbl_CompName.Text = txtF01T012
-        lbl_CompPlace.Text = txtF01T013
-        lbl_CompDate.Text = txtF01T014
-        chbox_OneDayComp.Text = txtF01T015
-        lbl_StartDate.Text = txtF01T016
-        lbl_EndDate.Text = txtF01T017
+        gbox_CompKeyInfo.Text = CurrentLanguage.F1_gbox_CompKeyInfo_Text
+        lbl_CompName.Text = CurrentLanguage.F1_lbl_CompName_Text
+        lbl_CompPlace.Text = CurrentLanguage.F1_lbl_CompPlace_Text
+        lbl_CompDate.Text = CurrentLanguage.F1_lbl_CompDate_Text
+        chbox_OneDayComp.Text = CurrentLanguage.F1_btn_1Day_Text
+        lbl_StartDate.Text = CurrentLanguage.F1_lbl_StartDate_Text
+        lbl_EndDate.Text = CurrentLanguage.F1_lbl_EndDate_Text
 
-        gbox_TypeOfCompetition.Text = txtF01T021
-        rbtn_Individual.Text = txtF01T022
-        rbtn_Pair.Text = txtF01T023
-        rbtn_Team.Text = txtF01T024
+        gbox_TypeOfCompetition.Text = CurrentLanguage.F1_gbox_TypeOfCompetition_Text
+        rbtn_Individual.Text = CurrentLanguage.F1_rbtn_Individual_Text
+        rbtn_Pair.Text = CurrentLanguage.F1_rbtn_Pair_Text
+        rbtn_Team.Text = CurrentLanguage.F1_rbtn_Team_Text
 
-        gbox_NumSessions.Text = txtF01T031
-        rbtn_1sessions.Text = txtF01T032
-        rbtn_2sessions.Text = txtF01T033
-        rbtn_3sessions.Text = txtF01T034
-        rbtn_4sessions.Text = txtF01T035
+        gbox_NumSessions.Text = CurrentLanguage.F1_gbox_NumSessions_Text
+        rbtn_1sessions.Text = CurrentLanguage.F1_rbtn_1sessions_Text
+        rbtn_2sessions.Text = CurrentLanguage.F1_rbtn_2sessions_Text
+        rbtn_3sessions.Text = CurrentLanguage.F1_rbtn_3sessions_Text
+        rbtn_4sessions.Text = CurrentLanguage.F1_rbtn_4sessions_Text
 
         gbox_SemiFinals.Text = txtF01T041
         rbtn_0semifinals.Text = txtF01T042
         rbtn_1semifinals.Text = txtF01T043
 
-        gbox_NumFinals.Text = txtF01T051
-        rbtn_0finals.Text = txtF01T052
-        rbtn_1finals.Text = txtF01T053
-        rbtn_2finals.Text = txtF01T054
+        gbox_NumFinals.Text = CurrentLanguage.F1_gbox_NumFinals_Text
+        rbtn_0finals.Text = CurrentLanguage.F1_rbtn_0finals_Text
+        rbtn_1finals.Text = CurrentLanguage.F1_rbtn_1finals_Text
+        rbtn_2finals.Text = CurrentLanguage.F1_rbtn_2finals_Text
     End Sub
 
     ''' <summary>

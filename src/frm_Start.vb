@@ -32,8 +32,8 @@ Partial Public Class frm_Start
         ' files.
         If tpAutoTest Then lpsNewRacesFilename = "New_Official_IMGA_Races_Since_2010_Test.txt" 'Use Test file if in a Test environment
         Dim lpsSourceFilename As String 'Name with full path of file to be downloaded.
-        ' The prefix is concatenated directly, so spFtpPathDownload_FD must end with a separator.
-        lpsSourceFilename = spFtpPathDownload_FD & "IMGA\" & lpsNewRacesFilename
+        ' The prefix is concatenated directly, so spFtpPublicPath must end with a separator.
+        lpsSourceFilename = spFtpPublicPath & "IMGA\" & lpsNewRacesFilename
 
         'First: try to download the file
         request = CType(WebRequest.Create(lpsSourceFilename), FtpWebRequest)
@@ -584,6 +584,40 @@ Partial Public Class frm_Start
     End Sub
 
     ''' <summary>
+    ''' Download the file with the newest version number (version, release and fix as three digits,
+    ''' e.g. 462) from the FTP download folder and tell the user when it is newer than this one.
+    ''' </summary>
+    Private Sub bgw_DownloadNewestVersion_DoWork(sender As System.Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw_DownloadNewestVersion.DoWork
+        Dim lpsNewestVersion As String
+        Dim request As FtpWebRequest
+
+        request = CType(WebRequest.Create(spFtpPublicPath & "NewestVersion.txt"), FtpWebRequest)
+        request.Credentials = New NetworkCredential(spFtpSite, spFtpPwdEncrypted)
+        request.KeepAlive = False
+        request.UseBinary = True
+        request.Method = WebRequestMethods.Ftp.DownloadFile
+
+        Try
+            Using response As FtpWebResponse = CType(request.GetResponse(), FtpWebResponse)
+                Using reader As StreamReader = New StreamReader(response.GetResponseStream())
+                    lpsNewestVersion = reader.ReadLine().Trim()
+                End Using
+            End Using
+        Catch ex As Exception
+            If spDevelopmentPhase Then MsgBox("Errors when downloading newest version")
+            Return
+        End Try
+
+        If CInt(lpsNewestVersion) <= sp_thisGP_VersionReleaseFix Then Return
+        Dim NewType As String = "Fix"
+        If CInt(lpsNewestVersion) \ 10 > sp_thisGP_VersionRelease Then NewType = "Release"
+        If CInt(lpsNewestVersion) \ 100 > sp_thisGP_Version Then NewType = "Version"
+        Dim frm_Dlg01 As New frm_Dlg01(NewType, lpsNewestVersion)
+        frm_Dlg01.ShowDialog()
+        frm_Dlg01.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Event when clicking on the main Menu item.
     ''' Opens the configuration of the Predefined colors available for Competitor/Garment, Color Hats and Abbreviations for both.
     ''' </summary>
@@ -631,6 +665,67 @@ Partial Public Class frm_Start
         FC2 = M
         M.ShowDialog()
         M.Dispose()
+    End Sub
+
+    Private Sub UpgradeFromV3V4ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UpgradeFromV3V4ToolStripMenuItem.Click
+        Dim frm_Conv34 As New frm_Conv34
+        frm_Conv34.ShowDialog()
+        frm_Conv34.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the texts now in use to a new language file in spLanguageFolder, to be translated.
+    ''' </summary>
+    Private Sub CreateNewLanguageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CreateNewLanguageToolStripMenuItem.Click
+        Dim LanguageName As String = InputBox("Write the name of the new language in the box and press OK", "Create New Language", "")
+        If LanguageName = "" Then Exit Sub
+        WriteLanguageFile(LanguageName & ".dat")
+    End Sub
+
+    Private Sub tsmi_ChooseLanguage_Click(sender As Object, e As EventArgs) Handles tsmi_ChooseLanguage.Click
+        Dim ofd_Language As New OpenFileDialog
+        ofd_Language.InitialDirectory = spLanguageFolder
+        If ofd_Language.ShowDialog = Windows.Forms.DialogResult.OK Then
+            ReadLanguageFile(FindFileName(ofd_Language.FileName, False), False)
+        End If
+        ofd_Language.Dispose()
+    End Sub
+
+    ''' <summary>
+    ''' The language file holds the texts of the Competition screen; it opens in the shell to be edited.
+    ''' </summary>
+    Private Sub tsmi_LguComp_Click(sender As Object, e As EventArgs) Handles tsmi_LguComp.Click
+        If spCurrentLanguageFile = "" Then
+            MsgBox("Please choose a language first.")
+        Else
+            System.Diagnostics.Process.Start("explorer.exe", spLanguageFolder & spCurrentLanguageFile)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The race names of each print language are kept in the race lists Races_*_PL_language.dat.
+    ''' </summary>
+    Private Sub tsmi_LguRaces_Click(sender As Object, e As EventArgs) Handles tsmi_LguRaces.Click
+        System.Diagnostics.Process.Start("explorer.exe", spRacesFolder)
+    End Sub
+
+    ''' <summary>
+    ''' Adds a print language with the default printout texts, written to spPrintLanguageFolder to be translated.
+    ''' </summary>
+    Private Sub tsmi_CreateNewPrintLanguage_Click(sender As Object, e As EventArgs) Handles tsmi_CreateNewPrintLanguage.Click
+        Dim LanguageName As String = InputBox("Write the name of the new print language in the box and press OK", "Create New Print Language", "")
+        If LanguageName = "" Then Exit Sub
+        spNumPrintLanguages = spNumPrintLanguages + 1
+        ReDim Preserve PL(spNumPrintLanguages)
+        ReDim Preserve spUseThisLanguage(spNumPrintLanguages)
+        PL(spNumPrintLanguages).LanguageName = LanguageName
+        PL(spNumPrintLanguages).RL_RaceList = "Race List"
+        PL(spNumPrintLanguages).RL_Session = "Session"
+        PL(spNumPrintLanguages).RL_Final = "Final"
+        PL(spNumPrintLanguages).RL_1Final = "1st. Final"
+        PL(spNumPrintLanguages).RL_2Final = "2nd. Final"
+        PL(spNumPrintLanguages).RL_TieBreak = "Tie break"
+        WritePrintLanguageFile(LanguageName & ".dat", spNumPrintLanguages)
     End Sub
 
     ''' <summary>
@@ -706,6 +801,40 @@ Partial Public Class frm_Start
 
     Private Sub tsmi_M8_Click(sender As Object, e As EventArgs) Handles tsmi_M8.Click
 
+    End Sub
+
+    ''' <summary>
+    ''' The documents are installed beside the program in the folder Documentation and open in
+    ''' the program the shell has for them.
+    ''' </summary>
+    Private Sub tsmi_UserDocWord_Click(sender As Object, e As EventArgs) Handles tsmi_UserDocWord.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\UserDocumentation.docx")
+    End Sub
+    Private Sub InstallationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InstallationToolStripMenuItem.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Installation.docx")
+    End Sub
+    Private Sub NETFrameworkToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NETFrameworkToolStripMenuItem.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\NETFramework.docx")
+    End Sub
+    Private Sub tsmi_UserDocPDF_Click(sender As Object, e As EventArgs) Handles tsmi_UserDocPDF.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\UserDocumentation.pdf")
+    End Sub
+    Private Sub tsmi_InstalPDF_Click(sender As Object, e As EventArgs) Handles tsmi_InstalPDF.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Installation.pdf")
+    End Sub
+    Private Sub tsmi_FrameworkPDF_Click(sender As Object, e As EventArgs) Handles tsmi_FrameworkPDF.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\NETFramework.pdf")
+    End Sub
+    Private Sub ViewPresentationPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewPresentationPDFToolStripMenuItem.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Presentation.pdf")
+    End Sub
+    Private Sub tsmi_README_Click(sender As Object, e As EventArgs) Handles tsmi_README.Click
+        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "README.txt")
+    End Sub
+    Private Sub AboutSyveVelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutSyveVelToolStripMenuItem.Click
+        Dim frmAbout As New frm_About
+        frmAbout.ShowDialog()
+        frmAbout.Dispose()
     End Sub
 
     Private Sub ChangePointsToolStripMenuItem_Click(sender As Object, e As EventArgs)
