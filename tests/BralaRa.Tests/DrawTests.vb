@@ -1,0 +1,136 @@
+Imports System.Windows.Forms
+Imports BralaRa
+
+''' <summary>
+''' The Draw menu (slot 4) on a competition of 7 riders in 2 sessions of 2 heats, set up as the
+''' Competition, Races and Riders screens leave it, with one draw in the Draw Library.
+''' </summary>
+Public Class DrawTests
+
+    Private Shared ReadOnly Names() As String = {"Anna Berg", "Bo Dahl", "Cleo Fry", "Dag Holm", "Eva Lund", "Finn Moe", "Gry Nes"}
+    Private Const CompFile As String = "Comp20261214144835976_Draw Regatta_Lakeside_20261214.dat"
+
+    Private Shared Sub MakeCompetition()
+        M12.spAppData = TempFolder()
+        M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
+        Dialogs.Answered(Sub() M1.StartUp())
+        M11.F0 = New frm_Start
+        M3b.Comp.ClearComp460x()
+        M3b.Comp.Name = "Draw Regatta"
+        M3b.Comp.Location = "Lakeside"
+        M3b.Comp.Duration = "14 December 2026"
+        M3b.Comp.Type = "Ind"
+        M3b.Comp.NumSessions = 2
+        M3b.Comp.RaceType = "Int"
+        For s As Integer = 1 To 2
+            M3b.Comp.NumRaces(s) = 2
+            M3b.Comp.RaceName(s, 1) = "Bending"
+            M3b.Comp.RaceName(s, 2) = "Flag"
+        Next
+        For Each n As String In Names
+            Dim id As String = M3b.Comp.NextFreeUnitID()
+            M3b.Comp.AddNewUniqueUnitID(id)
+            M3b.Comp.UnitName(id) = n
+        Next
+        For f As Integer = 1 To 3
+            M3b.Comp.FormIsSaved(f) = True
+            M3b.Comp.FormHasMandentoryData(1, f) = True
+        Next
+        M12.sp_CompFileName = CompFile
+        M12.spFullPrintFolderName = Path.Combine(M12.spAppData, "Prints") & "\"
+        ' the draw as the Draw Library holds it: S1 = 1 2 3 4 / 5 6 7, S2 = 7 5 1 3 / 2 4 6
+        File.WriteAllLines(M12.spDrawsFolder & "High Quality Draw 1 (2 02 007 1000).dat",
+                           "461 7 2 2 4 3 1 2 3 4 5 6 7 7 5 1 3 2 4 6".Split(" "c))
+    End Sub
+
+    ''' <summary>The draw as frm_Draw copies a chosen library draw into the competition.</summary>
+    Private Shared Sub TakeLibraryDraw()
+        M3.ReadSavedDrawFile9(M13.SD, M12.spDrawsFolder & "High Quality Draw 1 (2 02 007 1000).dat")
+        M3b.Comp.DrawMode = "NormalDraw"
+        M3b.Comp.MaxNumLines = M13.SD.NumLines(1)
+        For s As Integer = 1 To 2
+            M3b.Comp.NumHeats(s) = M13.SD.NumHeats
+            For h As Integer = 1 To M13.SD.NumHeats
+                M3b.Comp.NumLines(s, h) = M13.SD.NumLines(h)
+                For l As Integer = 1 To M13.SD.NumLines(h)
+                    M3b.Comp.Draw(s, h, l) = M3b.Comp.UnitIdFromIndex(M13.SD.Draw(s, h, l), 1)
+                Next
+            Next
+        Next
+        M3b.Comp.FormIsSaved(4) = True
+    End Sub
+
+    Private Shared Function AllTexts(c As Control) As String
+        Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control).Select(Function(x) AllTexts(x)))
+    End Function
+
+    <Fact>
+    Public Sub DrawIsSavedAndComesBackWhenTheCompetitionIsOpenedAgain()
+        MakeCompetition()
+        TakeLibraryDraw()
+        M3b.Comp.NumLines(2, 1) = 5          'a line added to heat 1 of session 2
+        M3b.Comp.Draw(2, 1, 5) = "u6"
+
+        M3.WriteCompFile(M12.sp_CompFileName)
+        M3b.Comp.ClearComp460x()
+        M3b.Comp.ReadComp460x(M12.spCompFolder & M12.sp_CompFileName)
+
+        Assert.Equal(2, M3b.Comp.NumHeats(2))
+        Assert.Equal(5, M3b.Comp.NumLines(2, 1))
+        Assert.Equal("Gry Nes", M3b.Comp.UnitName(M3b.Comp.Draw(2, 1, 1)))
+        Assert.Equal("Finn Moe", M3b.Comp.UnitName(M3b.Comp.Draw(2, 1, 5)))
+        Assert.Equal("Eva Lund", M3b.Comp.UnitName(M3b.Comp.Draw(1, 2, 1)))
+    End Sub
+
+    <Fact>
+    Public Sub OpenCompetitionFindsTheFileInTheCompetitionsFolder()
+        MakeCompetition()
+        M3.WriteCompFile(M12.sp_CompFileName)
+
+        ' File > Open Competition matches the ID against the names the folder lists
+        Dim listed As String = Directory.GetFiles(M12.spCompFolder)(0)
+
+        Assert.Equal(CompFile, M4.FindFileName(listed, False))
+        Assert.Equal(CompFile.Replace(".dat", ""), M4.FindFileName(listed, True))
+    End Sub
+
+    <Fact>
+    Public Sub DrawLibraryListsOnlyDrawsOfThisCompetitionsSize()
+        MakeCompetition()
+        TakeLibraryDraw()
+        File.WriteAllText(M12.spDrawsFolder & "High Quality Draw 2 (2 02 008 1000).dat", "461")
+        Dim all As String = ""
+        Dialogs.Answered(Sub()
+                             Using f As New frm_SelectDraw With {.AccessibleDescription = "False"}
+                                 AddHandler f.Shown, Sub() all = AllTexts(f)
+                                 f.ShowDialog()
+                             End Using
+                         End Sub)
+
+        Assert.Contains("High Quality Draw 1", all)
+        Assert.DoesNotContain("High Quality Draw 2", all)
+    End Sub
+
+    <Fact>
+    Public Sub AnalyseDrawShowsAndPrintsWhoMeetsTwice()
+        MakeCompetition()
+        TakeLibraryDraw()
+        Dim pdf As String = M12.spFullPrintFolderName & "Draw Analysis.pdf"
+
+        Dim all As String = ""
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Using f As New frm_AnalyseDraw       'as frm_Draw's Analyse Draw button makes it; then its Print button
+            Dialogs.Answered(Sub()
+                                 GetType(frm_AnalyseDraw).GetMethod("AnalyseDraw_Load", flags).Invoke(f, {f, EventArgs.Empty})
+                                 all = AllTexts(f)
+                                 GetType(frm_AnalyseDraw).GetMethod("btn_PrintDrawAnalyze_Click", flags).Invoke(f, {f, EventArgs.Empty})
+                             End Sub)
+        End Using
+
+        Assert.Contains("Anna Berg -- Cleo Fry", all)
+        Assert.Contains("Eva Lund -- Gry Nes", all)
+        Assert.Contains("Finn Moe", all)
+        Assert.True(File.Exists(pdf.Replace("\", "/")))
+    End Sub
+
+End Class
