@@ -1,4 +1,4 @@
-Imports BralaRa.LiveStream
+﻿Imports BralaRa.LiveStream
 Imports BralaRa.M1
 Imports BralaRa.M10
 Imports BralaRa.M11
@@ -99,8 +99,35 @@ Partial Public Class frm_OSS
         chbox_AlwaysCF.Checked = Comp.CFtoFinals
 
         If Not Comp.FormIsSaved(5) Then
+            CopyDrawAndRacesToOss()
             SaveDefaultMandentoryValues()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' On first load the score sheets take the heats, lines and draw of the sessions from the Draw
+    ''' and the races of every session from the Races. Semi-final and final heats get their races
+    ''' on heat 1; ConfigureOssArrays2 copies them to the other heats.
+    ''' </summary>
+    Private Sub CopyDrawAndRacesToOss()
+        For s = 1 To Comp.LastFinal
+            Comp.OssNumRaces(s) = Comp.NumRaces(s)
+            For r = 1 To Comp.NumRaces(s)
+                Comp.OssRaces(s, r) = Comp.RaceName(s, r)
+            Next r
+            If s <= Comp.NumSessions Then Comp.OssNumHeats(s) = Comp.NumHeats(s)
+            For h = 1 To Math.Max(Comp.OssNumHeats(s), 1)
+                Comp.OsxNumRaces(s, h) = Comp.NumRaces(s)
+                For r = 1 To Comp.NumRaces(s)
+                    Comp.OsxRaces(s, h, r) = Comp.RaceName(s, r)
+                Next r
+                If s > Comp.NumSessions Then Continue For
+                Comp.OssNumLines(s, h) = Comp.NumLines(s, h)
+                For l = 1 To Comp.NumLines(s, h)
+                    Comp.OssDraw(s, h, l) = Comp.Draw(s, h, l)
+                Next l
+            Next h
+        Next s
     End Sub
 
     Private Sub frm_OSS_Shown(sender As Object, e As EventArgs) Handles Me.Shown
