@@ -469,18 +469,14 @@ Partial Module M3b
         End Property
 
         Public Shared Sub ClearComp460_Form1()
+            ' Name, type, sessions, semi-finals, finals and UseMultiLguPrints are kept: a new
+            ' competition sets them (PrepareNewComp) before ClearComp460x runs.
             _id = Nothing
-            _name = Nothing
             _location = Nothing
             _duration = Nothing
             _oneDayComp = False
             _startDate = Nothing
             _endDate = Nothing
-            _type = Nothing
-            NumSessions = 0
-            _numSemiFinals = 0
-            _numFinals = 0
-            _useMultiLguPrints = False
             _upperLeftLogo = Nothing
             _upperRightLogo = Nothing
             _hostName = Nothing

@@ -215,6 +215,7 @@ Public Class frm_Comp
         End If
 
         UpdateFormHeaders(1, Comp.Name, Comp.Location, Comp.Duration)
+        F0.Create_LUC_MenuItems2("InsertNewEntryAtTop")
         F0.UpdateMainMenuItems9()
     End Sub
 

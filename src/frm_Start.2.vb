@@ -300,6 +300,7 @@ Partial Public Class frm_Start
         Comp.ClearComp460x()
 
         OpenCompForm()
+        ReSetUserInfo(False, "")
     End Sub
 
     Private Sub tsmi_File_OpenComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_File_OpenComp.Click
