@@ -1,5 +1,5 @@
 ' A stand-in for the GemBox.Spreadsheet library, replacing only what this program calls.
-' Values are read by ExcelDataReader (.xlsx and .xls); the names of ranges by EPPlus (.xlsx only).
+' Values are read by ExcelDataReader (.xlsx and .xls); the names of ranges by EPPlus (.xlsx) or NPOI (.xls).
 Imports System.IO
 Imports ExcelDataReader
 
@@ -37,6 +37,15 @@ Namespace GemBox.Spreadsheet
                         If n.Worksheet IsNot Nothing AndAlso Not ef.Names.ContainsKey(n.Name) Then
                             ef.Names(n.Name) = Tuple.Create(n.Worksheet.Name, n.Start.Row - 1, n.Start.Column - 1)
                         End If
+                    Next
+                End Using
+            Else
+                Using fs As FileStream = File.Open(fileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+                    Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook(fs)
+                    For i = 0 To wb.NumberOfNames - 1
+                        Dim n = wb.GetNameAt(i)
+                        Dim r As New NPOI.SS.Util.CellReference(n.RefersToFormula.Split(":"c)(0))
+                        If r.SheetName IsNot Nothing AndAlso Not ef.Names.ContainsKey(n.NameName) Then ef.Names(n.NameName) = Tuple.Create(r.SheetName, r.Row, CInt(r.Col))
                     Next
                 End Using
             End If

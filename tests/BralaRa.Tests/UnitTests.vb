@@ -85,6 +85,43 @@ Public Class UnitTests
         Return names
     End Function
 
+    ''' <summary>An Individual entry form (.xls, written by Perl's Spreadsheet::WriteExcel): sheet
+    ''' Individual, A2 Ind, the rider in C11, colour C12, pony C16, parent E19, each cell also named.</summary>
+    Private Shared Sub WriteXlsForm(ByVal file As String, ByVal rider As String)
+        Dim script = "use Spreadsheet::WriteExcel; my $wb = Spreadsheet::WriteExcel->new($ARGV[0]); my $ws = $wb->add_worksheet('Individual');" &
+                     "$ws->write('A2', 'Ind'); $ws->write('B1', 1);" &
+                     "my %c = (IndRiderName => ['C11', $ARGV[1]], IndColor => ['C12', 'Red'], IndRiderEmail => ['C14', 'r@x.no'], IndRiderAge => ['G11', 12]," &
+                     " IndRiderPhone => ['G14', '555'], IndPonyName => ['C16', 'Dobbin'], IndPonyID => ['C17', 'P1'], IndPonyYearBorn => ['E17', 2010]," &
+                     " IndPonyHeight => ['G17', 140], IndPonySex => ['G16', 'M'], IndSupName => ['E19', 'Mum'], IndSupPhone => ['E20', '556'], IndSupEmail => ['E21', 'm@x.no']," &
+                     " IndAddInfo => ['B23', 'Vegetarian']);" &
+                     "for my $n (keys %c) { $ws->write($c{$n}[0], $c{$n}[1]); my ($col, $row) = $c{$n}[0] =~ /([A-Z])(\d+)/; $wb->define_name($n, '=Individual!$' . $col . '$' . $row); } $wb->close();"
+        Dim scriptFile = Path.Combine(TempFolder(), "form.pl")
+        System.IO.File.WriteAllText(scriptFile, script)
+        Process.Start(New ProcessStartInfo("perl", """" & scriptFile & """ """ & file & """ """ & rider & """") With {.UseShellExecute = False}).WaitForExit()
+    End Sub
+
+    <Fact>
+    Public Sub ReadingAFolderOfIndividualFormsTakesXlsAndXlsxAndSkipsATeamForm()
+        MakeComp("Ind")
+        Dim f = OpenUnitScreen()
+        Dim folder = TempFolder()
+        WriteForm(Path.Combine(folder, "anna.xlsx"), "Individual", IndNames(), New Dictionary(Of String, String) From {{"IndRiderName", "Anna"}})
+        WriteXlsForm(Path.Combine(folder, "bert.xls"), "Bert")
+        WriteForm(Path.Combine(folder, "team.xlsx"), "Team", TeamNames(), New Dictionary(Of String, String))
+        Dim messages(7) As String
+
+        Dialogs.Answered(Sub() Run(f, "Read_Ind_RegForms", folder, messages))
+
+        Assert.Equal("IndPonyOwner", Comp.PonyOwner(UnitNamed("Anna"), 1))
+        Assert.Equal("IndAR2Grade", Comp.AssRefLevel(UnitNamed("Anna"), 2))
+        Dim bert = UnitNamed("Bert")
+        Assert.Equal("Dobbin", Comp.PonyName(bert, 1))
+        Assert.Equal("Mum", Comp.GuardianName(bert, 1))
+        Assert.Equal(2, Comp.TotNumTPIs)
+        Assert.Contains("team.xlsx", messages(7))
+        M11.F0.Close()
+    End Sub
+
     <Fact>
     Public Sub ReadingAFolderOfTeamFormsAddsEachTeamWithItsPeopleAndSkipsAFormOfAnotherType()
         MakeComp("Team")
