@@ -123,6 +123,58 @@ Public Class UnitTests
     End Sub
 
     <Fact>
+    Public Sub ReadingAFolderOfPairFormsAddsEachPairWithBothRiders()
+        MakeComp("Pair")
+        Dim f = OpenUnitScreen()
+        Dim folder = TempFolder()
+        Dim names As New List(Of String) From {"PairUnit", "PairColor", "PairAddInfo"}
+        For i = 1 To 2
+            For Each n In {"Rider" & i & "Name", "Rider" & i & "Email", "Rider" & i & "Age", "Rider" & i & "Phone", "Pony" & i & "Name", "Sup" & i & "Name", "Sup" & i & "Phone", "Sup" & i & "Email"}
+                names.Add("Pair" & n)
+            Next
+        Next
+        WriteForm(Path.Combine(folder, "pa.xlsx"), "Pair", names, New Dictionary(Of String, String) From {{"PairUnit", "Duo"}})
+        WriteForm(Path.Combine(folder, "pb.xlsx"), "Pair", names, New Dictionary(Of String, String) From {{"PairUnit", "Trio"}})
+        Dim messages(7) As String
+
+        Dialogs.Answered(Sub() Run(f, "Read_All_RegForms", folder, messages))
+
+        Assert.Equal(2, Comp.TotNumTPIs)
+        Assert.Equal("PairRider2Name", Comp.RiderName(UnitNamed("Trio"), 2))
+        Assert.Equal("PairSup1Email", Comp.GuardianEmail(UnitNamed("Duo"), 1))
+        M11.F0.Close()
+    End Sub
+
+    <Fact>
+    Public Sub UnitsReadFromFormsComeBackWhenTheCompetitionFileIsReadAgain()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        Dim folder = TempFolder()
+        WriteForm(Path.Combine(folder, "alpha.xlsx"), "Team", TeamNames(), New Dictionary(Of String, String) From {{"TeamName", "Alpha"}})
+        Dim messages(7) As String
+        Dialogs.Answered(Sub() Run(f, "Read_Team_RegForms", folder, messages))
+        M3.WriteCompFile(M12.sp_CompFileName)
+        Comp.ClearComp460x()
+
+        ReDim M11.CC(1)
+        Dim ok As Boolean
+        Dialogs.Answered(Sub() M3.xReadCompFile(M12.sp_CompFileName, M11.CC(1), ok))
+
+        Assert.True(ok)
+        Dim alpha = UnitNamed("Alpha")
+        Assert.Equal("TeamRider4Name", Comp.RiderName(alpha, 4))
+        Assert.Equal("TeamPony3Sex", Comp.PonySex(alpha, 3))
+        Assert.Equal("TrainerPhone", Comp.TrainerPhone(alpha))
+        Assert.Equal("TeamSup2Name", Comp.GuardianName(alpha, 2))
+        Assert.Equal("TeamGroom5Email", Comp.GroomEmail(alpha, 5))
+        Assert.Equal("TeamAP1Club", Comp.ArenaPartyClub(alpha, 1))
+        Assert.Equal("TeamAR2Age", Comp.AssRefAge(alpha, 2))
+        Assert.Equal("TeamColour", Comp.RidingColor(alpha))
+        Assert.Equal("TeamNationality", Comp.Nationality(alpha, 1))
+        M11.F0.Close()
+    End Sub
+
+    <Fact>
     Public Sub ReadingAFolderOfTeamFormsAddsEachTeamWithItsPeopleAndSkipsAFormOfAnotherType()
         MakeComp("Team")
         Dim f = OpenUnitScreen()
