@@ -459,6 +459,7 @@ Public Class frm_FileMaint
                     NoChangesMade = False
 
                     SortString(iKey, iRaceList)
+                    SortString(FileName, iRaceList)
                     SortString(RListCompType, iRaceList)
                     SortString(RListRaceType, iRaceList)
                     SortString(RListNumSessions, iRaceList)

@@ -256,6 +256,104 @@ Partial Public Class frm_Start
         M.ShowDialog()
         M.Dispose()
     End Sub
+    Private Sub ImportCompetitionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportCompetitionToolStripMenuItem.Click, tsmi_M1_Import.Click
+        ofd_ImportComp.FileName = ""
+        ofd_ImportComp.Filter = "Competitions (*.dat)|*.dat"
+        If ofd_ImportComp.ShowDialog() = Windows.Forms.DialogResult.OK Then ImportComp(ofd_ImportComp.FileName)
+    End Sub
+    ''' <summary>
+    ''' Copies a competition file into spCompFolder under its own name. A competition of the same
+    ''' file name already there is not overwritten.
+    ''' </summary>
+    Public Sub ImportComp(ByVal FromFile As String)
+        Try
+            File.Copy(FromFile, spCompFolder & Path.GetFileName(FromFile))
+        Catch ex As Exception
+            MsgBox("The Competition could not be imported!" & vbCrLf & vbCrLf & ex.Message)
+            Return
+        End Try
+        MsgBox("The Competition has been imported. Open it with 'File - Open Competition'.", MsgBoxStyle.Information, txtF00T230)
+    End Sub
+    Private Sub ExportCompetitionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportCompetitionToolStripMenuItem.Click, tsmi_M1_Export.Click
+        ' Only a competition that has been saved has a file to export.
+        If sp_CompFileName = "" Or sp_CompNotYetSaved1stTime Then
+            MsgBox("Open or save a Competition before exporting it.")
+            Return
+        End If
+        fbd_ExportComp.SelectedPath = ""
+        If fbd_ExportComp.ShowDialog() = Windows.Forms.DialogResult.OK Then ExportComp(fbd_ExportComp.SelectedPath & "\")
+    End Sub
+    ''' <summary>
+    ''' Copies the open competition's file to ToFolder (ending with a separator), replacing an
+    ''' earlier export of it.
+    ''' </summary>
+    Public Sub ExportComp(ByVal ToFolder As String)
+        Try
+            File.Copy(spCompFolder & sp_CompFileName, ToFolder & sp_CompFileName, True)
+        Catch ex As Exception
+            MsgBox("The Competition could not be exported!" & vbCrLf & vbCrLf & ex.Message)
+            Return
+        End Try
+        MsgBox("The Competition has been exported to " & ToFolder, MsgBoxStyle.Information, txtF00T229)
+    End Sub
+    ''' <summary>
+    ''' Copies every competition file to GP_BackupFolder, replacing older copies of the same name.
+    ''' </summary>
+    Private Sub mnu_File_Backup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_File_Backup.Click
+        Dim NumFiles As Integer
+        Try
+            Directory.CreateDirectory(GP_BackupFolder)
+            For Each CompFile As String In Directory.GetFiles(spCompFolder)
+                File.Copy(CompFile, GP_BackupFolder & Path.GetFileName(CompFile), True)
+                NumFiles += 1
+            Next
+        Catch ex As Exception
+            MsgBox("The Backup failed!" & vbCrLf & vbCrLf & ex.Message)
+            Return
+        End Try
+        MsgBox(NumFiles & " Competitions have been copied to " & GP_BackupFolder, MsgBoxStyle.Information, txtF00T210)
+    End Sub
+    ''' <summary>
+    ''' Lists the files in GP_BackupFolder as restore entries (numbered from 1) for frm_RST2, then
+    ''' restores the ones marked there.
+    ''' </summary>
+    Private Sub mnu_File_Restore_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_File_Restore.Click
+        Dim BackupFiles() As String
+        Try
+            BackupFiles = Directory.GetFiles(GP_BackupFolder)
+        Catch ex As Exception
+            MsgBox("Unable to read the Backup folder " & GP_BackupFolder)
+            Return
+        End Try
+        fpvRstFileType = "Comp"
+        fpvNumRstCompEntries = BackupFiles.Length
+        ReDim fpvRstThisCompEntry(fpvNumRstCompEntries), fpvRstCompEntryName(fpvNumRstCompEntries)
+        For i As Integer = 1 To fpvNumRstCompEntries
+            fpvRstCompEntryName(i) = BackupFiles(i - 1)
+        Next
+        Dim RST As New frm_RST2
+        RST.ShowDialog()
+        RST.Dispose()
+        RestoreComps()
+    End Sub
+    ''' <summary>
+    ''' Copies each entry marked in fpvRstThisCompEntry back into spCompFolder, replacing the
+    ''' competition file of the same name.
+    ''' </summary>
+    Public Sub RestoreComps()
+        Dim NumFiles As Integer
+        For i As Integer = 1 To fpvNumRstCompEntries
+            If fpvRstThisCompEntry(i) Then
+                Try
+                    File.Copy(fpvRstCompEntryName(i), spCompFolder & Path.GetFileName(fpvRstCompEntryName(i)), True)
+                    NumFiles += 1
+                Catch ex As Exception
+                    MsgBox("Restore of " & Path.GetFileName(fpvRstCompEntryName(i)) & " failed!" & vbCrLf & vbCrLf & ex.Message)
+                End Try
+            End If
+        Next
+        If NumFiles > 0 Then MsgBox(NumFiles & " Competitions have been restored.", MsgBoxStyle.Information, txtF00T211)
+    End Sub
 
     Private Sub TestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestToolStripMenuItem.Click
         tpComfirmWhenFormsOpen = True
