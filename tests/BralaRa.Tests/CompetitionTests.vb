@@ -13,6 +13,8 @@ Public Class CompetitionTests
         M12.spAppData = TempFolder()
         M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         Dialogs.Answered(Sub() M1.StartUp())
+        ' The factory default was made from the folder the module started with.
+        M12.GP_BackupFolder = M12.spAppData & "\Backup\"
         F0 = New frm_Start
         MyMdiClient = F0.Controls.OfType(Of MdiClient)().First()
         F0.Create_LUC_MenuItems2("CreateAll")
