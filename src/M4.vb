@@ -2075,6 +2075,7 @@ Public Module M4
 
         Dim X1, X2, X3 As Integer
 
+        PathFile = PathFile.Replace("/", "\")    'Mono lists folder contents with '/' before each file name
         If PathFile.IndexOf("\") < 0 Then      'PathFile = "CompInfo.txt"
             X2 = Len(PathFile)
         Else                                   'PathFile = "\GF.org\Norway\CompInfo.txt"

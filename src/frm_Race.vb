@@ -49,6 +49,12 @@ Partial Public Class frm_Race
             cbox_NumRaceSemiFin.Items.Add(i.ToString)
             cbox_NumRaceFin.Items.Add(i.ToString)
         Next
+        If Not Comp.FormIsSaved(2) Then         'A new competition starts from the Start-up Parameters
+            Comp.RaceType = GP_RaceType
+            For i = 1 To TotSessions
+                Comp.NumRaces(i) = If(Comp.isFinal(i), GP_NumRacesFin, GP_NumRacesSes)
+            Next
+        End If
         SpecifyRacesIndividualy = Comp.SpecifyRacesIndividualy
         chbox_SpecifyIndividualy.Checked = Comp.SpecifyRacesIndividualy
         If Comp.SpecifyRacesIndividualy Then

@@ -584,6 +584,62 @@ Partial Public Class frm_Start
     End Sub
 
     ''' <summary>
+    ''' Configure Races and Configure Equipment: the races of one race list and the equipment of each race.
+    ''' The equipment items name no competition type, so they take the Start-up Parameters' one.
+    ''' </summary>
+    Private Sub tsmi_ConfRaceIndInt_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceIndInt.Click
+        ConfigureRaces("Ind", "Int")
+    End Sub
+    Private Sub tsmi_ConfRaceIndDom_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceIndDom.Click
+        ConfigureRaces("Ind", "Dom")
+    End Sub
+    Private Sub tsmi_ConfRaceIndCust_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceIndCust.Click
+        ConfigureRaces("Ind", "Cust")
+    End Sub
+    Private Sub tsmi_ConfRaceIndPony_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceIndPony.Click
+        ConfigureRaces("Ind", "Pony")
+    End Sub
+    Private Sub tsmi_ConfRacePairInt_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRacePairInt.Click
+        ConfigureRaces("Pair", "Int")
+    End Sub
+    Private Sub tsmi_ConfRacePairDom_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRacePairDom.Click
+        ConfigureRaces("Pair", "Dom")
+    End Sub
+    Private Sub tsmi_ConfRacePairCust_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRacePairCust.Click
+        ConfigureRaces("Pair", "Cust")
+    End Sub
+    Private Sub tsmi_ConfRacePairPony_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRacePairPony.Click
+        ConfigureRaces("Pair", "Pony")
+    End Sub
+    Private Sub tsmi_ConfRaceTeamInt_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceTeamInt.Click
+        ConfigureRaces("Team", "Int")
+    End Sub
+    Private Sub tsmi_ConfRaceTeamDom_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceTeamDom.Click
+        ConfigureRaces("Team", "Dom")
+    End Sub
+    Private Sub tsmi_ConfRaceTeamCust_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceTeamCust.Click
+        ConfigureRaces("Team", "Cust")
+    End Sub
+    Private Sub tsmi_ConfRaceTeamPony_Click(sender As Object, e As EventArgs) Handles tsmi_ConfRaceTeamPony.Click
+        ConfigureRaces("Team", "Pony")
+    End Sub
+    Private Sub M0_ConfEquip_Int_Click(sender As Object, e As EventArgs) Handles M0_ConfEquip_Int.Click
+        ConfigureRaces(GP_CompType, "Int")
+    End Sub
+    Private Sub M0_ConfEquip_Dom_Click(sender As Object, e As EventArgs) Handles M0_ConfEquip_Dom.Click
+        ConfigureRaces(GP_CompType, "Dom")
+    End Sub
+    Private Sub M0_ConfEquip_Pony_Click(sender As Object, e As EventArgs) Handles M0_ConfEquip_Pony.Click
+        ConfigureRaces(GP_CompType, "Pony")
+    End Sub
+
+    Private Sub ConfigureRaces(ByVal CompType As String, ByVal RaceType As String)
+        Dim frm_ConfRaces As frm_ConfRaces = New frm_ConfRaces(CompType, RaceType)
+        frm_ConfRaces.ShowDialog()
+        frm_ConfRaces.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Event when clicking on the main Menu item.
     ''' Opens the configuration of the Predefined colors available for Competitor/Garment, Color Hats and Abbreviations for both.
     ''' </summary>
