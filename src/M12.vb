@@ -204,4 +204,8 @@ Partial Public Module M12
         Next
     End Sub
 
+    Public spCompTypeTextS As String    'frm_SelectDraw: singular of spCompTypeText ("Rider", "Pair", "Team")
+
+    Public spActiveTSMIBackColor As Color = Color.LightSkyBlue     'frm_Start.3 (UpdateMainMenuItems9): back colour of the main menu entry of the active screen
+
 End Module
