@@ -37,6 +37,7 @@ Public Module M1
         CopyMissingFiles("Races", spRacesFolder)
         CopyMissingFiles("Equipment", spEquipmentFolder)
         CopyMissingFiles("NationalFlags", spNationalFlagsFolder)
+        CopyMissingFiles("Draws", spDrawsFolder)
         ReadGPFile()
         spFtpPwdEncrypted = EncryptFtpPassword(spFtpPwdVisible)
         If GP_LanguageChoise = 2 Then ReadLanguageFile(GP_DefaultLanguageFile, False)
@@ -48,7 +49,7 @@ Public Module M1
     End Sub
 
     ''' <summary>
-    ''' The race lists, equipment lists and national flags shipped beside the program (Data\...)
+    ''' The race lists, equipment lists, national flags and library draws shipped beside the program (Data\...)
     ''' go to the user's folders where a file of that name is not there yet; nothing is overwritten.
     ''' </summary>
     Private Sub CopyMissingFiles(ByVal DataFolder As String, ByVal ToFolder As String)

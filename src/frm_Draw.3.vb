@@ -31,7 +31,8 @@ Partial Public Class frm_Draw
             ' Create a new tbox_DrawNumber
             tbox2_DrawNumber(cKey(cS, cH, cL)) = New TextBox
             tbox2_DrawNumber(cKey(cS, cH, cL)).Name = cS & "." & cH & "." & cL
-            tbox2_DrawNumber(cKey(cS, cH, cL)).Size = New System.Drawing.Size(tbox2_DrawNumber_Width, tbox2_DrawNumber_Height)
+            ' 21 wide, the draw-number column ReDisplayDraw leaves left of the name box.
+            tbox2_DrawNumber(cKey(cS, cH, cL)).Size = New System.Drawing.Size(21, tbox2_DrawNumber_Height)
             tbox2_DrawNumber(cKey(cS, cH, cL)).Text = ""
             tbox2_DrawNumber(cKey(cS, cH, cL)).TextAlign = HorizontalAlignment.Right
             ' Bold is applied on top of the box's own default font family and size.

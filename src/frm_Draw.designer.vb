@@ -256,6 +256,7 @@ Partial Class frm_Draw
         '
         'rbtn_DrawModeNormalDraw
         '
+        Me.rbtn_DrawModeNormalDraw.AccessibleName = "NormalDraw"
         Me.rbtn_DrawModeNormalDraw.AutoSize = True
         Me.rbtn_DrawModeNormalDraw.TabStop = True
         Me.rbtn_DrawModeNormalDraw.UseVisualStyleBackColor = True
@@ -267,6 +268,7 @@ Partial Class frm_Draw
         '
         'rbtn_DrawModeSeeding
         '
+        Me.rbtn_DrawModeSeeding.AccessibleName = "Seeding"
         Me.rbtn_DrawModeSeeding.AutoSize = True
         Me.rbtn_DrawModeSeeding.TabStop = True
         Me.rbtn_DrawModeSeeding.UseVisualStyleBackColor = True
@@ -278,6 +280,7 @@ Partial Class frm_Draw
         '
         'rbtn_DrawModeIMGADraw
         '
+        Me.rbtn_DrawModeIMGADraw.AccessibleName = "IMGADraw"
         Me.rbtn_DrawModeIMGADraw.AutoSize = True
         Me.rbtn_DrawModeIMGADraw.TabStop = True
         Me.rbtn_DrawModeIMGADraw.UseVisualStyleBackColor = True

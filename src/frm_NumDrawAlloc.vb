@@ -64,7 +64,8 @@ Public Class frm_NumDrawAlloc
         Dim ItemIndex As Integer
 
         ' Get the draw numbers from the development
-        For Phase = 1 To comp.NumSessions
+        ' Session 1 holds each draw number once, as in the caller's dictionary.
+        For Phase = 1 To 1
             For Heat = 1 To comp.NumHeats(Phase)
                 For Lane = 1 To comp.NumLines(Phase, Heat)
                     ' Each draw number is expected once. A repeat would give it two rows that

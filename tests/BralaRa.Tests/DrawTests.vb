@@ -64,6 +64,22 @@ Public Class DrawTests
         Return c.Text & " " & String.Join(" ", c.Controls.Cast(Of Control).Select(Function(x) AllTexts(x)))
     End Function
 
+    Private Shared ReadOnly Hidden As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ''' <summary>The Draw screen as The Draw menu opens it on the competition as saved.</summary>
+    Private Shared Function OpenDrawScreen() As frm_Draw
+        M3.WriteCompFile(M12.sp_CompFileName)
+        ScoreSheetTests.MakeMainWindow()
+        M12.sp_ActiveFormNum = 0
+        M11.F0.UpdateMainMenuItems9()
+        M11.F0.MainMenuStrip.Items.Find("M4", True)(0).PerformClick()
+        Return CType(M11.Frm(1, 4), frm_Draw)
+    End Function
+
+    Private Shared Function Ctl(Of T As Control)(f As frm_Draw, name As String) As T
+        Return CType(GetType(frm_Draw).GetProperty(name, Hidden).GetValue(f), T)
+    End Function
+
     <Fact>
     Public Sub DrawIsSavedAndComesBackWhenTheCompetitionIsOpenedAgain()
         MakeCompetition()
@@ -131,6 +147,87 @@ Public Class DrawTests
         Assert.Contains("Eva Lund -- Gry Nes", all)
         Assert.Contains("Finn Moe", all)
         Assert.True(File.Exists(pdf.Replace("\", "/")))
+    End Sub
+
+    <Fact>
+    Public Sub SeedingMixMadeOnTheDrawScreenIsSavedAndComesBack()
+        MakeCompetition()
+        Dim f = OpenDrawScreen()
+        Dim seeding = Ctl(Of RadioButton)(f, "rbtn_DrawModeSeeding")
+        seeding.Checked = True                   'a mouse click checks it, then MouseClick runs
+        GetType(frm_Draw).GetMethod("rbtn_DrawMode_MouseClick", Hidden).Invoke(f, {seeding, EventArgs.Empty})
+        Dim mix = Ctl(Of Button)(f, "btn_DrawAllSessions")
+        Dim caption = mix.Text
+        ScoreSheetTests.AnsweredOK(Sub() mix.PerformClick())
+        Dim saved = M12.spCompFolder & M12.sp_CompFileName
+        M11.F0.Close()
+
+        M3b.Comp.ClearComp460x()
+        M3b.Comp.ReadComp460x(saved)
+        Dim session1 = From h In {1, 2} From l In Enumerable.Range(1, M3b.Comp.NumLines(1, h)) Select M3b.Comp.DrawName(1, h, l)
+        Assert.Equal("Mix the Heat(s)", caption)
+        Assert.Equal("Seeding", M3b.Comp.DrawMode)
+        Assert.Equal(Names, session1.OrderBy(Function(n) n))
+    End Sub
+
+    <Fact>
+    Public Sub ImgaDrawNumbersShowBesideTheNamesAndAreAllocatedOncePerNumber()
+        MakeCompetition()
+        TakeLibraryDraw()
+        M3b.Comp.DrawMode = "IMGADraw"           'as Select a High Quality Draw leaves an IMGA draw
+        For s As Integer = 1 To 2
+            For h As Integer = 1 To 2
+                For l As Integer = 1 To M3b.Comp.NumLines(s, h)
+                    M3b.Comp.DrawNumber(s, h, l) = M13.SD.Draw(s, h, l)
+                    M3b.Comp.Draw(s, h, l) = ""
+                Next
+            Next
+        Next
+        Dim f = OpenDrawScreen()
+        Dim number = CType(f.Controls.Find("1.1.1", True).First(Function(c) c.Text = "1"), TextBox)
+        Dim name = CType(f.Controls.Find("1.1.1", True).First(Function(c) c IsNot number AndAlso TypeOf c Is TextBox), TextBox)
+        Dim numbers As New SortedDictionary(Of Integer, String)   'as Allocate Names hands them over
+        For h As Integer = 1 To 2
+            For l As Integer = 1 To M3b.Comp.NumLines(1, h)
+                numbers.Add(M3b.Comp.DrawNumber(1, h, l), M3b.Comp.Draw(1, h, l))
+            Next
+        Next
+        Dim rows As Integer
+        ScoreSheetTests.AnsweredOK(Sub()
+                                       Using d As New frm_NumDrawAlloc(numbers)
+                                           AddHandler d.Shown, Sub() rows = d.Controls.OfType(Of ComboBox).Count()
+                                           d.ShowDialog()
+                                       End Using
+                                   End Sub)
+        M11.F0.Close()
+
+        Assert.True(number.Right <= name.Left)
+        Assert.Equal(7, rows)
+    End Sub
+
+    <Fact>
+    Public Sub ShippedLibraryDrawsReachTheDrawsFolderAndSeatEveryRiderOncePerSession()
+        MakeCompetition()                        'the program started on an empty data folder
+        For n As Integer = 7 To 12
+            M3.ReadSavedDrawFile9(M13.SD, M12.spDrawsFolder & "High Quality Draw 1 (2 02 " & n.ToString("000") & " 0).dat")
+            For s As Integer = 1 To 2
+                Dim seated = From h In {1, 2} From l In Enumerable.Range(1, M13.SD.NumLines(h)) Select M13.SD.Draw(s, h, l)
+                Assert.Equal(Enumerable.Range(1, n), seated.OrderBy(Function(x) x))
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FewerHeatsThanTheLinesAllowAreRefused()
+        MakeCompetition()
+        M12.GP_MaxNumLines = 6                   'Start-up Parameters: at most 6 lines
+        Dim f = OpenDrawScreen()
+        Dim seen = ScoreSheetTests.AnsweredOK(Sub() GetType(frm_Draw).GetMethod("ProcessUserInputNumHeats", Hidden).Invoke(f, {"1"}))
+        Dim heats = Ctl(Of ComboBox)(f, "cbox_NumHeats").Text & " " & M3b.Comp.NumHeats(1) & " " & M3b.Comp.NumHeats(2)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(t) t.StartsWith("Maximum number of Lines exeeded."))
+        Assert.Equal("2 2 2", heats)
     End Sub
 
 End Class
