@@ -1,4 +1,6 @@
+Imports System.Reflection
 Imports System.Windows.Forms
+Imports OfficeOpenXml
 Imports BralaRa
 Imports BralaRa.M3b
 
@@ -11,6 +13,7 @@ Public Class ScoreSheetTests
     ''' </summary>
     Public Shared Sub MakeCompWithDraw()
         M12.spAppData = TempFolder()
+        M12.GP_PrintFolder_FD = M12.spAppData & "\Prints\" : M12.GP_BackupFolder_FD = M12.spAppData & "\Backup\"
         M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
         Dialogs.Answered(Sub() M1.StartUp())
         Comp.ClearComp460x()
@@ -42,27 +45,39 @@ Public Class ScoreSheetTests
         M3.WriteCompFile(M12.sp_CompFileName)
     End Sub
 
-    ''' <summary>The main window as Sub Main makes it.</summary>
+    ''' <summary>The main window as Sub Main makes it, with the competition opened from File > Open Competition.</summary>
     Public Shared Sub MakeMainWindow()
         M11.F0 = New frm_Start
         M11.MyMdiClient = M11.F0.Controls.OfType(Of MdiClient)().First()
         M11.F0.Show()
+        Dim openComp = CType(GetType(frm_Start).GetProperty("tsmi_File_OpenComp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(M11.F0), ToolStripMenuItem)
+        AnsweredOK(Sub() openComp.PerformClick())
     End Sub
 
     ''' <summary>
     ''' Like Dialogs.Answered, but a window with an enabled OK (or Yes - Save) button gets it clicked,
-    ''' as a user accepting each step does; other windows but the main window are closed.
+    ''' as a user accepting each step does; other windows but the main window are closed. Empty
+    ''' text boxes get the typed text first (an input box's answer).
     ''' </summary>
-    Public Shared Function AnsweredOK(action As Action) As List(Of String)
+    Public Shared Function AnsweredOK(action As Action, Optional typed As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
+        Dim clicked As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f Is M11.F0 OrElse f.IsMdiChild Then Continue For
-                                   Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text.StartsWith("Yes")))
-                                   seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
-                                   If ok IsNot Nothing Then ok.PerformClick() Else f.Close()
+                               ' Only the topmost window: the others wait under its modal loop.
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x IsNot M11.F0 AndAlso Not x.IsMdiChild)
+                               If f Is Nothing Then Return
+                               Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
+                               seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
+                               For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
+                                   lb.SelectedIndex = 0
                                Next
+                               If typed IsNot Nothing Then
+                                   For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) x.Enabled AndAlso Not x.ReadOnly AndAlso x.Text = "")
+                                       tb.Text = typed
+                                   Next
+                               End If
+                               If ok IsNot Nothing AndAlso clicked.Add(f) Then f.BeginInvoke(New Action(AddressOf ok.PerformClick)) Else f.Close()
                            End Sub
         t.Start()
         Try
@@ -74,6 +89,56 @@ Public Class ScoreSheetTests
         Return seen
     End Function
 
+    Private Shared Function Member(o As Object, name As String) As Object
+        Const flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+        Dim fi = o.GetType().GetField(name, flags)
+        Return If(fi IsNot Nothing, fi.GetValue(o), o.GetType().GetProperty(name, flags).GetValue(o))
+    End Function
+
+    ''' <summary>Runs a private handler of a form as its button or box would.</summary>
+    Public Shared Sub Handle(o As Object, handler As String, sender As Object)
+        o.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(o, {sender, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Points per session, race and line as the referee gives them (line order of each heat).</summary>
+    Private Shared ReadOnly Points As Integer()()() = {
+        Nothing,
+        New Integer()() {Nothing, New Integer() {0, 4, 3, 2, 1}, New Integer() {0, 4, 3, 2, 1}},
+        New Integer()() {Nothing, New Integer() {0, 1, 2, 4, 3}, New Integer() {0, 1, 2, 3, 4}},
+        New Integer()() {Nothing, New Integer() {0, 3, 4, 2, 1}, New Integer() {0, 4, 2, 3, 1}}}
+
+    ''' <summary>Types one race's points into the score sheet, box by box (-1 leaves it empty), and clicks its Close Race.</summary>
+    Public Shared Sub EnterRace(oss As frm_OSS, r As Integer, pts As Integer())
+        Dim boxes = CType(Member(oss, "tbox_RRE"), TextBox(,))
+        For l = 1 To 4
+            Handle(oss, "Handler_tbox_RRE_GotFocus", boxes(r, l))
+            boxes(r, l).Text = If(pts(l) < 0, "", CStr(pts(l)))
+            Handle(oss, "Handler_tbox_RRE_LostFocus", boxes(r, l))
+        Next
+        CType(Member(oss, "btn_CloseRace"), Button())(r).PerformClick()
+    End Sub
+
+    ''' <summary>Plays sessions 1..last: opens the heat (the final by its Open button), enters both races, closes the heat typing 'CLOSE'.</summary>
+    Public Shared Sub PlaySessions(oss As frm_OSS, last As Integer)
+        For s = 1 To last
+            Dim sess = s
+            AnsweredOK(Sub()
+                           Handle(oss, "Handler_btn_Session_Click", New Button With {.Name = CStr(sess)})
+                           If sess = 3 Then CType(Member(oss, "btn_OpenHeat"), Button).PerformClick()
+                           EnterRace(oss, 1, Points(sess)(1))
+                           EnterRace(oss, 2, Points(sess)(2))
+                           CType(Member(oss, "btn_CloseHeat"), Button).PerformClick()
+                       End Sub, "CLOSE")
+        Next
+    End Sub
+
+    Public Shared Function OpenScoreSheets() As frm_OSS
+        MakeCompWithDraw()
+        MakeMainWindow()
+        AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
+        Return CType(M11.Frm(1, 5), frm_OSS)
+    End Function
+
     Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
@@ -82,7 +147,6 @@ Public Class ScoreSheetTests
     Public Sub OpeningTheScoreSheetsTakesTheDrawAndTheRacesIntoTheScoreSheets()
         MakeCompWithDraw()
         MakeMainWindow()
-        M11.F0.UpdateMainMenuItems9()
         AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
         Dim saved = File.ReadAllLines(M12.spCompFolder & M12.sp_CompFileName)
         M11.F0.Close()
@@ -90,6 +154,158 @@ Public Class ScoreSheetTests
         Assert.Contains("OssDraw, Key=2.1.1, Value=u4", saved)
         Assert.Contains("OsxRaces, Key=1.1.2, Value=Founders Race", saved)
         Assert.Contains("OssNumLines, Key=1.1, Value=4", saved)
+    End Sub
+
+    <Fact>
+    Public Sub PlayedToTheFinalAllResultsGoToExcel()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 3)
+        AnsweredOK(Sub() Handle(oss, "btn_PrintAllResultsExcel_Click", Nothing))
+        Dim workbook = M12.spFullPrintFolderName.Replace("\", "/") & "Race Results.xlsx"
+        M11.F0.Close()
+
+        Using xl As New ExcelPackage(New FileInfo(workbook))
+            Dim s2 = xl.Workbook.Worksheets(2)
+            Assert.Equal("Session 2, Heat 1", s2.Cells("B10").Text)
+            Assert.Equal("Alpha", s2.Cells("B16").Text)
+            Assert.Equal("15", s2.Cells("I16").Text)
+            Dim final = xl.Workbook.Worksheets(3)
+            Assert.Equal("Alpha", final.Cells("B13").Text)
+            Assert.Equal("7", final.Cells("G13").Text)
+            Assert.Equal("1", final.Cells("H13").Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAHeatWithAutoUploadSendsTheResultsToTheFtpServer()
+        Dim oss = OpenScoreSheets()
+        Dim served = TempFolder()
+        Using ftp = Process.Start(New ProcessStartInfo("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p 2121 -w -d " & served) With {.UseShellExecute = False})
+            Try
+                Threading.Thread.Sleep(1500)
+                ' as File > Start-up Parameters saves them
+                M12.spFtpPublicPath = "ftp://127.0.0.1:2121/" : M12.GP_Country = "Norway"
+                Dim tick As New Timer With {.Interval = 100}
+                AddHandler tick.Tick, Sub()
+                                          Dim sw = Application.OpenForms.OfType(Of frm_OSSswitches).FirstOrDefault()
+                                          If sw Is Nothing Then Return
+                                          tick.Stop()
+                                          CType(sw.Controls.Find("chbox_AutoUploadCurHeat", True)(0), CheckBox).Checked = True
+                                          sw.BeginInvoke(New Action(AddressOf CType(sw.Controls.Find("btn_OK", True)(0), Button).PerformClick))
+                                      End Sub
+                tick.Start()
+                Handle(oss, "btn_OssSwitches_Click", Nothing)
+                PlaySessions(oss, 1)
+                Dim folder = Path.Combine(served, "Norway", M12.sp_CompID)
+                Dim waited = Stopwatch.StartNew()
+                While waited.ElapsedMilliseconds < 15000 AndAlso Not (File.Exists(Path.Combine(folder, "DetailedResults.txt")) AndAlso File.Exists(Path.Combine(folder, "LastHeat.txt")))
+                    Application.DoEvents() : Threading.Thread.Sleep(50)
+                End While
+                Threading.Thread.Sleep(300)
+                M11.F0.Close()
+
+                Dim detailed = File.ReadAllLines(Path.Combine(folder, "DetailedResults.txt"))
+                Assert.Contains("Session 1", detailed)
+                Assert.Equal({"Alpha", "Bravo", "Charlie", "Delta", "4", "3", "2", "1"}, detailed.SkipWhile(Function(x) x <> "Alpha").Take(8))
+                Assert.Contains("Flag Race", File.ReadAllLines(Path.Combine(folder, "LastHeat.txt")))
+            Finally
+                ftp.Kill()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SessionSummaryPrintShowsTheCarriedForwardAndGrandTotals()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 2)
+        AnsweredOK(Sub() Handle(oss, "btn_PrintSession2_Click", Nothing))
+        Dim pdf = M12.spFullPrintFolderName.Replace("\", "/") & "Results Session 2.pdf"
+        M11.F0.Close()
+
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        Assert.Matches("1\)\s+Alpha\s+7\s+8\s+15", text)
+        Assert.Matches("4\)\s+Delta\s+2\s+2\s+4", text)
+    End Sub
+
+    ''' <summary>
+    ''' Score Sheet Corrections > Points, each step answered as a user does: line 4's first race of
+    ''' the given session from 1 to 0, saved, closed.
+    ''' </summary>
+    Private Shared Function CorrectPoint(oss As frm_OSS, session As Integer) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x IsNot M11.F0 AndAlso Not x.IsMdiChild)
+                               If f Is Nothing OrElse "done".Equals(f.Tag) Then Return
+                               f.Tag = "done"
+                               seen.Add(f.Text)
+                               Dim click = Sub(b As Object) f.BeginInvoke(New Action(AddressOf CType(b, Button).PerformClick))
+                               If TypeOf f Is frm_ChOss0 Then
+                                   click(Member(f, "btn_ChangePoints"))
+                               ElseIf TypeOf f Is frm_ChOss3 Then
+                                   f.BeginInvoke(New Action(Sub()
+                                                                Handle(f, "Handler_btn_Session_Click", CType(Member(f, "btn_Session"), Button())(session))
+                                                                Handle(f, "Handler_tbox_RRE_Click", CType(Member(f, "tbox_RRE"), TextBox(,))(1, 4))
+                                                                CType(Member(f, "btn_Save"), Button).PerformClick()
+                                                                CType(Member(f, "btn_Close"), Button).PerformClick()
+                                                            End Sub))
+                               ElseIf TypeOf f Is frm_ChOss3Upd Then
+                                   f.Controls.OfType(Of M9.NumbersOnlyTextBox).First().Text = "0"
+                                   click(Member(f, "btn_OK"))
+                               Else
+                                   Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK" OrElse b.Text.StartsWith("Yes"))
+                                   If ok IsNot Nothing Then click(ok) Else f.Close()
+                               End If
+                           End Sub
+        t.Start()
+        Try
+            Handle(oss, "btn_ScoreSheetCorrections_Click", Nothing)
+        Finally
+            t.Stop()
+        End Try
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub ACorrectedFinalPointComesBackInTheScoreSheets()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 3)
+        CorrectPoint(oss, 3)
+        Dim saved = File.ReadAllLines(M12.spCompFolder & M12.sp_CompFileName)
+        Dim point = M3b.Comp.OssRRE(3, 1, 1, 4), total = M3b.Comp.OssTotal(3, 1, 4)
+        M11.F0.Close()
+
+        Assert.Equal("0", point)
+        Assert.Equal("1", total)
+        Assert.Contains("OssRRE, Key=u4.3.1, Value=0", saved)
+    End Sub
+
+    <Fact>
+    Public Sub SessionPointsCannotBeCorrectedOnceTheFinalHasStarted()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 3)
+        Dim seen = CorrectPoint(oss, 1)
+        Dim point = M3b.Comp.OssRRE(1, 1, 1, 4)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(x) x.StartsWith("This Function is Disabled"))
+        Assert.Equal("1", point)
+    End Sub
+
+    <Fact>
+    Public Sub ARaceWithAnEmptyBoxIsNotClosed()
+        Dim oss = OpenScoreSheets()
+        Dim seen = AnsweredOK(Sub()
+                                  Handle(oss, "Handler_btn_Session_Click", New Button With {.Name = "1"})
+                                  EnterRace(oss, 1, New Integer() {0, 4, 3, -1, 1})
+                              End Sub)
+        Dim status = M3b.Comp.OssRS(1, 1, 1)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(x) x.StartsWith("Points are missing."))
+        Assert.NotEqual(M14.RaceStatus.Closed, status)
     End Sub
 
 End Class
