@@ -69,7 +69,9 @@ Public Class DrawTests
     ''' <summary>The Draw screen as The Draw menu opens it on the competition as saved.</summary>
     Private Shared Function OpenDrawScreen() As frm_Draw
         M3.WriteCompFile(M12.sp_CompFileName)
-        ScoreSheetTests.MakeMainWindow()
+        M11.F0 = New frm_Start
+        M11.MyMdiClient = M11.F0.Controls.OfType(Of MdiClient)().First()
+        M11.F0.Show()
         M12.sp_ActiveFormNum = 0
         M11.F0.UpdateMainMenuItems9()
         M11.F0.MainMenuStrip.Items.Find("M4", True)(0).PerformClick()
