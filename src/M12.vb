@@ -194,7 +194,7 @@ Partial Public Module M12
         spLanguageFolder = spAppData & "\Languages\"
         spPrintLanguageFolder = spAppData & "\PrintLanguages\"
         spDrawsFolder = spAppData & "\Draws\"
-        spNationalFlagsFolder = spAppData & "\NationalFlags\"
+        spNationalFlagsFolder = Path.Combine(spAppData, "NationalFlags") & Path.DirectorySeparatorChar
         spOfficialLogosFolder = spAppData & "\OfficialLogos\"
         spLogDir = spAppData & "\Log\"
         For Each Folder As String In {spSystemFolder, spCompFolder, spRacesFolder, spRaceListFolder, spEquipmentFolder,

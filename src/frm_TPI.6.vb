@@ -21,33 +21,33 @@ Partial Public Class frm_TPI
     ''' <summary>
     ''' Per-rider selection flags, indexed by the numeric suffix of the control name.
     ''' </summary>
-    Private tbox2_RiderName_ExecuteCode2() As Boolean
-    Private tbox2_RiderClub_ExecuteCode2() As Boolean
-    Private tbox2_RiderLicence_ExecuteCode2() As Boolean
-    Private tbox2_RiderAge_ExecuteCode2() As Boolean
-    Private tbox2_RiderPhone_ExecuteCode2() As Boolean
-    Private tbox2_RiderEmail_ExecuteCode2() As Boolean
-    Private tbox2_RiderHeight_ExecuteCode2() As Boolean
-    Private tbox2_RiderWeight_ExecuteCode2() As Boolean
-    Private tbox2_PonyName_ExecuteCode2() As Boolean
-    Private tbox2_PonyLicence_ExecuteCode2() As Boolean
-    Private tbox2_PonyAge_ExecuteCode2() As Boolean
-    Private tbox2_PonyHeight_ExecuteCode2() As Boolean
-    Private tbox2_PonySex_ExecuteCode2() As Boolean
-    Private tbox2_PonyOwner_ExecuteCode2() As Boolean
-    Private tbox2_ParentName_ExecuteCode2() As Boolean
-    Private tbox2_ParentPhone_ExecuteCode2() As Boolean
-    Private tbox2_ParentEmail_ExecuteCode2() As Boolean
-    Private tbox2_GroomName_ExecuteCode2() As Boolean
-    Private tbox2_GroomPhone_ExecuteCode2() As Boolean
-    Private tbox2_GroomEmail_ExecuteCode2() As Boolean
-    Private tbox2_ArenaPartyName_ExecuteCode2() As Boolean
-    Private tbox2_ArenaPartyClub_ExecuteCode2() As Boolean
-    Private tbox2_AssRefName_ExecuteCode2() As Boolean
-    Private tbox2_AssRefClub_ExecuteCode2() As Boolean
-    Private tbox2_AssRefLevel_ExecuteCode2() As Boolean
-    Private tbox2_AssRefAge_ExecuteCode2() As Boolean
-    Private tbox2_Nationality_ExecuteCode2() As Boolean
+    Private tbox2_RiderName_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderClub_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderLicence_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderAge_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderPhone_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderEmail_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderHeight_ExecuteCode2(5) As Boolean
+    Private tbox2_RiderWeight_ExecuteCode2(5) As Boolean
+    Private tbox2_PonyName_ExecuteCode2(5) As Boolean
+    Private tbox2_PonyLicence_ExecuteCode2(5) As Boolean
+    Private tbox2_PonyAge_ExecuteCode2(5) As Boolean
+    Private tbox2_PonyHeight_ExecuteCode2(5) As Boolean
+    Private tbox2_PonySex_ExecuteCode2(5) As Boolean
+    Private tbox2_PonyOwner_ExecuteCode2(5) As Boolean
+    Private tbox2_ParentName_ExecuteCode2(5) As Boolean
+    Private tbox2_ParentPhone_ExecuteCode2(5) As Boolean
+    Private tbox2_ParentEmail_ExecuteCode2(5) As Boolean
+    Private tbox2_GroomName_ExecuteCode2(5) As Boolean
+    Private tbox2_GroomPhone_ExecuteCode2(5) As Boolean
+    Private tbox2_GroomEmail_ExecuteCode2(5) As Boolean
+    Private tbox2_ArenaPartyName_ExecuteCode2(2) As Boolean
+    Private tbox2_ArenaPartyClub_ExecuteCode2(2) As Boolean
+    Private tbox2_AssRefName_ExecuteCode2(2) As Boolean
+    Private tbox2_AssRefClub_ExecuteCode2(2) As Boolean
+    Private tbox2_AssRefLevel_ExecuteCode2(2) As Boolean
+    Private tbox2_AssRefAge_ExecuteCode2(2) As Boolean
+    Private tbox2_Nationality_ExecuteCode2(5) As Boolean
     Private tbox2_AddInfo_ExecuteCode2 As Boolean
 
     ''' <summary>
