@@ -77,7 +77,7 @@ Partial Public Class frm_TPI
 
                 ' The page width, height and text-field origin used below come from this call,
                 ' once per page.
-                DefinePaper2(laPage, "Portrait", lnPageWidth, lnPageHeight, lnTextFieldXPos, lnTextFieldYPos)
+                DefinePaper2(laPage, "Portrait", lnPageWidth, lnPageHeight, lnTextFieldYPos, lnTextFieldXPos)
 
                 lnCurrLine = 0
                 lnCurrPage = lnCurrPage + 1
