@@ -14,6 +14,7 @@ Public Class UnitTests
         Comp.ClearComp460x()
         M12.sp_CompID = "Comp20250401120000000"
         M12.sp_CompFileName = M12.sp_CompID & "_Spring Cup_Arena_20250401.dat"
+        M12.GP_PrintFolder = M12.spAppData & "\Prints\"
         M12.spFullPrintFolderName = M12.GP_PrintFolder & M12.sp_CompID & "_Spring Cup_Arena_20250401\"
         Comp.ID = M12.sp_CompID : Comp.Name = "Spring Cup" : Comp.Location = "Arena" : Comp.Duration = "2025"
         Comp.Type = type : Comp.NumSessions = 1
@@ -197,6 +198,162 @@ Public Class UnitTests
         Assert.Equal("TeamAR1Grade", Comp.AssRefLevel(alpha, 1))
         Assert.Contains("single.xlsx", messages(7))
         M11.F0.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs program code while a timer answers each window but the main window and the screens in
+    ''' it: answer(form) may fill the window and returns True when it handled it; otherwise its OK
+    ''' (or Yes - Save, Open) button is clicked, or it is closed. Returns the windows' texts.
+    ''' </summary>
+    Private Shared Function AnsweredWith(ByVal action As Action, ByVal answer As Func(Of Form, Boolean)) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If f Is M11.F0 OrElse f.IsMdiChild OrElse Not f.Visible OrElse Not f.Enabled Then Continue For
+                                   seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
+                                   If answer(f) Then Continue For
+                                   Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text.StartsWith("Yes") OrElse b.Text = "Open"))
+                                   If ok IsNot Nothing Then f.BeginInvoke(New Action(AddressOf ok.PerformClick)) Else f.BeginInvoke(New Action(AddressOf f.Close))
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>Units added on the open screen as the list reader adds them (a new id, a name,
+    ''' rider 1), saved, and unit 1 shown.</summary>
+    Private Shared Sub AddUnits(ByVal f As frm_TPI, ParamArray names() As String)
+        For Each n In names
+            Dim id = Comp.NextFreeUnitID()
+            Comp.AddNewUniqueUnitID(id)
+            Comp.UnitName(id) = n
+            Comp.RiderName(id, 1) = n & " rider"
+        Next
+        M3.WriteCompFile(M12.sp_CompFileName)
+        Run(f, "CreateTpiButtonPanel")
+        Run(f, "Handler_btn_TpiNum_GotFocus", f.Controls.Find("1", True).OfType(Of Button).First(), EventArgs.Empty)
+    End Sub
+
+    Private Shared Function SavedLines() As String()
+        Return System.IO.File.ReadAllLines(M12.spCompFolder & M12.sp_CompFileName)
+    End Function
+
+    <Fact>
+    Public Sub ARiderTypedOnTheScreenAndAUnitMovedAreSavedInTheCompetitionFile()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        AddUnits(f, "Alpha", "Bravo", "Charlie")
+        Dim rider2 = CType(f.Controls.Find("RiderName.2", True)(0), TextBox)
+
+        Run(f, "CommonHandler_tbox_SubData_MouseDown", rider2, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        rider2.Text = "Berit"
+        Run(f, "CommonHandler_tbox_SubData_Leave", rider2, EventArgs.Empty)
+        AnsweredWith(Sub() Run(f, "ProcessUserInputMoveTPI", 3),
+                     Function(w)
+                         If TypeOf w IsNot frm_MoveTPI Then Return False
+                         Dim pos = AllControls(w).OfType(Of ComboBox).First()
+                         If pos.Items.Count = 0 Then Return True
+                         If pos.SelectedIndex < 0 Then pos.SelectedIndex = 0
+                         Return False
+                     End Function)
+        Dim saved = SavedLines()
+        M11.F0.Close()
+
+        Assert.Contains("RiderName, Key=u1.2, Value=Berit", saved)
+        Assert.Equal({"u3", "u1", "u2"}, saved.Where(Function(l) l.StartsWith("UnitID,")).Select(Function(l) l.Split("="c).Last()).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MovingAUnitWithNoNewPositionChosenKeepsTheDialogOpenAndTheOrder()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        AddUnits(f, "Alpha", "Bravo")
+        Dim tries = 0
+
+        Dim seen = AnsweredWith(Sub() Run(f, "ProcessUserInputMoveTPI", 2),
+                                Function(w)
+                                    If TypeOf w IsNot frm_MoveTPI Then Return False
+                                    tries += 1
+                                    If tries = 1 Then Return False
+                                    CType(w, frm_MoveTPI).DialogResult = DialogResult.Cancel
+                                    Return True
+                                End Function)
+        Dim first = Comp.UnitIdFromIndex(1, 1)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(s) s.StartsWith("Invalied Values"))
+        Assert.Equal("u1", first)
+    End Sub
+
+    ''' <summary>A list of units, one a row under a header (.xls, Spreadsheet::WriteExcel).</summary>
+    Private Shared Function WriteUnitList(ByVal rows As String) As String
+        Dim file = Path.Combine(TempFolder(), "list.xls")
+        Dim script = "use Spreadsheet::WriteExcel; my $wb = Spreadsheet::WriteExcel->new($ARGV[0]); my $ws = $wb->add_worksheet('List'); my $r = 0;" &
+                     "for my $line (split /;/, $ARGV[1]) { my $c = 0; for my $v (split /,/, $line, -1) { $ws->write($r, $c++, $v) } $r++ } $wb->close();"
+        Dim scriptFile = Path.Combine(TempFolder(), "list.pl")
+        System.IO.File.WriteAllText(scriptFile, script)
+        Process.Start(New ProcessStartInfo("perl", """" & scriptFile & """ """ & file & """ """ & rows & """") With {.UseShellExecute = False}).WaitForExit()
+        Return file
+    End Function
+
+    <Fact>
+    Public Sub ReadingTeamsFromAListAddsEachRowWithItsTrainerRidersAndPonies()
+        MakeComp("Team")
+        Dim list = WriteUnitList("Team,Colour,Trainer,Rider 1,Pony 1,Rider 2,Pony 2;Delta,Yellow,Tom,Dan,Dusty,Dora,Daisy;Echo,Purple,Una,Eli,Ember,,;,,,,;Late,,,,")
+        Dim f = OpenUnitScreen()
+
+        ' The file dialog's window is not among the open forms: it is reached through the dialog.
+        Dim ofd = CType(f.GetType().GetProperty("ofd_ReadUKSheet", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), FileDialog)
+        Dim ofdForm = CType(GetType(FileDialog).GetField("form", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ofd), Form)
+        AnsweredWith(Sub() CType(f.Controls.Find("btn_ReadUKForm", True)(0), Button).PerformClick(),
+                     Function(w)
+                         If TypeOf w Is frm_UKread Then
+                             w.Controls.OfType(Of CheckBox)().Where(Function(c) c.Name Like "#" AndAlso CInt(c.Name) <= 7).ToList().ForEach(Sub(c) c.Checked = True)
+                             AllControls(w).OfType(Of CheckBox)().First(Function(c) c.Text.StartsWith("Use Header")).Checked = True
+                         End If
+                         If ofdForm.Visible Then
+                             AllControls(ofdForm).OfType(Of ComboBox)().First(Function(c) c.Text = "OpenFileDialog1").Text = list
+                             ofdForm.BeginInvoke(New Action(AddressOf AllControls(ofdForm).OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick))
+                         End If
+                         Return False
+                     End Function)
+
+        Assert.Equal(2, Comp.TotNumTPIs)
+        Dim delta = UnitNamed("Delta")
+        Assert.Equal("Yellow", Comp.RidingColor(delta))
+        Assert.Equal("Tom", Comp.TrainerName(delta))
+        Assert.Equal("Dora", Comp.RiderName(delta, 2))
+        Assert.Equal("Daisy", Comp.PonyName(delta, 2))
+        Assert.Equal("Ember", Comp.PonyName(UnitNamed("Echo"), 1))
+        Assert.Contains("UnitName, Key=" & delta & ", Value=Delta", SavedLines())
+        M11.F0.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TheShortListPrintsEachUnitNameOnThePage()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        AddUnits(f, "Alpha", "Bravo")
+
+        AnsweredWith(Sub() Run(f, "btn_PrintShort_Click", f, EventArgs.Empty), Function(w) False)
+        Dim pdf = M12.spFullPrintFolderName & "Short list.pdf"
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf.Replace("\", "/") & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        M11.F0.Close()
+
+        Assert.Matches("(?s)Registrated teams.*Alpha\s+Bravo\s+SyveVel", text)
     End Sub
 
 End Class
