@@ -62,11 +62,13 @@ Public Class ScoreSheetTests
     Public Shared Function AnsweredOK(action As Action, Optional typed As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim clicked As New HashSet(Of Form)
+        Dim waited As New HashSet(Of Form)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                ' Only the topmost window: the others wait under its modal loop.
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x IsNot M11.F0 AndAlso Not x.IsMdiChild)
                                If f Is Nothing Then Return
+                               If waited.Add(f) Then Return         'a new window fills its lists in Load/Shown first
                                Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
                                seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
                                For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
