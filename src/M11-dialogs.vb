@@ -8,10 +8,41 @@ End Module
 
 ''' <summary>
 ''' The upper left and right logo of the PDF headers, as short names (see LogoFullPathNameToDisplay).
+''' The default pair is kept in DefaultLogos.dat in spSystemFolder (left, then right), written on each change.
 ''' </summary>
 Public Class LogoPair
-    Public Left As String
-    Public Right As String
+    Private Const DefaultLogosFileName As String = "DefaultLogos.dat"
+    Private Logos() As String
+
+    Private Sub ReadOnce()
+        If Logos IsNot Nothing Then Exit Sub
+        Logos = {Nothing, Nothing}
+        If File.Exists(spSystemFolder & DefaultLogosFileName) Then File.ReadAllLines(spSystemFolder & DefaultLogosFileName).Take(2).ToArray().CopyTo(Logos, 0)
+    End Sub
+
+    Public Property Left As String
+        Get
+            ReadOnce()
+            Return Logos(0)
+        End Get
+        Set(ByVal value As String)
+            ReadOnce()
+            Logos(0) = value
+            File.WriteAllLines(spSystemFolder & DefaultLogosFileName, Logos.Select(Function(l) If(l, "")))
+        End Set
+    End Property
+
+    Public Property Right As String
+        Get
+            ReadOnce()
+            Return Logos(1)
+        End Get
+        Set(ByVal value As String)
+            ReadOnce()
+            Logos(1) = value
+            File.WriteAllLines(spSystemFolder & DefaultLogosFileName, Logos.Select(Function(l) If(l, "")))
+        End Set
+    End Property
 End Class
 
 ''' <summary>

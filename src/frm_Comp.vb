@@ -189,6 +189,8 @@ Public Class frm_Comp
         VerifyData()
         ' Set before writing, because the file holds the Form 1 section only for a saved form.
         Comp.FormIsSaved(FormNum) = True
+        ' A new competition takes the default logos (frm_LogoAdmin1: "automatically assigned to all new Competitions").
+        If sp_CompNotYetSaved1stTime Then Comp.UpperLeftLogo = DefaultLogos.Left : Comp.UpperRightLogo = DefaultLogos.Right
 
         sp_CompFileName = sp_CompID + sp_FileNameSeparator + Comp.Name + sp_FileNameSeparator + Comp.Location +
                           sp_FileNameSeparator + Format(dtp_StartDate.Value, "yyyyMMdd") + ".dat"

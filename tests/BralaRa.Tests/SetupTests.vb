@@ -129,6 +129,138 @@ Public Class SetupTests
         Assert.Contains("README.txt", opened)
     End Sub
 
+    <Fact>
+    Public Sub LogoChosenForTheCompetitionIsPrintedInTheHeader()
+        ScoreSheetTests.MakeCompWithDraw()
+        M12.spFullPrintFolderName = Path.Combine(M12.spAppData, "Prints") & "\"
+        Dim logo = Path.Combine(TempFolder(), "ClubLogo.png")
+        Using b As New Drawing.Bitmap(120, 60)
+            b.Save(logo, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        M11.DefaultLogos = New LogoPair
+        M11.DefaultLogos.Left = logo                'as File > Configure Logos > Default Logos saves it
+
+        Using f As New frm_LogoAdmin1 With {.AccessibleName = "ThisCompOnly"}   'This Competition Only
+            f.Show()
+            RunHandler(f, "btn_UseDefaultLogos_Click")
+            RunHandler(f, "btn_SaveClose_Click")
+        End Using
+        M3b.Comp.ClearComp460x()
+        M3b.Comp.ReadComp460x(M12.spCompFolder & M12.sp_CompFileName)
+        Using f As New frm_AnalyseDraw
+            Dialogs.Answered(Sub()
+                                 f.GetType().GetMethod("AnalyseDraw_Load", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                                 RunHandler(f, "btn_PrintDrawAnalyze_Click")
+                             End Sub)
+        End Using
+
+        Assert.Equal(logo, M3b.Comp.UpperLeftLogo)
+        Dim pdf = File.ReadAllText((M12.spFullPrintFolderName & "Draw Analysis.pdf").Replace("\", "/"), Text.Encoding.GetEncoding(28591))
+        Assert.Contains("/Subtype/Image", pdf)
+    End Sub
+
+    <Fact>
+    Public Sub DefaultLogosAreKeptForTheNextStartAndGoToANewCompetitionOnItsFirstSave()
+        StartUpInTempFolder()
+        M11.DefaultLogos = New LogoPair
+        M11.DefaultLogos.Left = "SecondaryOfficialLogos\club.png"
+        M11.DefaultLogos.Right = "/logos/host.png"
+        M11.DefaultLogos = New LogoPair              'the next start
+        Assert.Equal("SecondaryOfficialLogos\club.png", M11.DefaultLogos.Left)
+
+        ScoreSheetTests.MakeMainWindow()
+        RunHandler(M11.F0, "tsmi_FileCreateNewComp_Click")
+        Dim F = M11.Frm(1, 1)
+        Control(F, "tbox_CompName").Text = "Logo Cup"
+        Control(F, "tbox_CompPlace").Text = "Arena"
+        CType(Control(F, "rbtn_Team"), RadioButton).Checked = True
+        Dialogs.Answered(Sub() RunHandler(F, "btn_Save_Click"))
+        RunHandler(M11.F0, "tsmi_FileCloseComp_Click")
+        M11.F0.Dispose()
+
+        Dim saved = File.ReadAllText(Directory.GetFiles(M12.spCompFolder).Single())
+        Assert.Contains("UpperLeftLogo, Key=N/A, Value=SecondaryOfficialLogos\club.png", saved)
+        Assert.Contains("UpperRightLogo, Key=N/A, Value=/logos/host.png", saved)
+    End Sub
+
+    <Fact>
+    Public Sub LogoScreensRefuseASaveWithNoFileChosenOrNothingChanged()
+        StartUpInTempFolder()
+        Dim before = M11.ImportedLogos.NumImportedLogos
+        Dim shown As List(Of String)
+        Using f As New frm_LogoAdmin3
+            f.Show()
+            shown = Dialogs.Answered(Sub() RunHandler(f, "btn_SaveClose_Click"))
+        End Using
+        Assert.Contains(shown, Function(s) s.StartsWith("No Logo Selected"))
+        Assert.Equal(before, M11.ImportedLogos.NumImportedLogos)
+
+        M11.DefaultLogos = New LogoPair
+        Using f As New frm_LogoAdmin1 With {.AccessibleName = "Default"}
+            f.Show()
+            shown = Dialogs.Answered(Sub() RunHandler(f, "btn_SaveClose_Click"))
+            Assert.True(f.Visible)
+        End Using
+        Assert.Contains(shown, Function(s) s.StartsWith("No changes found"))
+        Assert.False(File.Exists(M12.spSystemFolder & "DefaultLogos.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub ChosenLanguageTextsShowOnTheCompetitionScreen()
+        StartUpInTempFolder()
+        File.WriteAllLines(M12.spLanguageFolder & "Norsk.dat", {"461", "Lagre", "Lukk", "Konkurranse", "Navn", "Sted"})
+        M12.GP_LanguageChoise = 2                     'the Language choice of the start-up parameters
+        M12.GP_DefaultLanguageFile = "Norsk.dat"
+        Dialogs.Answered(Sub() M3.WriteGPFile())
+        Try
+            Dialogs.Answered(Sub() M1.StartUp())
+            ScoreSheetTests.MakeMainWindow()
+            RunHandler(M11.F0, "tsmi_FileCreateNewComp_Click")
+            Dim F = M11.Frm(1, 1)
+            Assert.Equal("Konkurranse", Control(F, "lbl_Heading").Text)
+            Assert.Equal("Navn", Control(F, "lbl_CompName").Text)
+            Assert.Equal("Sted", Control(F, "lbl_CompPlace").Text)
+            Assert.Equal("Lagre", Control(F, "btn_Save").Text)
+            Assert.Equal(New M13.Language().F1_lbl_CompDate_Text, Control(F, "lbl_CompDate").Text)
+            RunHandler(M11.F0, "tsmi_FileCloseComp_Click")
+            M11.F0.Dispose()
+        Finally
+            M13.CurrentLanguage = New M13.Language
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeFromV3ConvertsRaceListsEquipmentRacesAndStartUpParameters()
+        StartUpInTempFolder()
+        Dim lists = M12.spRaceListFolder & "Team\21\Pony\"
+        Directory.CreateDirectory(lists.Replace("\", "/"))
+        File.WriteAllLines(lists & "MyList.dat", {"30", "2 3", "12", "3", "10", "4", "15"})
+        File.WriteAllLines(lists & "Example Race List.dat", {"30", "0 0"})
+        File.WriteAllLines(M12.spEquipmentFolder & "Equipment_Team_Pony.dat", {"30", "Old Cones"})
+        File.WriteAllLines(M12.spRacesFolder & "Races_ORG_Team_Int.dat", {"30", "Old Flag Race"})
+        M12.GP_RaceType = "Pony"
+        Dialogs.Answered(Sub() M3.WriteGPFile())
+
+        Using f As New frm_Conv34
+            f.Show()
+            Dialogs.Answered(Sub() RunHandler(f, "btn_Convert_Click"))
+        End Using
+        ' The log goes to My Documents (under Mono: the home folder, fixed at start); read, then removed.
+        Dim log = Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "* v3 - v4 convertion log.txt").Single()
+        Dim logged = File.ReadAllText(log)
+        File.Delete(log)
+
+        Assert.Contains("Renaming MyList.dat --> RLTP201C3A4F_MyList.dat", logged)
+
+        Assert.Equal({"30", "2 3", "12", "3", "10", "4", "15"}, File.ReadAllLines(M12.spRaceListFolder & "RLTP201C3A4F_MyList.dat"))
+        Assert.Single(Directory.GetFiles(M12.spRaceListFolder))
+        Assert.False(Directory.Exists((M12.spRaceListFolder & "Team").Replace("\", "/")))
+        Assert.Equal("Old Cones", File.ReadAllLines(M12.spEquipmentFolder & "Equ_Team_Pony.dat")(1))
+        Assert.Equal("Old Flag Race", File.ReadAllLines(M12.spRacesFolder & "Races_Team_Int.dat")(1))
+        Assert.Equal(M12.GP_RaceType_FD, File.ReadAllLines(M12.spSystemFolder & "GP.dat")(13))
+        Assert.False(File.Exists(M12.spSystemFolder & "LUCs.dat"))
+    End Sub
+
     Private Sub StartUpInTempFolder()
         M12.spAppData = TempFolder()
         M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
