@@ -66,7 +66,7 @@ Public Class ScoreSheetTests
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                ' Only the topmost window: the others wait under its modal loop.
-                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x IsNot M11.F0 AndAlso Not x.IsMdiChild)
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
                                If f Is Nothing Then Return
                                If waited.Add(f) Then Return         'a new window fills its lists in Load/Shown first
                                Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
@@ -239,7 +239,7 @@ Public Class ScoreSheetTests
         Dim seen As New List(Of String)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x IsNot M11.F0 AndAlso Not x.IsMdiChild)
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
                                If f Is Nothing OrElse "done".Equals(f.Tag) Then Return
                                f.Tag = "done"
                                seen.Add(f.Text)

@@ -210,7 +210,7 @@ Public Class UnitTests
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   If f Is M11.F0 OrElse f.IsMdiChild OrElse Not f.Visible OrElse Not f.Enabled Then Continue For
+                                   If TypeOf f Is frm_Start OrElse f.IsMdiChild OrElse Not f.Visible OrElse Not f.Enabled Then Continue For
                                    seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
                                    If answer(f) Then Continue For
                                    Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text.StartsWith("Yes") OrElse b.Text = "Open"))
