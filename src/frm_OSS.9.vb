@@ -379,6 +379,7 @@ Partial Public Class frm_OSS
     WeekdayDefault(0) = Comp.DefaultStartWeekday
     ReDim TimeDefault(0)
     TimeDefault(0) = Comp.DefaultStartTime
+    If TimeDefault(0).Year < (Now.Year - 110) Then TimeDefault(0) = Now.AddYears(-100)
     ReDim ArenaDefault(0)
     ArenaDefault(0) = Comp.DefaultArena
 
@@ -392,9 +393,9 @@ Partial Public Class frm_OSS
       For h = 1 To Comp.OssNumHeats(s)
         WeekdayHeat(s, h) = Comp.HeatStartWeekday(s, h)
         ' An unset DateTime (year 1) falls below this cut-off and is replaced by the start time of
-        ' session 1, heat 1.
+        ' session 1, heat 1 (itself by the default, which the pickers' range takes).
         If Comp.HeatStartTime(s, h).Year < (Now.Year - 110) Then
-          TimeHeat(s, h) = Comp.HeatStartTime(1, 1)
+          TimeHeat(s, h) = If(s = 1 And h = 1, TimeDefault(0), TimeHeat(1, 1))
         Else
           TimeHeat(s, h) = Comp.HeatStartTime(s, h)
         End If

@@ -61,4 +61,33 @@ Public Class RaceTests
         Assert.Equal(2, races.Items.Count)
     End Sub
 
+    <Fact>
+    Public Sub HeatDaysTimesAndArenasSetForTwoHeatsAreStoredInTheCompetitionAndItsFile()
+        Dim oss = ScoreSheetTests.OpenScoreSheets()
+        Const flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim typing As New Timer With {.Interval = 10}
+        AddHandler typing.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of frm_TimeArena)().FirstOrDefault()
+                                    If f Is Nothing Then Return
+                                    typing.Stop()
+                                    Dim fld = Function(n As String) GetType(frm_TimeArena).GetField(n, flags).GetValue(f)
+                                    CType(fld("chbox_UseArena"), CheckBox).Checked = True
+                                    Dim days = CType(fld("tbox_StartWeekDay"), TextBox(,)), times = CType(fld("dtp_StartDateTime"), DateTimePicker(,)), arenas = CType(fld("tbox_Arena"), TextBox(,))
+                                    days(1, 1).Text = "Saturday" : times(1, 1).Value = New DateTime(2025, 4, 5, 9, 30, 0) : arenas(1, 1).Text = "North"
+                                    days(2, 1).Text = "Sunday" : times(2, 1).Value = New DateTime(2025, 4, 6, 14, 15, 0) : arenas(2, 1).Text = "South"
+                                    CType(fld("btn_SaveAndClose"), Button).PerformClick()
+                                End Sub
+        typing.Start()
+        ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_OSS).GetProperty("btn_ConfAddHeatInfo", flags).GetValue(oss), Button).PerformClick())
+        typing.Dispose()
+        Dim saved = M12.spCompFolder & M12.sp_CompFileName
+
+        For Each reread In {False, True}
+            If reread Then M11.F0.Close() : M3b.Comp.ReadComp460x(saved)
+            Assert.Equal({"Saturday", "North", "Sunday", "South"}, {M3b.Comp.HeatStartWeekday(1, 1), M3b.Comp.HeatArena(1, 1), M3b.Comp.HeatStartWeekday(2, 1), M3b.Comp.HeatArena(2, 1)})
+            Assert.Equal(New TimeSpan(9, 30, 0), M3b.Comp.HeatStartTime(1, 1).TimeOfDay)
+            Assert.Equal(New TimeSpan(14, 15, 0), M3b.Comp.HeatStartTime(2, 1).TimeOfDay)
+        Next
+    End Sub
+
 End Class
