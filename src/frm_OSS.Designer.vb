@@ -397,6 +397,7 @@ Partial Class frm_OSS
         Me.lbl_PrintSession2.AutoSize = True
         Me.lbl_PrintSession2.Location = New System.Drawing.Point(110, 30)
         Me.lbl_PrintSession2.Name = "lbl_PrintSession2"
+        Me.lbl_PrintSession2.Visible = False
         Me.lbl_PrintSession2.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintSession2.TabIndex = 1
         Me.lbl_PrintSession2.Text = "Session 2"
@@ -406,6 +407,7 @@ Partial Class frm_OSS
         Me.lbl_PrintSession3.AutoSize = True
         Me.lbl_PrintSession3.Location = New System.Drawing.Point(210, 30)
         Me.lbl_PrintSession3.Name = "lbl_PrintSession3"
+        Me.lbl_PrintSession3.Visible = False
         Me.lbl_PrintSession3.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintSession3.TabIndex = 2
         Me.lbl_PrintSession3.Text = "Session 3"
@@ -415,6 +417,7 @@ Partial Class frm_OSS
         Me.lbl_PrintSession4.AutoSize = True
         Me.lbl_PrintSession4.Location = New System.Drawing.Point(310, 30)
         Me.lbl_PrintSession4.Name = "lbl_PrintSession4"
+        Me.lbl_PrintSession4.Visible = False
         Me.lbl_PrintSession4.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintSession4.TabIndex = 3
         Me.lbl_PrintSession4.Text = "Session 4"
@@ -424,6 +427,7 @@ Partial Class frm_OSS
         Me.lbl_PrintSemiFinal.AutoSize = True
         Me.lbl_PrintSemiFinal.Location = New System.Drawing.Point(410, 30)
         Me.lbl_PrintSemiFinal.Name = "lbl_PrintSemiFinal"
+        Me.lbl_PrintSemiFinal.Visible = False
         Me.lbl_PrintSemiFinal.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintSemiFinal.TabIndex = 4
         Me.lbl_PrintSemiFinal.Text = "Semi-Final"
@@ -433,6 +437,7 @@ Partial Class frm_OSS
         Me.lbl_PrintFinals1.AutoSize = True
         Me.lbl_PrintFinals1.Location = New System.Drawing.Point(510, 30)
         Me.lbl_PrintFinals1.Name = "lbl_PrintFinals1"
+        Me.lbl_PrintFinals1.Visible = False
         Me.lbl_PrintFinals1.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintFinals1.TabIndex = 5
         Me.lbl_PrintFinals1.Text = "Final"
@@ -442,6 +447,7 @@ Partial Class frm_OSS
         Me.lbl_PrintFinalsAll.AutoSize = True
         Me.lbl_PrintFinalsAll.Location = New System.Drawing.Point(610, 30)
         Me.lbl_PrintFinalsAll.Name = "lbl_PrintFinalsAll"
+        Me.lbl_PrintFinalsAll.Visible = False
         Me.lbl_PrintFinalsAll.Size = New System.Drawing.Size(90, 13)
         Me.lbl_PrintFinalsAll.TabIndex = 6
         Me.lbl_PrintFinalsAll.Text = "Both Finals"
@@ -459,6 +465,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintSession2.Location = New System.Drawing.Point(110, 60)
         Me.btn_PrintSession2.Name = "btn_PrintSession2"
+        Me.btn_PrintSession2.Visible = False
         Me.btn_PrintSession2.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintSession2.TabIndex = 8
         Me.btn_PrintSession2.Text = "Print"
@@ -468,6 +475,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintSession3.Location = New System.Drawing.Point(210, 60)
         Me.btn_PrintSession3.Name = "btn_PrintSession3"
+        Me.btn_PrintSession3.Visible = False
         Me.btn_PrintSession3.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintSession3.TabIndex = 9
         Me.btn_PrintSession3.Text = "Print"
@@ -477,6 +485,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintSession4.Location = New System.Drawing.Point(310, 60)
         Me.btn_PrintSession4.Name = "btn_PrintSession4"
+        Me.btn_PrintSession4.Visible = False
         Me.btn_PrintSession4.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintSession4.TabIndex = 10
         Me.btn_PrintSession4.Text = "Print"
@@ -486,6 +495,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintSemiFinal.Location = New System.Drawing.Point(410, 60)
         Me.btn_PrintSemiFinal.Name = "btn_PrintSemiFinal"
+        Me.btn_PrintSemiFinal.Visible = False
         Me.btn_PrintSemiFinal.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintSemiFinal.TabIndex = 11
         Me.btn_PrintSemiFinal.Text = "Print"
@@ -495,6 +505,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintFinals1.Location = New System.Drawing.Point(510, 60)
         Me.btn_PrintFinals1.Name = "btn_PrintFinals1"
+        Me.btn_PrintFinals1.Visible = False
         Me.btn_PrintFinals1.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintFinals1.TabIndex = 12
         Me.btn_PrintFinals1.Text = "Print"
@@ -504,6 +515,7 @@ Partial Class frm_OSS
         '
         Me.btn_PrintFinalsAll.Location = New System.Drawing.Point(610, 60)
         Me.btn_PrintFinalsAll.Name = "btn_PrintFinalsAll"
+        Me.btn_PrintFinalsAll.Visible = False
         Me.btn_PrintFinalsAll.Size = New System.Drawing.Size(90, 28)
         Me.btn_PrintFinalsAll.TabIndex = 13
         Me.btn_PrintFinalsAll.Text = "Print"

@@ -102,6 +102,10 @@ Partial Public Class frm_OSS
             CopyDrawAndRacesToOss()
             SaveDefaultMandentoryValues()
         End If
+        ' The rankings of rounds closed before the competition was reopened, as closing them made them.
+        For s = 1 To Comp.LastFinal
+            If Comp.SessionStatus(s) = "Closed" Then FindSessionResults(s)
+        Next s
     End Sub
 
     ''' <summary>
