@@ -7,11 +7,12 @@ Imports BralaRa.M3b
 Public Class ScoreSheetTests
 
     ''' <summary>
-    ''' A team competition of 2 sessions and 1 final, 4 teams in 1 heat, 2 races a session, saved
+    ''' A team competition of 2 sessions and 1 final, 4 teams in 1 heat (semi: 8 teams in 2 heats
+    ''' and a semi-final), 2 races a session, saved
     ''' the way the Competition, Races, Teams and Draw screens save it; the program started on an
     ''' empty data folder.
     ''' </summary>
-    Public Shared Sub MakeCompWithDraw()
+    Public Shared Sub MakeCompWithDraw(Optional semi As Boolean = False)
         M12.spAppData = TempFolder()
         M12.GP_PrintFolder_FD = M12.spAppData & "\Prints\" : M12.GP_BackupFolder_FD = M12.spAppData & "\Backup\"
         M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
@@ -21,22 +22,28 @@ Public Class ScoreSheetTests
         M12.sp_CompFileName = M12.sp_CompID & "_Spring Cup_Arena_2025"
         Comp.StartDate = Date.Today : Comp.EndDate = Date.Today
         Comp.ID = M12.sp_CompID : Comp.Name = "Spring Cup" : Comp.Location = "Arena" : Comp.Duration = "2025"
-        Comp.Type = "Team" : Comp.NumSessions = 2 : Comp.NumSemiFinals = 0 : Comp.NumFinals = 1
+        Comp.Type = "Team" : Comp.NumSessions = 2 : Comp.NumSemiFinals = If(semi, 1, 0) : Comp.NumFinals = 1
         Comp.RaceType = "Int" : Comp.MaxNumRaces = 2 : Comp.NumTBRaces = 1 : Comp.TB_Race(1) = "Flag Race"
-        For s = 1 To 3
+        For s = 1 To 3 + Comp.NumSemiFinals
             Comp.NumRaces(s) = 2
             Comp.RaceName(s, 1) = "Flag Race" : Comp.RaceName(s, 2) = "Founders Race"
         Next
-        Dim names = {"Alpha", "Bravo", "Charlie", "Delta"}
-        For u = 1 To 4
+        Dim names = {"Alpha", "Bravo", "Charlie", "Delta", "Echo", "Foxtrot", "Golf", "Hotel"}
+        For u = 1 To If(semi, 8, 4)
             Comp.AddNewUniqueUnitID("u" & u)
             Comp.UnitName("u" & u) = names(u - 1)
         Next
+        ' each session's heats, each heat's units by number in line order
+        Dim draw = If(semi, {"1234 5678", "1256 3478"}, {"1234", "4321"})
         Comp.DrawMode = "NormalDraw" : Comp.MaxNumLines = 4
         For s = 1 To 2
-            Comp.NumHeats(s) = 1 : Comp.NumLines(s, 1) = 4
-            For l = 1 To 4
-                Comp.Draw(s, 1, l) = "u" & If(s = 1, l, 5 - l)
+            Dim heats = draw(s - 1).Split(" "c)
+            Comp.NumHeats(s) = heats.Length
+            For h = 1 To heats.Length
+                Comp.NumLines(s, h) = 4
+                For l = 1 To 4
+                    Comp.Draw(s, h, l) = "u" & heats(h - 1)(l - 1)
+                Next
             Next
         Next
         For f = 1 To 4
@@ -308,6 +315,48 @@ Public Class ScoreSheetTests
 
         Assert.Contains(seen, Function(x) x.StartsWith("Points are missing."))
         Assert.NotEqual(M14.RaceStatus.Closed, status)
+    End Sub
+
+    ''' <summary>
+    ''' A semi-final competition played heat by heat as a user does (semi-final and final opened by
+    ''' their Open button): each entry is the heat, then each race's points in line order. Closed,
+    ''' opened again, the semi-final's result is printed.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSemiFinalsBestMakeTheFinalAndComeBackWhenReopened()
+        MakeCompWithDraw(True)
+        MakeMainWindow()
+        AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
+        Dim oss = CType(M11.Frm(1, 5), frm_OSS)
+        For Each played In {"1.1 4321 4312", "1.2 4321 3421", "2.1 4321 2431", "2.2 4321 4213", "3.1 4321 2413", "3.2 4321 4213", "4.1 2413 1432"}
+            Dim p = played.Split(" "c)
+            Dim pts = Function(i As Integer) ("0" & p(i)).Select(Function(c) CInt(CStr(c))).ToArray()
+            AnsweredOK(Sub()
+                           Handle(oss, "Handler_btn_Heat_Click", New Button With {.Name = p(0)})
+                           If p(0) > "3" Then CType(Member(oss, "btn_OpenHeat"), Button).PerformClick()
+                           EnterRace(oss, 1, pts(1))
+                           EnterRace(oss, 2, pts(2))
+                           CType(Member(oss, "btn_CloseHeat"), Button).PerformClick()
+                       End Sub, "CLOSE")
+        Next
+        Dim semi = Enumerable.Range(1, 4).Select(Function(l) Comp.OssDraw(3, 1, l)).ToArray()
+        Dim final = Enumerable.Range(1, 4).Select(Function(l) Comp.OssDraw(4, 1, l)).ToArray()
+        M11.F0.Close()
+        MakeMainWindow()
+        AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
+        oss = CType(M11.Frm(1, 5), frm_OSS)
+        Dim shown = CType(Member(oss, "gbox_PrintPreRes"), GroupBox).Controls.OfType(Of Label).Where(Function(x) x.Visible).Select(Function(x) x.Text).ToArray()
+        AnsweredOK(Sub() Handle(oss, "btn_PrintSemiFinal_Click", Nothing))
+        Dim winner = Comp.OssPos(4, 1, 2)
+        Dim pdf = M12.spFullPrintFolderName.Replace("\", "/") & "Results SemiFinals.pdf"
+        M11.F0.Close()
+
+        Assert.Equal({"u1", "u5", "u6", "u7"}, semi)
+        Assert.Equal({"u2", "u5", "u1", "u3"}, final)
+        Assert.Equal("1", winner)
+        Assert.Equal({"Session 1", "Session 2", "Semi-Final", "Final"}, shown)
+        Dim pt = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Matches("1\)\s+Bravo\s+8\s+2\)\s+Echo\s+7\s+3\)\s+Alpha\s+6\s+4\)\s+Charlie\s+5", pt.StandardOutput.ReadToEnd())
     End Sub
 
 End Class
