@@ -297,8 +297,9 @@ Partial Public Class frm_OSS
 
     ''' <summary>
     ''' Writes the paper score sheets, one landscape page per heat: unit names, a column per race,
-    ''' then PP, Totals, CF, GT and Pos. PrintType is "All Sessions and Finals", "SemiFinals Only",
-    ''' "Finals Only" or "Including Results" (all, with the entered results filled in).
+    ''' then PP, Totals, CF, GT and Pos where the screen has them. PrintType is "All Sessions and
+    ''' Finals", "SemiFinals Only", "Finals Only" (these three ask for the print options in frm_PrtSS
+    ''' first; Cancel Print prints nothing) or "Including Results" (all, with the entered results).
     ''' </summary>
     Private Sub CommenPrintPaperScoreSheet(ByVal PrintType As String)
         Dim mysheet As New PdfDocument
@@ -311,6 +312,9 @@ Partial Public Class frm_OSS
         Dim WithResults As Boolean = False
         Dim SumNames() As String = {"Penalty Points", "Totals", "Carried Forward", "Grand Totals", "Position"}
         Dim SumTitles() As String = {"PP", "Total", "CF", "GT", "Pos"}
+        Dim PrintOptions(8) As Boolean
+        Dim PrintEnabled(6) As Boolean
+        Dim ShowDialog As System.Windows.Forms.DialogResult
 
         Select Case PrintType
             Case "All Sessions and Finals"
@@ -335,6 +339,27 @@ Partial Public Class frm_OSS
                 Exit Sub
         End Select
 
+        ' The printout with results prints what the screen shows, without the paper options.
+        If Not WithResults Then
+            ' Start times are offered once Heat Days, Times and Arenas has saved a default time
+            ' (unset it is year 1); arenas, assistant referees and arena party when some heat has them.
+            PrintEnabled(3) = Comp.DefaultStartTime.Year >= Now.Year - 110
+            For p = heatFirst To HeatLast
+                For j = 1 To Comp.OssNumHeats(p)
+                    If Comp.HeatArena(p, j) <> "" Then PrintEnabled(4) = True
+                    If WorkerNames("AR", p, j) <> "" Then PrintEnabled(5) = True
+                    If WorkerNames("AP", p, j) <> "" Then PrintEnabled(6) = True
+                Next
+            Next
+            With New frm_PrtSS(PrintOptions, PrintEnabled)
+                ShowDialog = .ShowDialog
+                .Dispose()
+            End With
+            If ShowDialog = Windows.Forms.DialogResult.Cancel Then
+                Exit Sub
+            End If
+        End If
+
         Dim myPen As New XPen(XColors.Gray, 1)
         Dim HeadFont As New XFont(spPaperFontName, 16, XFontStyleEx.BoldItalic)
         Dim NameFont As New XFont(spPaperFontName, 11, XFontStyleEx.BoldItalic)
@@ -350,16 +375,28 @@ Partial Public Class frm_OSS
                 Dim NumRaces As Integer = Comp.OsxNumRaces(p, j)
                 Dim NameWidth As Integer = 180
                 Dim RowHeight As Integer = 30
+                ' Columns 1 to NumRaces are the races, then PP, Totals, CF, GT and Pos. As on the
+                ' screen, PP shows where the heat uses penalty points (or on every page if chosen),
+                ' and CF and GT where something is carried forward.
+                Dim Cols As New List(Of Integer)(Enumerable.Range(1, NumRaces + 5))
+                If Not (PrintOptions(7) Or Comp.OssUsePP(p, j)) Then Cols.Remove(NumRaces + 1)
+                If Comp.isFirstSession(p) Or Not (Comp.isSession(p) Or Comp.CFtoFinals Or Comp.isSecondDblFinal(p)) Then
+                    Cols.Remove(NumRaces + 3)
+                    Cols.Remove(NumRaces + 4)
+                End If
+                If PrintOptions(8) AndAlso Cols.Remove(NumRaces + 3) Then Cols.Insert(0, NumRaces + 3)
                 ' The name column is fixed; the race and sum columns share the rest of the width.
-                Dim ColWidth As Integer = (pgx_Width - 2 * spPaperMargin - NameWidth) / (NumRaces + 5)
+                Dim ColWidth As Integer = (pgx_Width - 2 * spPaperMargin - NameWidth) / Cols.Count
                 Dim Y As Integer = TopMargin + 10
                 Dim myHeatDesc As String = Comp.HeatDesc(p, j, Comp.OssNumHeats(p), True, False, True, False)
                 If Comp.isSession(p) Then myHeatDesc = Comp.SessionDesc(p, False, False) & ", " & myHeatDesc
+                If PrintOptions(3) Then myHeatDesc = myHeatDesc & ", " & Trim(Comp.HeatStartWeekday(p, j) & " " & Comp.HeatStartTime(p, j).ToString("HH:mm"))
+                If PrintOptions(4) And Comp.HeatArena(p, j) <> "" Then myHeatDesc = myHeatDesc & ", " & Comp.HeatArena(p, j)
                 gfx.DrawString(ValPrtTxt(myHeatDesc), HeadFont, XBrushes.Black, spPaperMargin, Y, XStringFormats.TopLeft)
                 Y = Y + 30
 
                 Dim X As Integer = spPaperMargin + NameWidth
-                For r = 1 To NumRaces + 5
+                For Each r In Cols
                     gfx.DrawRectangle(myPen, X, Y, ColWidth, RowHeight)
                     If r <= NumRaces Then
                         gfx.DrawString(ValPrtTxt(Comp.OsxRaces(p, j, r)), ColFont, XBrushes.Black, X + ColWidth / 2, Y + RowHeight / 2, XStringFormats.Center)
@@ -373,8 +410,16 @@ Partial Public Class frm_OSS
                 For L = 1 To Comp.OssNumLines(p, j)
                     gfx.DrawRectangle(myPen, spPaperMargin, Y, NameWidth, RowHeight)
                     gfx.DrawString(ValPrtTxt(Comp.OssUnitName(p, j, L)), NameFont, XBrushes.Black, spPaperMargin + 4, Y + RowHeight / 2, XStringFormats.CenterLeft)
+                    ' The hat colour of the line, as the score sheet shows it beside the line; the short
+                    ' code goes on the colour in a letter colour that reads on it.
+                    If PrintOptions(1) Then
+                        Dim hc As Color = Comp.OSSTPIHatColor(L)
+                        gfx.DrawRectangle(myPen, New XSolidBrush(XColor.FromArgb(hc.R, hc.G, hc.B)), spPaperMargin + NameWidth - 16, Y + 2, 12, 12)
+                        If PrintOptions(2) Then gfx.DrawString(ValPrtTxt(Comp.OSSTPIHatColShortCode(L)), ColFont, ShortCodeColor(hc), spPaperMargin + NameWidth - 10, Y + 8, XStringFormats.Center)
+                        gfx.DrawString(ValPrtTxt(Comp.OSSTPIHatColName(L)), ColFont, XBrushes.Black, spPaperMargin + NameWidth - 4, Y + RowHeight - 2, XStringFormats.BottomRight)
+                    End If
                     X = spPaperMargin + NameWidth
-                    For r = 1 To NumRaces + 5
+                    For Each r In Cols
                         gfx.DrawRectangle(myPen, X, Y, ColWidth, RowHeight)
                         If WithResults Then
                             If r <= NumRaces Then
@@ -388,6 +433,11 @@ Partial Public Class frm_OSS
                     Next
                     Y = Y + RowHeight
                 Next
+                If PrintOptions(5) Then
+                    gfx.DrawString(txtF00T232 & ": " & WorkerNames("AR", p, j), NameFont, XBrushes.Black, spPaperMargin, Y + 10, XStringFormats.TopLeft)
+                    Y = Y + 20
+                End If
+                If PrintOptions(6) Then gfx.DrawString(txtF00T231 & ": " & WorkerNames("AP", p, j), NameFont, XBrushes.Black, spPaperMargin, Y + 10, XStringFormats.TopLeft)
             Next
         Next
 
@@ -406,5 +456,17 @@ Partial Public Class frm_OSS
             MsgBox(ex.Message)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The assistant referees ("AR") or arena party ("AP") of a heat, as the Assistant Referees and
+    ''' Equipment Arena Party screens keep them, joined with commas.
+    ''' </summary>
+    Private Function WorkerNames(ByVal FormType As String, ByVal s As Integer, ByVal h As Integer) As String
+        Dim Names As New List(Of String)
+        For i = 1 To If(FormType = "AP", Comp.ApNumLines(s, h), Comp.ArNumLines(s, h))
+            Names.Add(If(FormType = "AP", Comp.AP(s, h, i), Comp.AR(s, h, i)))
+        Next
+        Return String.Join(", ", Names.Where(Function(n) n <> ""))
+    End Function
 
 End Class
