@@ -396,7 +396,7 @@ Partial Public Class frm_Draw
     ''' <summary>
     ''' Lays out the same pages as PrintDrawNew, but each name is drawn at its column start.
     ''' </summary>
-    Private Sub PrintDrawOld(ByVal UserMsg As Boolean)
+    Friend Sub PrintDrawOld(ByVal UserMsg As Boolean)
 
         Dim StartPosn As Integer
         Dim lineIncr As Integer

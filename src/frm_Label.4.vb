@@ -6,7 +6,7 @@ Imports BralaRa.M12
 Partial Public Class frm_Label
     Inherits System.Windows.Forms.Form
 
-    Private Sub PrintSigns(ByVal TestPrint As Boolean)
+    Friend Sub PrintSigns(ByVal TestPrint As Boolean)
         'called by btn_PrintSigns_Click
 
         Dim Team1 As Boolean = False

@@ -15,7 +15,7 @@ Partial Public Class frm_OSS
 		''' or a single session number from 1 to 6. useSeparateLines puts each rider of an entry on
 		''' a line of its own, and useNationalFlags adds flag images before the names.
 		''' </summary>
-		Private Sub PrintSessionResults4(ByVal UserMsg As Boolean, ByVal PrintInfo As String, ByVal useSeparateLines As Boolean, ByVal useNationalFlags As Boolean)
+		Friend Sub PrintSessionResults4(ByVal UserMsg As Boolean, ByVal PrintInfo As String, ByVal useSeparateLines As Boolean, ByVal useNationalFlags As Boolean)
 
 			Dim CurrentSes As Integer = 1
 			' TitleText, PageOnNum and myView stop at index 6, so no session number above 6 can be

@@ -12,7 +12,7 @@ Partial Public Class frm_Race
     Private UseMultiLguPrints As Boolean
 
     '============================================================================================
-    Private Sub PrintRaces(ByVal UserMsg As Boolean)
+    Friend Sub PrintRaces(ByVal UserMsg As Boolean)
 
         Dim LguSuffix() As String
         Dim lgu As Integer

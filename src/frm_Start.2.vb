@@ -670,6 +670,69 @@ Partial Public Class frm_Start
     End Sub
 
     ''' <summary>
+    ''' Every printout whose data the open competition has, into its print folder: each screen is
+    ''' opened as its menu item opens it and prints as its own print buttons do.
+    ''' </summary>
+    Private Sub AllPrintoutsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllPrintoutsToolStripMenuItem.Click
+        If M4.Enabled Then
+            OpenRaceForm()
+            CType(Frm(1, 2), frm_Race).PrintRaces(False)
+            CType(Frm(1, 2), frm_Race).btn_PrintEquipment.PerformClick()
+        End If
+        If Comp.FormIsSaved(frm.C) AndAlso Comp.FormHasMandentoryData(1, frm.C) Then
+            OpenTPIForm()
+            With CType(Frm(1, 3), frm_TPI)
+                .btn_PrintShort.PerformClick()
+                .btn_PrintPDFLong.PerformClick()
+                .btn_PrtParents.PerformClick()
+                .btn_PrtAddInfo.PerformClick()
+                If Comp.UseRiderStartNumbers Then .btn_PrintStartList.PerformClick()
+                .btn_PrintMasterList.PerformClick()
+            End With
+        End If
+        If Comp.FormIsSaved(frm.D) AndAlso Comp.FormHasMandentoryData(1, frm.D) Then
+            OpenDrawForm()
+            CType(Frm(1, 4), frm_Draw).PrintDrawOld(False)
+        End If
+        If M5.Enabled Then
+            OpenOSSForm()
+            With CType(Frm(1, 5), frm_OSS)
+                .btn_PrintPSSAll.PerformClick()
+                .btn_PrintAddInfoSessions.PerformClick()
+                .btn_PrintAddInfoSemiFinals.PerformClick()
+                .btn_PrintAddInfoFinals.PerformClick()
+                For S As Integer = 1 To Comp.SesPreResCreated
+                    .PrintSessionResults4(False, CStr(S), False, Comp.UseNationalFlags)
+                Next
+                If Comp.SesPreResCreated > 0 Then .PrintSessionResults4(False, "All", False, Comp.UseNationalFlags)
+                .btn_PrintAllResultsPDF.PerformClick()
+                .btn_PrintIndividualEndResults.PerformClick()
+            End With
+        End If
+        If tsmi_M6_Signs.Enabled Then
+            OpenLabelForm()
+            CType(Frm(1, 6), frm_Label).PrintSigns(False)
+        End If
+        If Comp.FormIsSaved(7) Then
+            OpenAPForm()
+            With CType(Frm(1, 7), frm_Worker)
+                .btn_PrintSes.PerformClick()
+                .btn_PrintSF.PerformClick()
+                .btn_PrintFin.PerformClick()
+            End With
+        End If
+        If Comp.FormIsSaved(8) Then
+            OpenARForm()
+            With CType(Frm(1, 8), frm_Worker)
+                .btn_PrintSes.PerformClick()
+                .btn_PrintSF.PerformClick()
+                .btn_PrintFin.PerformClick()
+            End With
+        End If
+        MsgBox("All printouts of this competition have been printed to " & spFullPrintFolderName)
+    End Sub
+
+    ''' <summary>
     ''' All Open*Form methods share one pattern. Each screen has a fixed slot number, and nothing
     ''' happens if it is already active. Otherwise the screen is created once in its slot, or the
     ''' existing one is brought to front and maximised.

@@ -31,6 +31,7 @@ Partial Public Class frm_Start
         F0.tsmi_M6_Signs.Enabled = False
         F0.tsmi_M6_AP.Enabled = False
         F0.tsmi_M6_AR.Enabled = False
+        F0.AllPrintoutsToolStripMenuItem.Enabled = False
 
         If Not Frm(frm.A, 1) Is Nothing Then F0.tsmi_M1.Enabled = True
         If Comp.FormIsSaved(frm.A) AndAlso Comp.FormHasMandentoryData(1, frm.A) Then
@@ -60,6 +61,7 @@ Partial Public Class frm_Start
 
         If Comp.FormIsSaved(frm.B) AndAlso Comp.FormHasMandentoryData(1, frm.B) Then
             F0.tsmi_M6_Signs.Enabled = True
+            F0.AllPrintoutsToolStripMenuItem.Enabled = True
         End If
         If Comp.FormIsSaved(frm.E) Then F0.tsmi_M6_AP.Enabled = True
         If Comp.FormIsSaved(frm.E) Then F0.tsmi_M6_AR.Enabled = True

@@ -684,7 +684,7 @@ Partial Class frm_Start
         Me.AllPrintoutsToolStripMenuItem.Name = "AllPrintoutsToolStripMenuItem"
         Me.AllPrintoutsToolStripMenuItem.Size = New System.Drawing.Size(84, 20)
         Me.AllPrintoutsToolStripMenuItem.Text = "All Printouts"
-        Me.AllPrintoutsToolStripMenuItem.Visible = False
+        Me.AllPrintoutsToolStripMenuItem.Visible = True
         '
         'tsmi_M8
         '

@@ -146,6 +146,24 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
+    Public Sub AllPrintoutsPrintsEachScreensDocumentsOfThePlayedCompetition()
+        Dim oss = ScoreSheetTests.OpenScoreSheets()
+        ScoreSheetTests.PlaySessions(oss, 2)
+
+        ScoreSheetTests.AnsweredOK(Sub() ClickMenu("AllPrintoutsToolStripMenuItem"))
+
+        Dim text = {"Race List", "Short list", "Draw of Teams", "Paper Score Sheets", "Results Session 2", "Summary Results", "Paddock Stable Signs"}.ToDictionary(Function(name) name, Function(name) PdfText(PrintFile(name)))
+        M11.F0.Close()
+        Assert.Contains("Founders Race", text("Race List"))
+        Assert.Contains("Charlie", text("Short list"))
+        Assert.Contains("Delta", text("Draw of Teams"))
+        Assert.Contains("Flag Race", text("Paper Score Sheets"))
+        Assert.Contains("Bravo", text("Results Session 2"))
+        Assert.Contains("Session 1", text("Summary Results"))
+        Assert.Contains("Alpha", text("Paddock Stable Signs"))
+    End Sub
+
+    <Fact>
     Public Sub FindFileNameTakesTheNameAfterEitherSeparator()
         Assert.Equal("Comp1_Cup_Hamar_2025", M4.FindFileName("/data/Competitions/Comp1_Cup_Hamar_2025", False))
         Assert.Equal("Comp1_Cup", M4.FindFileName("C:\data\Competitions\Comp1_Cup.dat", True))
