@@ -102,6 +102,10 @@ Partial Public Class frm_OSS
             CopyDrawAndRacesToOss()
             SaveDefaultMandentoryValues()
         End If
+        ' The ranked session results the prints read live in this screen only: rank the closed sessions again.
+        For s = 1 To Comp.SesPreResCreated
+            If Comp.SessionStatus(s) = "Closed" Then FindSessionResults(s)
+        Next
     End Sub
 
     ''' <summary>

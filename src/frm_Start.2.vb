@@ -709,7 +709,7 @@ Partial Public Class frm_Start
                 .btn_PrintIndividualEndResults.PerformClick()
             End With
         End If
-        If tsmi_M6_Signs.Enabled Then
+        If tsmi_M6_Signs.Enabled AndAlso Comp.FormHasMandentoryData(1, frm.C) Then
             OpenLabelForm()
             CType(Frm(1, 6), frm_Label).PrintSigns(False)
         End If

@@ -146,9 +146,11 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
-    Public Sub AllPrintoutsPrintsEachScreensDocumentsOfThePlayedCompetition()
+    Public Sub AllPrintoutsOfAReopenedPlayedCompetitionPrintsEachScreensDocuments()
         Dim oss = ScoreSheetTests.OpenScoreSheets()
         ScoreSheetTests.PlaySessions(oss, 2)
+        M11.F0.Close()
+        ScoreSheetTests.MakeMainWindow()
 
         ScoreSheetTests.AnsweredOK(Sub() ClickMenu("AllPrintoutsToolStripMenuItem"))
 
