@@ -29,6 +29,7 @@ Partial Class frm_Comp
         Me.lbl_CompPlace = New System.Windows.Forms.Label
         Me.tbox_CompPlace = New System.Windows.Forms.TextBox
         Me.chbox_OneDayComp = New System.Windows.Forms.CheckBox
+        Me.chbox_UseMultiLanguagePrints = New System.Windows.Forms.CheckBox
         Me.lbl_StartDate = New System.Windows.Forms.Label
         Me.dtp_StartDate = New System.Windows.Forms.DateTimePicker
         Me.lbl_EndDate = New System.Windows.Forms.Label
@@ -78,6 +79,7 @@ Partial Class frm_Comp
         Me.gbox_CompKeyInfo.Controls.Add(Me.lbl_EndDate)
         Me.gbox_CompKeyInfo.Controls.Add(Me.dtp_StartDate)
         Me.gbox_CompKeyInfo.Controls.Add(Me.lbl_StartDate)
+        Me.gbox_CompKeyInfo.Controls.Add(Me.chbox_UseMultiLanguagePrints)
         Me.gbox_CompKeyInfo.Controls.Add(Me.chbox_OneDayComp)
         Me.gbox_CompKeyInfo.Controls.Add(Me.tbox_CompPlace)
         Me.gbox_CompKeyInfo.Controls.Add(Me.lbl_CompPlace)
@@ -131,6 +133,16 @@ Partial Class frm_Comp
         Me.chbox_OneDayComp.TabIndex = 4
         Me.chbox_OneDayComp.Text = "One day Competition"
         Me.chbox_OneDayComp.UseVisualStyleBackColor = True
+        '
+        'chbox_UseMultiLanguagePrints
+        '
+        Me.chbox_UseMultiLanguagePrints.AutoSize = True
+        Me.chbox_UseMultiLanguagePrints.Location = New System.Drawing.Point(370, 97)
+        Me.chbox_UseMultiLanguagePrints.Name = "chbox_UseMultiLanguagePrints"
+        Me.chbox_UseMultiLanguagePrints.Size = New System.Drawing.Size(170, 17)
+        Me.chbox_UseMultiLanguagePrints.TabIndex = 11
+        Me.chbox_UseMultiLanguagePrints.Text = "Use Multilanguage Printouts"
+        Me.chbox_UseMultiLanguagePrints.UseVisualStyleBackColor = True
         '
         'lbl_StartDate
         '
@@ -405,6 +417,7 @@ Partial Class frm_Comp
     Friend WithEvents lbl_CompPlace As System.Windows.Forms.Label
     Friend WithEvents tbox_CompPlace As System.Windows.Forms.TextBox
     Friend WithEvents chbox_OneDayComp As System.Windows.Forms.CheckBox
+    Friend WithEvents chbox_UseMultiLanguagePrints As System.Windows.Forms.CheckBox
     Friend WithEvents lbl_StartDate As System.Windows.Forms.Label
     Friend WithEvents dtp_StartDate As System.Windows.Forms.DateTimePicker
     Friend WithEvents lbl_EndDate As System.Windows.Forms.Label

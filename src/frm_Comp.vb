@@ -52,6 +52,7 @@ Public Class frm_Comp
         lbl_CompPlace.Text = CurrentLanguage.F1_lbl_CompPlace_Text
         lbl_CompDate.Text = CurrentLanguage.F1_lbl_CompDate_Text
         chbox_OneDayComp.Text = CurrentLanguage.F1_btn_1Day_Text
+        chbox_UseMultiLanguagePrints.Text = CurrentLanguage.F1_chbox_UseMultiLanguagePrints_Text
         lbl_StartDate.Text = CurrentLanguage.F1_lbl_StartDate_Text
         lbl_EndDate.Text = CurrentLanguage.F1_lbl_EndDate_Text
 
@@ -83,6 +84,7 @@ Public Class frm_Comp
     Private Sub ShowCompData()
         tbox_CompName.Text = Comp.Name
         tbox_CompPlace.Text = Comp.Location
+        chbox_UseMultiLanguagePrints.Checked = Comp.UseMultiLguPrints
         If Comp.FormIsSaved(FormNum) Then
             dtp_StartDate.Value = GPC_StringToDate(Comp.StartDate, "Start date")
             dtp_EndDate.Value = GPC_StringToDate(Comp.EndDate, "End date")
@@ -172,6 +174,7 @@ Public Class frm_Comp
         Comp.Location = tbox_CompPlace.Text
         Comp.Duration = tbox_CompDate.Text
         Comp.OneDayComp = chbox_OneDayComp.Checked
+        Comp.UseMultiLguPrints = chbox_UseMultiLanguagePrints.Checked
         Comp.StartDate = dtp_StartDate.Value.Date
         Comp.EndDate = dtp_EndDate.Value.Date
         If rbtn_Individual.Checked Then Comp.Type = "Ind"

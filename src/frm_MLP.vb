@@ -80,7 +80,7 @@ Public Class frm_MLP
         Me.Text = txtF50T101
         Me.lbl_Heading.Text = txtF50T102
         btn_OK.Text = txtComT010
-        btn_Cancel.Text = txtComT010
+        btn_Cancel.Text = txtComT011
         tbox_Info.Text = txtF50T111
 
     End Sub

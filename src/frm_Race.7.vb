@@ -69,7 +69,7 @@ Partial Public Class frm_Race
         LguSuffix(0) = ""
 
         'multi language prints
-        If Comp.RaceType = "Int" And UseMultiLguPrints Then
+        If Comp.RaceType = "Int" And Comp.UseMultiLguPrints Then
             fMLP = New frm_MLP
             Select Case fMLP.ShowDialog()
                 Case DialogResult.OK

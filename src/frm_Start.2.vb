@@ -606,6 +606,7 @@ Partial Public Class frm_Start
 
         sp_CompID = compID
         sp_CompFileName = xFindCompFileName(sp_CompID)
+        Comp.UseMultiLguPrints = False         'Flase = "Der vil ikke være flere Hold, Lande, Klubber, Individuelle osv. i denne Konkurrence"
 
         ' readCompFileSuccess is passed back ByRef. On failure the display name and print folder
         ' keep the values ResetSystemParameters gave them.
@@ -614,8 +615,6 @@ Partial Public Class frm_Start
         If readCompFileSuccess = False Then
             Return
         End If
-
-        Comp.UseMultiLguPrints = False         'Flase = "Der vil ikke være flere Hold, Lande, Klubber, Individuelle osv. i denne Konkurrence"
 
         spPaperFontSizeCompNameReduced = FontSizeToUse(Comp.Name, spPaperFontName, spPaperFontSizeCompName, True, True, Nothing)
         ' Never below 20, whatever FontSizeToUse returns.

@@ -456,7 +456,7 @@ Partial Class frm_Start
         Me.CinfigureEquipmentToolStripMenuItem.Name = "CinfigureEquipmentToolStripMenuItem"
         Me.CinfigureEquipmentToolStripMenuItem.Size = New System.Drawing.Size(215, 22)
         Me.CinfigureEquipmentToolStripMenuItem.Text = "Cinfigure Equipment"
-        Me.CinfigureEquipmentToolStripMenuItem.Visible = False
+        Me.CinfigureEquipmentToolStripMenuItem.Visible = True
         '
         'M0_ConfEquip_Int
         '
@@ -554,7 +554,7 @@ Partial Class frm_Start
         'tsmi_ConfPrintLanguages
         '
         Me.tsmi_ConfPrintLanguages.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmi_CreateNewPrintLanguage})
-        Me.tsmi_ConfPrintLanguages.Enabled = False
+        Me.tsmi_ConfPrintLanguages.Enabled = True
         Me.tsmi_ConfPrintLanguages.Name = "tsmi_ConfPrintLanguages"
         Me.tsmi_ConfPrintLanguages.Size = New System.Drawing.Size(215, 22)
         Me.tsmi_ConfPrintLanguages.Text = "Configure Print Languages"

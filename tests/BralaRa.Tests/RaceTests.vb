@@ -61,6 +61,89 @@ Public Class RaceTests
         Assert.Equal(2, races.Items.Count)
     End Sub
 
+    ''' <summary>frm_MLP answered as a user does: the boxes of the given languages ticked, then OK.</summary>
+    Private Function PrintedInLanguages(races As frm_Race, ParamArray languages As String()) As List(Of String)
+        Dim ticking As New Timer With {.Interval = 10}
+        AddHandler ticking.Tick, Sub()
+                                     Dim f = Application.OpenForms.OfType(Of frm_MLP)().FirstOrDefault()
+                                     If f Is Nothing Then Return
+                                     ticking.Stop()
+                                     For Each box In f.Controls.OfType(Of CheckBox)().Where(Function(c) languages.Contains(c.Text))
+                                         box.Checked = True
+                                     Next
+                                     f.Controls.OfType(Of Button)().First(Function(b) b.Text = M15.txtComT010).PerformClick()
+                                 End Sub
+        ticking.Start()
+        Dim seen = ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_Race).GetProperty("btn_PrintRaces", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(races), Button).PerformClick())
+        ticking.Dispose()
+        Return seen
+    End Function
+
+    <Fact>
+    Public Sub RaceListPrintOfAnIntCompetitionWithMultiLanguagePrintsGivesAPdfPerChosenLanguage()
+        ScoreSheetTests.MakeCompWithDraw()
+        M3b.Comp.UseMultiLguPrints = True
+        M3.WriteCompFile(M12.sp_CompFileName)
+        File.WriteAllLines(M12.spPrintLanguageFolder & "German.dat", {"46", "German", "Rennliste", "Durchgang", "Finale", "1. Finale", "2. Finale", "Stechen"})
+        File.WriteAllLines(M12.spPrintLanguageFolder & "French.dat", {"46", "French", "Liste des courses", "Manche", "Finale", "1re finale", "2e finale", "Departage"})
+        File.WriteAllLines(M12.spRacesFolder & "Races_Team_PL_German.dat", {"46", "2", "Fahnenrennen", "Gruenderrennen"})
+        Dialogs.Answered(Sub() M1.StartUp())        'the program started again reads the print languages
+        ScoreSheetTests.MakeMainWindow()
+        ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M2", True)(0).PerformClick())
+
+        PrintedInLanguages(CType(M11.Frm(1, 2), frm_Race), "German")
+
+        Dim folder = M12.spFullPrintFolderName.Replace("\", "/")
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & folder & "Rennliste German.pdf"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        For Each line In {"Durchgang 1", "Durchgang 2", "Finale", "Fahnenrennen", "Gruenderrennen", "Stechen: Fahnenrennen"}
+            Assert.Contains(line, text)
+        Next
+        Assert.DoesNotContain("Flag Race", text)
+        Assert.True(File.Exists(folder & "Race List.pdf"))
+        Assert.False(File.Exists(folder & "Liste des courses French.pdf"))
+    End Sub
+
+    <Fact>
+    Public Sub UseMultilanguagePrintoutsTickedOnTheCompetitionScreenIsThereWhenTheCompetitionIsOpenedAgain()
+        ScoreSheetTests.MakeCompWithDraw()
+        M3b.Comp.UseMultiLguPrints = False
+        M3.WriteCompFile(M12.sp_CompFileName)
+        ScoreSheetTests.MakeMainWindow()
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim box = Function() CType(GetType(frm_Comp).GetProperty("chbox_UseMultiLanguagePrints", flags).GetValue(M11.Frm(1, 1)), CheckBox)
+        Dim competitionScreen = Sub() ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("tsmi_M1", True)(0).PerformClick())
+
+        competitionScreen()
+        Assert.False(box().Checked)
+        box().Checked = True
+        ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_Comp).GetProperty("btn_Save", flags).GetValue(M11.Frm(1, 1)), Button).PerformClick())
+        M11.F0.Close()
+        ScoreSheetTests.MakeMainWindow()
+        competitionScreen()
+
+        Assert.True(box().Checked)
+        Assert.True(M3b.Comp.UseMultiLguPrints)
+    End Sub
+
+    <Fact>
+    Public Sub FileMenuCreatesAPrintLanguageAndOpensTheEquipmentOfTheStartUpCompetitionType()
+        M12.spAppData = TempFolder()
+        M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
+        Dialogs.Answered(Sub() M1.StartUp())
+        Dim F As New frm_Start
+        Dim item = Function(n As String) CType(GetType(frm_Start).GetProperty(n, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(F), ToolStripMenuItem)
+
+        Assert.True(item("tsmi_ConfPrintLanguages").Enabled)
+        ScoreSheetTests.AnsweredOK(Sub() item("tsmi_CreateNewPrintLanguage").PerformClick(), "Danish")
+        Assert.True(item("CinfigureEquipmentToolStripMenuItem").Available)
+        Dim seen = Dialogs.Answered(Sub() item("M0_ConfEquip_Int").PerformClick())
+
+        Assert.Equal("Danish", M13.PL(M12.spNumPrintLanguages).LanguageName)
+        Assert.Equal("Danish", File.ReadAllLines(M12.spPrintLanguageFolder & "Danish.dat")(1))
+        Assert.Contains(seen, Function(s) s.StartsWith(M15.txtF42T101 & " - " & M12.GP_CompType & " - Int"))
+    End Sub
+
     <Fact>
     Public Sub HeatDaysTimesAndArenasSetForTwoHeatsAreStoredInTheCompetitionAndItsFile()
         Dim oss = ScoreSheetTests.OpenScoreSheets()
