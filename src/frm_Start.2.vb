@@ -606,6 +606,7 @@ Partial Public Class frm_Start
 
         sp_CompID = compID
         sp_CompFileName = xFindCompFileName(sp_CompID)
+        Comp.UseMultiLguPrints = False         'Flase = "Der vil ikke være flere Hold, Lande, Klubber, Individuelle osv. i denne Konkurrence"
 
         ' readCompFileSuccess is passed back ByRef. On failure the display name and print folder
         ' keep the values ResetSystemParameters gave them.
@@ -614,8 +615,6 @@ Partial Public Class frm_Start
         If readCompFileSuccess = False Then
             Return
         End If
-
-        Comp.UseMultiLguPrints = False         'Flase = "Der vil ikke være flere Hold, Lande, Klubber, Individuelle osv. i denne Konkurrence"
 
         spPaperFontSizeCompNameReduced = FontSizeToUse(Comp.Name, spPaperFontName, spPaperFontSizeCompName, True, True, Nothing)
         ' Never below 20, whatever FontSizeToUse returns.
@@ -667,6 +666,69 @@ Partial Public Class frm_Start
     End Sub
     Private Sub tsmi_M6_AR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmi_M6_AR.Click
         OpenARForm()
+    End Sub
+
+    ''' <summary>
+    ''' Every printout whose data the open competition has, into its print folder: each screen is
+    ''' opened as its menu item opens it and prints as its own print buttons do.
+    ''' </summary>
+    Private Sub AllPrintoutsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AllPrintoutsToolStripMenuItem.Click
+        If M4.Enabled Then
+            OpenRaceForm()
+            CType(Frm(1, 2), frm_Race).PrintRaces(False)
+            CType(Frm(1, 2), frm_Race).btn_PrintEquipment.PerformClick()
+        End If
+        If Comp.FormIsSaved(frm.C) AndAlso Comp.FormHasMandentoryData(1, frm.C) Then
+            OpenTPIForm()
+            With CType(Frm(1, 3), frm_TPI)
+                .btn_PrintShort.PerformClick()
+                .btn_PrintPDFLong.PerformClick()
+                .btn_PrtParents.PerformClick()
+                .btn_PrtAddInfo.PerformClick()
+                If Comp.UseRiderStartNumbers Then .btn_PrintStartList.PerformClick()
+                .btn_PrintMasterList.PerformClick()
+            End With
+        End If
+        If Comp.FormIsSaved(frm.D) AndAlso Comp.FormHasMandentoryData(1, frm.D) Then
+            OpenDrawForm()
+            CType(Frm(1, 4), frm_Draw).PrintDrawOld(False)
+        End If
+        If M5.Enabled Then
+            OpenOSSForm()
+            With CType(Frm(1, 5), frm_OSS)
+                .btn_PrintPSSAll.PerformClick()
+                .btn_PrintAddInfoSessions.PerformClick()
+                .btn_PrintAddInfoSemiFinals.PerformClick()
+                .btn_PrintAddInfoFinals.PerformClick()
+                For S As Integer = 1 To Comp.SesPreResCreated
+                    .PrintSessionResults4(False, CStr(S), False, Comp.UseNationalFlags)
+                Next
+                If Comp.SesPreResCreated > 0 Then .PrintSessionResults4(False, "All", False, Comp.UseNationalFlags)
+                .btn_PrintAllResultsPDF.PerformClick()
+                .btn_PrintIndividualEndResults.PerformClick()
+            End With
+        End If
+        If tsmi_M6_Signs.Enabled AndAlso Comp.FormHasMandentoryData(1, frm.C) Then
+            OpenLabelForm()
+            CType(Frm(1, 6), frm_Label).PrintSigns(False)
+        End If
+        If Comp.FormIsSaved(7) Then
+            OpenAPForm()
+            With CType(Frm(1, 7), frm_Worker)
+                .btn_PrintSes.PerformClick()
+                .btn_PrintSF.PerformClick()
+                .btn_PrintFin.PerformClick()
+            End With
+        End If
+        If Comp.FormIsSaved(8) Then
+            OpenARForm()
+            With CType(Frm(1, 8), frm_Worker)
+                .btn_PrintSes.PerformClick()
+                .btn_PrintSF.PerformClick()
+                .btn_PrintFin.PerformClick()
+            End With
+        End If
+        MsgBox("All printouts of this competition have been printed to " & spFullPrintFolderName)
     End Sub
 
     ''' <summary>
