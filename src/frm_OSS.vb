@@ -80,6 +80,7 @@ Partial Public Class frm_OSS
 
         ' Index 1 is the tie-break before the semi-finals, 2 the one before the finals.
         ReDim TB_Exists(2), TB_Status(2), TB_NumGroups(2), pnl_TB(2)
+        ReDim TB_NumTPIinGroups(2, 0), TB_GroupDescription(2, 0), TB_StartLowestFinal(2, 0), TB_Processed(2, 0), TB_Pos(2, 0, 0), TB_UnitID(2, 0, 0)
         ReDim lbl_TieBreak1(2), lbl_TieBreak2(2), lbl_TB_Status(2), btn_TieBreakPrint(2)
         ReDim tbox_RRE_ExecuteCode(PreparedOSSRaces, PreparedOSSLines)
         ReDim tbox_TRRE_ExecuteCode(PreparedOSSLines), tbox_PP_ExecuteCode(PreparedOSSLines)

@@ -141,8 +141,8 @@ Public Class ScoreSheetTests
         Next
     End Sub
 
-    Public Shared Function OpenScoreSheets() As frm_OSS
-        MakeCompWithDraw()
+    Public Shared Function OpenScoreSheets(Optional semi As Boolean = False) As frm_OSS
+        MakeCompWithDraw(semi)
         MakeMainWindow()
         AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
         Return CType(M11.Frm(1, 5), frm_OSS)
@@ -318,18 +318,12 @@ Public Class ScoreSheetTests
     End Sub
 
     ''' <summary>
-    ''' A semi-final competition played heat by heat as a user does (semi-final and final opened by
-    ''' their Open button): each entry is the heat, then each race's points in line order. Closed,
-    ''' opened again, the semi-final's result is printed.
+    ''' Plays heats of the semi-final competition as a user does (semi-final and final heats opened
+    ''' by their Open button): each entry is the heat, then each race's points in line order.
     ''' </summary>
-    <Fact>
-    Public Sub TheSemiFinalsBestMakeTheFinalAndComeBackWhenReopened()
-        MakeCompWithDraw(True)
-        MakeMainWindow()
-        AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
-        Dim oss = CType(M11.Frm(1, 5), frm_OSS)
-        For Each played In {"1.1 4321 4312", "1.2 4321 3421", "2.1 4321 2431", "2.2 4321 4213", "3.1 4321 2413", "3.2 4321 4213", "4.1 2413 1432"}
-            Dim p = played.Split(" "c)
+    Private Shared Sub PlayHeats(oss As frm_OSS, ParamArray played() As String)
+        For Each heat In played
+            Dim p = heat.Split(" "c)
             Dim pts = Function(i As Integer) ("0" & p(i)).Select(Function(c) CInt(CStr(c))).ToArray()
             AnsweredOK(Sub()
                            Handle(oss, "Handler_btn_Heat_Click", New Button With {.Name = p(0)})
@@ -339,6 +333,19 @@ Public Class ScoreSheetTests
                            CType(Member(oss, "btn_CloseHeat"), Button).PerformClick()
                        End Sub, "CLOSE")
         Next
+    End Sub
+
+    ''' <summary>The sessions of the semi-final competition: Alpha 14, Bravo 13, Echo 12, Charlie 11, Foxtrot 9, Delta 8, Golf 7, Hotel 6.</summary>
+    Private Shared ReadOnly SemiSessions As String() = {"1.1 4321 4312", "1.2 4321 3421", "2.1 4321 2431", "2.2 4321 4213"}
+
+    ''' <summary>
+    ''' A semi-final competition played to the final; closed, opened again, the semi-final's result
+    ''' is printed.
+    ''' </summary>
+    <Fact>
+    Public Sub TheSemiFinalsBestMakeTheFinalAndComeBackWhenReopened()
+        Dim oss = OpenScoreSheets(True)
+        PlayHeats(oss, SemiSessions.Concat({"3.1 4321 2413", "3.2 4321 4213", "4.1 2413 1432"}).ToArray())
         Dim semi = Enumerable.Range(1, 4).Select(Function(l) Comp.OssDraw(3, 1, l)).ToArray()
         Dim final = Enumerable.Range(1, 4).Select(Function(l) Comp.OssDraw(4, 1, l)).ToArray()
         M11.F0.Close()
@@ -357,6 +364,33 @@ Public Class ScoreSheetTests
         Assert.Equal({"Session 1", "Session 2", "Semi-Final", "Final"}, shown)
         Dim pt = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Assert.Matches("1\)\s+Bravo\s+8\s+2\)\s+Echo\s+7\s+3\)\s+Alpha\s+6\s+4\)\s+Charlie\s+5", pt.StandardOutput.ReadToEnd())
+    End Sub
+
+    ''' <summary>
+    ''' Charlie, Delta, Hotel (semi-final 2) and Golf (semi-final 1) tie on 4 points for the last
+    ''' line of the final: the tie-break before the final holds that line until its group is closed
+    ''' with the places chosen, then the group's first takes it.
+    ''' </summary>
+    <Fact>
+    Public Sub ATieForTheLastFinalLineIsDecidedByTheTieBreakBeforeTheFinal()
+        Dim oss = OpenScoreSheets(True)
+        PlayHeats(oss, SemiSessions.Concat({"3.1 4321 2413", "3.2 4321 4123"}).ToArray())
+        Dim held = Comp.OssDraw(4, 1, 4)
+        AnsweredOK(Sub()
+                       Handle(oss, "Handler_btn_TBSemiFinal_Click", Nothing)
+                       Dim places = CType(Member(oss, "cbox_TB_Pos"), ComboBox(,,))
+                       For k = 1 To 4
+                           Handle(oss, "Handler_cbox_TieBreakPosition_GotFocus", places(2, 1, k))
+                           places(2, 1, k).SelectedIndex = 5 - k
+                           Handle(oss, "Handler_cbox_TieBreakPosition_LostFocus", places(2, 1, k))
+                       Next
+                       CType(Member(oss, "btn_TieBreakOK2"), Button(,))(2, 1).PerformClick()
+                   End Sub, "CLOSE")
+        Dim decided = Comp.OssDraw(4, 1, 4)
+        M11.F0.Close()
+
+        Assert.Equal("uTB", held)
+        Assert.Equal("u8", decided)
     End Sub
 
 End Class
