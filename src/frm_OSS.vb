@@ -89,6 +89,23 @@ Partial Public Class frm_OSS
         ApplyLanguage()
         DefinePrintBoxes()
         ReSetCtrlButtons()
+        ' The tie-breaks as WriteTB1TB2ToClass saved them, each with its panel.
+        TB_Exists(1) = Comp.TB1_Exists : TB_Status(1) = Comp.TB1_Status : TB_NumGroups(1) = If(Comp.TB1_Exists, Comp.TB1_NumGroups, 0)
+        TB_Exists(2) = Comp.TB2_Exists : TB_Status(2) = Comp.TB2_Status : TB_NumGroups(2) = If(Comp.TB2_Exists, Comp.TB2_NumGroups, 0)
+        For x = 1 To 2
+            For g = 1 To TB_NumGroups(x)
+                ReDimPreserveTBArrays(g, If(x = 1, Comp.TB1_NumTPIinGroups(g), Comp.TB2_NumTPIinGroups(g)))
+                TB_NumTPIinGroups(x, g) = If(x = 1, Comp.TB1_NumTPIinGroups(g), Comp.TB2_NumTPIinGroups(g))
+                TB_GroupDescription(x, g) = If(x = 1, Comp.TB1_GroupDescription(g), Comp.TB2_GroupDescription(g))
+                TB_StartLowestFinal(x, g) = If(x = 1, Comp.TB1_StartLowestFinal(g), Comp.TB2_StartLowestFinal(g))
+                TB_Processed(x, g) = If(x = 1, Comp.TB1_Processed(g), Comp.TB2_Processed(g))
+                For n = 1 To TB_NumTPIinGroups(x, g)
+                    TB_Pos(x, g, n) = If(x = 1, Comp.TB1_Pos(g, n), Comp.TB2_Pos(g, n))
+                    TB_UnitID(x, g, n) = If(x = 1, Comp.TB1_UnitID(g, n), Comp.TB2_UnitID(g, n))
+                Next n
+            Next g
+            If TB_Exists(x) Then BuildTieBreakPanel(x)
+        Next x
 
         If Comp.SFPopMethod = SFPopulationMethod.Seeding Then rbtn_SFSeeding.Checked = True Else rbtn_SFDraw.Checked = True
         chbox_TotalsOnly.Checked = Comp.TotalsOnly

@@ -368,14 +368,19 @@ Public Class ScoreSheetTests
 
     ''' <summary>
     ''' Charlie, Delta, Hotel (semi-final 2) and Golf (semi-final 1) tie on 4 points for the last
-    ''' line of the final: the tie-break before the final holds that line until its group is closed
-    ''' with the places chosen, then the group's first takes it.
+    ''' line of the final: the tie-break before the final holds that line, also after the
+    ''' competition is closed and opened again, until its group is closed with the places chosen;
+    ''' then the group's first takes it.
     ''' </summary>
     <Fact>
     Public Sub ATieForTheLastFinalLineIsDecidedByTheTieBreakBeforeTheFinal()
         Dim oss = OpenScoreSheets(True)
         PlayHeats(oss, SemiSessions.Concat({"3.1 4321 2413", "3.2 4321 4123"}).ToArray())
         Dim held = Comp.OssDraw(4, 1, 4)
+        M11.F0.Close()
+        MakeMainWindow()
+        AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M5", True)(0).PerformClick())
+        oss = CType(M11.Frm(1, 5), frm_OSS)
         AnsweredOK(Sub()
                        Handle(oss, "Handler_btn_TBSemiFinal_Click", Nothing)
                        Dim places = CType(Member(oss, "cbox_TB_Pos"), ComboBox(,,))
