@@ -151,6 +151,22 @@ Partial Public Class frm_GlobalParameters
             gbox.Location = New Point(DefXStart, YTCol1)
         End With
 
+        gbox = gbox_LanguageChoise
+        With gbox
+            .Parent = tpg_1
+            .Height = GboxHeight(gbox)
+            Dim yheight As Integer = .Height
+            .Visible = True
+            If .Parent Is tpg_1 Then
+                YTCol1 = YTCol1CheckAlways
+                YTCol1CheckAlways += yheight + yspaceing
+            ElseIf .Parent Is tpg_2 Then
+                YTCol1 = YTCol2CheckAlways
+                YTCol2CheckAlways += yheight + yspaceing
+            End If
+            gbox.Location = New Point(DefXStart, YTCol1)
+        End With
+
         gbox = gbox_LengthOfComp
         With gbox
             .Parent = tpg_2

@@ -487,7 +487,7 @@ Partial Class frm_Start
         Me.UpgradeFromV3V4ToolStripMenuItem.Name = "UpgradeFromV3V4ToolStripMenuItem"
         Me.UpgradeFromV3V4ToolStripMenuItem.Size = New System.Drawing.Size(215, 22)
         Me.UpgradeFromV3V4ToolStripMenuItem.Text = "Upgrade from v3 -> v4"
-        Me.UpgradeFromV3V4ToolStripMenuItem.Visible = False
+        Me.UpgradeFromV3V4ToolStripMenuItem.Visible = True
         '
         'tsmi_ShowPrintedDocuments
         '
@@ -516,40 +516,40 @@ Partial Class frm_Start
         'tsmi_ConfLanguages
         '
         Me.tsmi_ConfLanguages.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CreateNewLanguageToolStripMenuItem, Me.tsmi_ChooseLanguage, Me.tsmi_LguComp, Me.tsmi_LguRaces})
-        Me.tsmi_ConfLanguages.Enabled = False
+        Me.tsmi_ConfLanguages.Enabled = True
         Me.tsmi_ConfLanguages.Name = "tsmi_ConfLanguages"
         Me.tsmi_ConfLanguages.Size = New System.Drawing.Size(215, 22)
         Me.tsmi_ConfLanguages.Text = "Configure Language"
         '
         'CreateNewLanguageToolStripMenuItem
         '
-        Me.CreateNewLanguageToolStripMenuItem.Enabled = False
+        Me.CreateNewLanguageToolStripMenuItem.Enabled = True
         Me.CreateNewLanguageToolStripMenuItem.Name = "CreateNewLanguageToolStripMenuItem"
         Me.CreateNewLanguageToolStripMenuItem.Size = New System.Drawing.Size(190, 22)
         Me.CreateNewLanguageToolStripMenuItem.Text = "Create New Language"
         '
         'tsmi_ChooseLanguage
         '
-        Me.tsmi_ChooseLanguage.Enabled = False
+        Me.tsmi_ChooseLanguage.Enabled = True
         Me.tsmi_ChooseLanguage.Name = "tsmi_ChooseLanguage"
         Me.tsmi_ChooseLanguage.Size = New System.Drawing.Size(190, 22)
         Me.tsmi_ChooseLanguage.Text = "Choose a Language"
         '
         'tsmi_LguComp
         '
-        Me.tsmi_LguComp.Enabled = False
+        Me.tsmi_LguComp.Enabled = True
         Me.tsmi_LguComp.Name = "tsmi_LguComp"
         Me.tsmi_LguComp.Size = New System.Drawing.Size(190, 22)
         Me.tsmi_LguComp.Text = "Competition"
-        Me.tsmi_LguComp.Visible = False
+        Me.tsmi_LguComp.Visible = True
         '
         'tsmi_LguRaces
         '
-        Me.tsmi_LguRaces.Enabled = False
+        Me.tsmi_LguRaces.Enabled = True
         Me.tsmi_LguRaces.Name = "tsmi_LguRaces"
         Me.tsmi_LguRaces.Size = New System.Drawing.Size(190, 22)
         Me.tsmi_LguRaces.Text = "Races"
-        Me.tsmi_LguRaces.Visible = False
+        Me.tsmi_LguRaces.Visible = True
         '
         'tsmi_ConfPrintLanguages
         '

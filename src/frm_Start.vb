@@ -754,7 +754,7 @@ Partial Public Class frm_Start
         If spCurrentLanguageFile = "" Then
             MsgBox("Please choose a language first.")
         Else
-            System.Diagnostics.Process.Start("explorer.exe", spLanguageFolder & spCurrentLanguageFile)
+            System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spLanguageFolder & spCurrentLanguageFile) & """")
         End If
     End Sub
 
@@ -762,7 +762,7 @@ Partial Public Class frm_Start
     ''' The race names of each print language are kept in the race lists Races_*_PL_language.dat.
     ''' </summary>
     Private Sub tsmi_LguRaces_Click(sender As Object, e As EventArgs) Handles tsmi_LguRaces.Click
-        System.Diagnostics.Process.Start("explorer.exe", spRacesFolder)
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spRacesFolder) & """")
     End Sub
 
     ''' <summary>
