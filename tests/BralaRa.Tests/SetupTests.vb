@@ -108,10 +108,7 @@ Public Class SetupTests
     <Fact>
     Public Sub HelpDocumentsAreHandedToTheShell()
         StartUpInTempFolder()
-        Dim log = Path.Combine(TempFolder(), "shell.log")
-        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "shell"))
-        Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
-        Environment.SetEnvironmentVariable("SHELL_STANDIN_LOG", log)
+        Dim log = ShellLog()
 
         Dim F As New frm_Start
         For Each handler In {"tsmi_UserDocPDF_Click", "tsmi_UserDocWord_Click", "ViewPresentationPDFToolStripMenuItem_Click", "tsmi_README_Click"}
@@ -261,6 +258,95 @@ Public Class SetupTests
         Assert.False(File.Exists(M12.spSystemFolder & "LUCs.dat"))
     End Sub
 
+    <Fact>
+    Public Sub LanguageCreatedAndChosenFromTheMenuGivesTheCompetitionScreenItsTexts()
+        StartUpInTempFolder()
+        ScoreSheetTests.MakeMainWindow()
+        Try
+            ScoreSheetTests.AnsweredOK(Sub() MenuItem("CreateNewLanguageToolStripMenuItem").PerformClick())     'no name given
+            Assert.Empty(Directory.GetFiles(M12.spLanguageFolder))
+            ScoreSheetTests.AnsweredOK(Sub() MenuItem("CreateNewLanguageToolStripMenuItem").PerformClick(), "Norsk")
+            Dim file = Path.Combine(M12.spAppData, "Languages", "Norsk.dat")
+            Dim lines = IO.File.ReadAllLines(file)
+            Assert.Equal(New M13.Language().F1_lbl_CompName_Text, lines(4))
+            lines(3) = "Konkurranse" : lines(4) = "Navn"                      'translated by the user
+            IO.File.WriteAllLines(file, lines)
+
+            FileChosen(Sub() MenuItem("tsmi_ChooseLanguage").PerformClick(), Nothing)          'Cancel
+            Assert.Equal(New M13.Language().F1_lbl_Heading_Text, M13.CurrentLanguage.F1_lbl_Heading_Text)
+            FileChosen(Sub() MenuItem("tsmi_ChooseLanguage").PerformClick(), file)
+            RunHandler(M11.F0, "tsmi_FileCreateNewComp_Click")
+            Assert.Equal("Konkurranse", Control(M11.Frm(1, 1), "lbl_Heading").Text)
+            Assert.Equal("Navn", Control(M11.Frm(1, 1), "lbl_CompName").Text)
+            RunHandler(M11.F0, "tsmi_FileCloseComp_Click")
+        Finally
+            M11.F0.Dispose()
+            M13.CurrentLanguage = New M13.Language
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LanguageItemsHandTheChosenLanguageFileAndTheRacesFolderToTheShell()
+        StartUpInTempFolder()
+        Dim log = ShellLog()
+        M12.spCurrentLanguageFile = ""                 'as at start with the default language
+        ScoreSheetTests.MakeMainWindow()
+        Try
+            Dim shown = ScoreSheetTests.AnsweredOK(Sub() MenuItem("tsmi_LguComp").PerformClick())
+            Assert.NotEmpty(shown)
+            Assert.False(File.Exists(log))
+            M3.WriteLanguageFile("Norsk.dat")
+            Dialogs.Answered(Sub() M3.ReadLanguageFile("Norsk.dat", False))
+            MenuItem("tsmi_LguComp").PerformClick()
+            MenuItem("tsmi_LguRaces").PerformClick()
+        Finally
+            M11.F0.Dispose()
+        End Try
+        For i = 1 To 50
+            If File.Exists(log) AndAlso File.ReadAllText(log).Contains("Races") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+
+        Dim opened = File.ReadAllLines(log)
+        Assert.Contains("open: " & Path.Combine(M12.spAppData, "Languages", "Norsk.dat"), opened)
+        Assert.Contains("open: " & Path.Combine(M12.spAppData, "Races") & "/", opened)
+    End Sub
+
+    <Fact>
+    Public Sub LanguageChosenInStartUpParametersIsReadAtTheNextStartAndAnEmptyFolderOffersNone()
+        StartUpInTempFolder()
+        M13.CurrentLanguage.F1_lbl_Heading_Text = "Konkurranse"
+        M3.WriteLanguageFile("Norsk.dat")
+        M13.CurrentLanguage = New M13.Language
+        Try
+            Using M As New frm_GlobalParameters
+                M11.FC2 = M
+                M.Show()
+                Assert.True(Control(M, "gbox_LanguageChoise").Visible)
+                CType(Control(M, "rbtn_UseThisLanguage"), RadioButton).Checked = True
+                Dim files = CType(Control(M, "cbox_UseThisLanguage"), ComboBox)
+                files.SelectedItem = "Norsk.dat"
+                Dialogs.Answered(Sub() RunHandler(M, "btn_SaveAll_Click"))
+            End Using
+            M12.GP_LanguageChoise = 1 : M12.GP_DefaultLanguageFile = ""
+            Dialogs.Answered(Sub() M1.StartUp())
+            Assert.Equal("Konkurranse", M13.CurrentLanguage.F1_lbl_Heading_Text)
+
+            File.Delete(M12.spLanguageFolder & "Norsk.dat")
+            Using M As New frm_GlobalParameters
+                M11.FC2 = M
+                M.Show()
+                Assert.True(CType(Control(M, "rbtn_UseDefaultLanguage"), RadioButton).Checked)
+                Assert.False(Control(M, "rbtn_UseThisLanguage").Enabled)
+            End Using
+            Assert.Equal(1, M12.GP_LanguageChoise)
+        Finally
+            M13.CurrentLanguage = New M13.Language
+            M12.GP_LanguageChoise = 1
+            Dialogs.Answered(Sub() M3.WriteGPFile())
+        End Try
+    End Sub
+
     Private Sub StartUpInTempFolder()
         M12.spAppData = TempFolder()
         M12.spInstalledFolder = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\"
@@ -273,6 +359,43 @@ Public Class SetupTests
 
     Private Shared Function Control(form As Form, name As String) As Control
         Return CType(form.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), Control)
+    End Function
+
+    Private Shared Function MenuItem(name As String) As ToolStripMenuItem
+        Return CType(GetType(frm_Start).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(M11.F0), ToolStripMenuItem)
+    End Function
+
+    ''' <summary>Answers the file dialog the action opens with the file given, or Cancel when Nothing.</summary>
+    Private Shared Sub FileChosen(action As Action, file As String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
+                               If f Is Nothing Then Return
+                               t.Stop()
+                               Dim all = AllControls(f)
+                               If file IsNot Nothing Then all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file       'File name
+                               all.OfType(Of Button).First(Function(b) b.Text = If(file Is Nothing, "Cancel", "Open")).PerformClick()
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>The shell stand-in on the PATH, logging to a new file whose name is returned.</summary>
+    Private Shared Function ShellLog() As String
+        Dim log = Path.Combine(TempFolder(), "shell.log")
+        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "shell"))
+        Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        Environment.SetEnvironmentVariable("SHELL_STANDIN_LOG", log)
+        Return log
     End Function
 
     ''' <summary>Like Dialogs.Answered, but presses a window's OK button where it has one.</summary>
