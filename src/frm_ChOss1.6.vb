@@ -229,17 +229,17 @@ Partial Public Class frm_ChOss1
             ReDim MsgLine(4)
             MsgLine(0) = "Confirmation - Move a " & ButtonWord & " to another Heat"
             If Comp.isSession(cS) Then
-                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & TPIName & "' to another Heat." & vbNewLine & vbNewLine
+                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & ChOss.UnitName(TPIName) & "' to another Heat." & vbNewLine & vbNewLine
                 MsgLine(2) = "The new heat will be " & Comp.HeatDesc(cS, CInt(jHeat), NumHeats(cS), True, False, False, True) & "." & vbNewLine & vbNewLine
                 MsgLine(3) = "This move will only be done for " & Comp.SessionDesc(cS, True, True) & "." & vbNewLine & vbNewLine
 
             ElseIf Comp.isSemiFinal(cS) Then
-                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & TPIName & "' to another Semi-final." & vbNewLine & vbNewLine
+                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & ChOss.UnitName(TPIName) & "' to another Semi-final." & vbNewLine & vbNewLine
                 MsgLine(2) = "The new semi-final will be " & Comp.HeatDesc(cS, CInt(jHeat), NumHeats(cS), True, False, False, True) & "." & vbNewLine & vbNewLine
                 MsgLine(3) = "This move will only be done for the semi-finals." & vbNewLine & vbNewLine
 
             ElseIf Comp.isFinal(cS) Then
-                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & TPIName & "' to another Final." & vbNewLine & vbNewLine
+                MsgLine(1) = "You have chosen to move the " & ButtonWord & " named '" & ChOss.UnitName(TPIName) & "' to another Final." & vbNewLine & vbNewLine
                 MsgLine(2) = "The new final will be " & Comp.HeatDesc(cS, CInt(jHeat), NumHeats(cS), True, False, False, True) & "." & vbNewLine & vbNewLine
                 MsgLine(3) = "This move will only be done for the finals." & vbNewLine & vbNewLine
 
