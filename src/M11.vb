@@ -50,12 +50,20 @@ Partial Public Module M11
 
     Public Const WM_SETREDRAW As Integer = 11      'frm_Draw, frm_Label, frm_OSS, frm_TPI, frm_Worker: MDI client redraw off (0) / on (-1)
     'frm_Draw, frm_Label, frm_OSS, frm_Race, frm_TPI, frm_Worker: SendMessage(MyMdiClient.Handle, WM_SETREDRAW, ...)
-    '  (no Windows DLL here: redraw off needs nothing, redraw on repaints the control)
+    '  (no Windows DLL here: redraw off needs nothing, redraw on repaints the control and all inside it,
+    '  as the Refresh that follows does on Windows; Mono's Refresh reaches only the first level)
     Public Function SendMessage(ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
         Dim Ctl As Control = Control.FromHandle(hWnd)
-        If Msg = WM_SETREDRAW AndAlso wParam <> 0 AndAlso Ctl IsNot Nothing Then Ctl.Refresh()
+        If Msg = WM_SETREDRAW AndAlso wParam <> 0 AndAlso Ctl IsNot Nothing Then RepaintAll(Ctl)
         Return 0
     End Function
+
+    Private Sub RepaintAll(ByVal Ctl As Control)
+        Ctl.Invalidate()
+        For Each Child As Control In Ctl.Controls
+            RepaintAll(Child)
+        Next
+    End Sub
 
     Public FC2 As frm_GlobalParameters          'frm_GlobalParameters (cleared on close)
     Public DefaultLogos As New LogoPair         'frm_LogoAdmin1, frm_Start.2: the default logos of new competitions
