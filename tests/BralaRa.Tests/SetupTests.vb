@@ -17,7 +17,7 @@ Public Class SetupTests
 
         Dim shown As List(Of String)
         Using server As New FtpServer(ftp)
-            shown = AnsweredOK(Sub() RunHandler(New frm_Start, "bgw_DownloadUpdateOfficialRaces_DoWork"))
+            shown = ScoreSheetTests.AnsweredOK(Sub() RunHandler(New frm_Start, "bgw_DownloadUpdateOfficialRaces_DoWork"))
         End Using
 
         Assert.NotEmpty(shown)
@@ -396,27 +396,6 @@ Public Class SetupTests
         Environment.SetEnvironmentVariable("PATH", stubs & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
         Environment.SetEnvironmentVariable("SHELL_STANDIN_LOG", log)
         Return log
-    End Function
-
-    ''' <summary>Like Dialogs.Answered, but presses a window's OK button where it has one.</summary>
-    Private Shared Function AnsweredOK(action As Action) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                   seen.Add(f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
-                                   Dim ok = f.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text = "OK")
-                                   If ok Is Nothing Then f.Close() Else ok.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
-        Try
-            action()
-        Finally
-            t.Stop()
-            t.Dispose()
-        End Try
-        Return seen
     End Function
 
     ''' <summary>An FTP server on this machine for the folder given, with the program's FTP setting pointed at it.</summary>
