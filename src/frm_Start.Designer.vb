@@ -760,7 +760,7 @@ Partial Class frm_Start
         Me.TestToolStripMenuItem.Name = "TestToolStripMenuItem"
         Me.TestToolStripMenuItem.Size = New System.Drawing.Size(225, 22)
         Me.TestToolStripMenuItem.Text = "Turn On Form Confirmation"
-        Me.TestToolStripMenuItem.Visible = False
+        Me.TestToolStripMenuItem.Visible = True
         '
         'tsmi_Licence
         '

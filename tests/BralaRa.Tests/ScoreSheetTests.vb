@@ -70,23 +70,35 @@ Public Class ScoreSheetTests
         Dim seen As New List(Of String)
         Dim clicked As New HashSet(Of Form)
         Dim waited As New HashSet(Of Form)
+        ' A Windows Forms timer under Mono does not tick again while its Tick runs: the answer runs
+        ' after the tick (one at a time), so a window the answer opens gets its own answer.
+        Dim pending = False, finished = False
+        Dim answerer As New Control With {.Visible = False}
+        Dim handle = answerer.Handle                 'its invokes need a window
+        Dim answer = Sub(f As Form)
+                         pending = False
+                         If finished OrElse f.IsDisposed Then Return
+                         Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
+                         seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
+                         For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
+                             lb.SelectedIndex = 0
+                         Next
+                         If typed IsNot Nothing Then
+                             For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) x.Enabled AndAlso Not x.ReadOnly AndAlso x.Text = "")
+                                 tb.Text = typed
+                             Next
+                         End If
+                         If ok IsNot Nothing AndAlso clicked.Add(f) Then ok.PerformClick() Else f.Close()
+                     End Sub
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
+                               If pending Then Return
                                ' Only the topmost window: the others wait under its modal loop.
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
                                If f Is Nothing Then Return
                                If waited.Add(f) Then Return         'a new window fills its lists in Load/Shown first
-                               Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
-                               seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
-                               For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
-                                   lb.SelectedIndex = 0
-                               Next
-                               If typed IsNot Nothing Then
-                                   For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) x.Enabled AndAlso Not x.ReadOnly AndAlso x.Text = "")
-                                       tb.Text = typed
-                                   Next
-                               End If
-                               If ok IsNot Nothing AndAlso clicked.Add(f) Then f.BeginInvoke(New Action(AddressOf ok.PerformClick)) Else f.Close()
+                               pending = True
+                               answerer.BeginInvoke(answer, f)
                            End Sub
         t.Start()
         Try
@@ -94,6 +106,8 @@ Public Class ScoreSheetTests
         Finally
             t.Stop()
             t.Dispose()
+            finished = True
+            answerer.Dispose()
         End Try
         Return seen
     End Function

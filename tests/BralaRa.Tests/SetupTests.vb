@@ -127,6 +127,20 @@ Public Class SetupTests
     End Sub
 
     <Fact>
+    Public Sub TurnOnFormConfirmationMakesEachScreenSayThatItHasOpened()
+        ScoreSheetTests.MakeCompWithDraw()
+        ScoreSheetTests.MakeMainWindow()
+        Try
+            MenuItem("TestToolStripMenuItem").PerformClick()
+            Dim shown = ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M2", True)(0).PerformClick())
+            Assert.Contains(shown, Function(s) s.StartsWith("Race Form has Opened"))
+        Finally
+            M12.tpComfirmWhenFormsOpen = False
+            M11.F0.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LogoChosenForTheCompetitionIsPrintedInTheHeader()
         ScoreSheetTests.MakeCompWithDraw()
         M12.spFullPrintFolderName = Path.Combine(M12.spAppData, "Prints") & "\"
