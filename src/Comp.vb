@@ -701,6 +701,8 @@ Partial Module M3b
             _unitID.Clear()
             For Each a As String In newUnitIDs
                 _unitID.Add(a)
+                ' a unit added in Score Sheet Corrections raises the number NextFreeUnitID builds on
+                _lastAddedUnitID = Math.Max(_lastAddedUnitID, CInt(a.Substring(1)))
             Next
         End Sub
 

@@ -18,10 +18,10 @@ Public Class ScoreSheetCorrectionTests
     ''' <summary>
     ''' Score Sheets > Score Sheet Corrections as a user makes them: the choice on the first window,
     ''' then the steps on the editor it opens (which end with its Save and Close). A confirmation
-    ''' gets the button starting with confirm, a message box Yes, other windows OK. Returns the
-    ''' texts of the windows seen.
+    ''' gets the button starting with confirm, a message box Yes, other windows OK (empty text boxes
+    ''' get typed first: an input box's answer). Returns the texts of the windows seen.
     ''' </summary>
-    Private Shared Function Corrected(oss As frm_OSS, choice As String, steps As Action(Of Form), Optional confirm As String = "Yes") As List(Of String)
+    Private Shared Function Corrected(oss As frm_OSS, choice As String, steps As Action(Of Form), Optional confirm As String = "Yes", Optional typed As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
@@ -35,6 +35,9 @@ Public Class ScoreSheetCorrectionTests
                                    f.BeginInvoke(New Action(Sub() steps(f)))
                                Else
                                    Dim word = If(TypeOf f Is frm_ChOssConf2, confirm, "Yes")
+                                   For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) typed IsNot Nothing AndAlso x.Text = "")
+                                       tb.Text = typed
+                                   Next
                                    Dim b = AllControls(f).OfType(Of Button).FirstOrDefault(Function(x) x.Text.StartsWith(word) OrElse x.Text = "OK")
                                    If b IsNot Nothing Then f.BeginInvoke(New Action(AddressOf b.PerformClick)) Else f.Close()
                                End If
@@ -119,6 +122,25 @@ Public Class ScoreSheetCorrectionTests
 
         Assert.Contains("OsxRaces, Key=2.1.1, Value=Founders Race", saved)
         Assert.Equal({"Founders Race", "Flag Race"}, races)
+    End Sub
+
+    ''' <summary>
+    ''' Corrections > Teams > Add a new Team (Golf), saved; then Teams > Add 1 extra Team (Hotel):
+    ''' Hotel gets a new id and Golf keeps hers.
+    ''' </summary>
+    <Fact>
+    Public Sub ATeamAddedInCorrectionsKeepsItsIdWhenTheTeamsScreenAddsAnother()
+        Dim oss = ScoreSheetTests.OpenScoreSheets()
+        Corrected(oss, "btn_ChangeTPI", Sub(f)
+                                            CType(Field(f, "btn_AddNewTPI"), Button).PerformClick()
+                                            SaveAndClose(f)
+                                        End Sub, typed:="Golf")
+        ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M3", True)(0).PerformClick())
+        ScoreSheetTests.AnsweredOK(Sub() ScoreSheetTests.Handle(M11.Frm(1, 3), "btn_AddNewUnit_Click", Nothing), "Hotel")
+        Dim names = Comp.AllUnitIDs.Select(Function(u) Comp.UnitName(u)).ToArray()
+        M11.F0.Close()
+
+        Assert.Equal({"Alpha", "Bravo", "Charlie", "Delta", "Golf", "Hotel"}, names)
     End Sub
 
     ''' <summary>
