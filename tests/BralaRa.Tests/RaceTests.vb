@@ -65,13 +65,15 @@ Public Class RaceTests
     Private Function PrintedInLanguages(races As frm_Race, ParamArray languages As String()) As List(Of String)
         Dim ticking As New Timer With {.Interval = 10}
         AddHandler ticking.Tick, Sub()
-                                     Dim f = Application.OpenForms.OfType(Of frm_MLP)().FirstOrDefault()
+                                     Dim f = Application.OpenForms.OfType(Of frm_MLP)().FirstOrDefault(Function(x) x.Visible)
                                      If f Is Nothing Then Return
                                      ticking.Stop()
-                                     For Each box In f.Controls.OfType(Of CheckBox)().Where(Function(c) languages.Contains(c.Text))
-                                         box.Checked = True
-                                     Next
-                                     f.Controls.OfType(Of Button)().First(Function(b) b.Text = M15.txtComT010).PerformClick()
+                                     f.BeginInvoke(New Action(Sub()
+                                                                  For Each box In f.Controls.OfType(Of CheckBox)().Where(Function(c) languages.Contains(c.Text))
+                                                                      box.Checked = True
+                                                                  Next
+                                                                  f.Controls.OfType(Of Button)().First(Function(b) b.Text = M15.txtComT010).PerformClick()
+                                                              End Sub))
                                  End Sub
         ticking.Start()
         Dim seen = ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_Race).GetProperty("btn_PrintRaces", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(races), Button).PerformClick())
@@ -150,15 +152,17 @@ Public Class RaceTests
         Const flags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim typing As New Timer With {.Interval = 10}
         AddHandler typing.Tick, Sub()
-                                    Dim f = Application.OpenForms.OfType(Of frm_TimeArena)().FirstOrDefault()
+                                    Dim f = Application.OpenForms.OfType(Of frm_TimeArena)().FirstOrDefault(Function(x) x.Visible)
                                     If f Is Nothing Then Return
                                     typing.Stop()
-                                    Dim fld = Function(n As String) GetType(frm_TimeArena).GetField(n, flags).GetValue(f)
-                                    CType(fld("chbox_UseArena"), CheckBox).Checked = True
-                                    Dim days = CType(fld("tbox_StartWeekDay"), TextBox(,)), times = CType(fld("dtp_StartDateTime"), DateTimePicker(,)), arenas = CType(fld("tbox_Arena"), TextBox(,))
-                                    days(1, 1).Text = "Saturday" : times(1, 1).Value = New DateTime(2025, 4, 5, 9, 30, 0) : arenas(1, 1).Text = "North"
-                                    days(2, 1).Text = "Sunday" : times(2, 1).Value = New DateTime(2025, 4, 6, 14, 15, 0) : arenas(2, 1).Text = "South"
-                                    CType(fld("btn_SaveAndClose"), Button).PerformClick()
+                                    f.BeginInvoke(New Action(Sub()
+                                                                 Dim fld = Function(n As String) GetType(frm_TimeArena).GetField(n, flags).GetValue(f)
+                                                                 CType(fld("chbox_UseArena"), CheckBox).Checked = True
+                                                                 Dim days = CType(fld("tbox_StartWeekDay"), TextBox(,)), times = CType(fld("dtp_StartDateTime"), DateTimePicker(,)), arenas = CType(fld("tbox_Arena"), TextBox(,))
+                                                                 days(1, 1).Text = "Saturday" : times(1, 1).Value = New DateTime(2025, 4, 5, 9, 30, 0) : arenas(1, 1).Text = "North"
+                                                                 days(2, 1).Text = "Sunday" : times(2, 1).Value = New DateTime(2025, 4, 6, 14, 15, 0) : arenas(2, 1).Text = "South"
+                                                                 CType(fld("btn_SaveAndClose"), Button).PerformClick()
+                                                             End Sub))
                                 End Sub
         typing.Start()
         ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_OSS).GetProperty("btn_ConfAddHeatInfo", flags).GetValue(oss), Button).PerformClick())

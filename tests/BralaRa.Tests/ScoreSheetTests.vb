@@ -64,49 +64,58 @@ Public Class ScoreSheetTests
     ''' <summary>
     ''' Like Dialogs.Answered, but a window with an enabled OK (or Yes - Save) button gets it clicked,
     ''' as a user accepting each step does; other windows but the main window are closed. Empty
-    ''' text boxes get the typed text first (an input box's answer).
+    ''' text boxes get the typed text first (an input box's answer), and prepare sees each window
+    ''' before it is answered.
     ''' </summary>
-    Public Shared Function AnsweredOK(action As Action, Optional typed As String = Nothing) As List(Of String)
+    Public Shared Function AnsweredOK(action As Action, Optional typed As String = Nothing, Optional prepare As Action(Of Form) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Dim clicked As New HashSet(Of Form)
-        Dim waited As New HashSet(Of Form)
-        ' A Windows Forms timer under Mono does not tick again while its Tick runs: the answer runs
-        ' after the tick (one at a time), so a window the answer opens gets its own answer.
-        Dim pending = False, finished = False
+        Dim waited As New Dictionary(Of Form, DateTime)
+        ' The checks are posted to the program's thread from a thread-pool timer: a Windows Forms
+        ' timer under Mono does not tick again while its Tick waits in a message box, and it stops
+        ' for good when a Tick throws. A check not run within a second is posted again.
+        Dim finished = False
+        Dim posted = DateTime.MinValue
         Dim answerer As New Control With {.Visible = False}
         Dim handle = answerer.Handle                 'its invokes need a window
-        Dim answer = Sub(f As Form)
-                         pending = False
-                         If finished OrElse f.IsDisposed Then Return
-                         Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
-                         seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
-                         For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
-                             lb.SelectedIndex = 0
-                         Next
-                         If typed IsNot Nothing Then
-                             For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) x.Enabled AndAlso Not x.ReadOnly AndAlso x.Text = "")
-                                 tb.Text = typed
-                             Next
-                         End If
-                         If ok IsNot Nothing AndAlso clicked.Add(f) Then ok.PerformClick() Else f.Close()
-                     End Sub
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               If pending Then Return
-                               ' Only the topmost window: the others wait under its modal loop.
-                               Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
-                               If f Is Nothing Then Return
-                               If waited.Add(f) Then Return         'a new window fills its lists in Load/Shown first
-                               pending = True
-                               answerer.BeginInvoke(answer, f)
-                           End Sub
-        t.Start()
+        Dim check = Sub()
+                        posted = DateTime.MinValue
+                        If finished Then Return
+                        ' Only the topmost window: the others wait under its modal loop.
+                        Dim f As Form = Nothing
+                        Try
+                            f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
+                        Catch ex As InvalidOperationException       'a window of another thread opened or closed
+                        End Try
+                        If f Is Nothing OrElse f.IsDisposed Then Return
+                        If Not waited.ContainsKey(f) Then waited(f) = DateTime.UtcNow
+                        If (DateTime.UtcNow - waited(f)).TotalMilliseconds < 100 Then Return     'a new window fills its lists in Load/Shown first
+                        Dim ok = AllControls(f).OfType(Of Button).FirstOrDefault(Function(b) b.Enabled AndAlso b.Visible AndAlso (b.Text = "OK" OrElse b.Text = "Print" OrElse b.Text.StartsWith("Yes")))
+                        seen.Add(f.Text & ": " & String.Join(" ", AllControls(f).Select(Function(c) c.Text)))
+                        For Each lb In AllControls(f).OfType(Of ListBox).Where(Function(x) x.SelectedIndex < 0 AndAlso x.Items.Count > 0)
+                            lb.SelectedIndex = 0
+                        Next
+                        If typed IsNot Nothing Then
+                            For Each tb In AllControls(f).OfType(Of TextBox).Where(Function(x) x.Enabled AndAlso Not x.ReadOnly AndAlso x.Text = "")
+                                tb.Text = typed
+                            Next
+                        End If
+                        If prepare IsNot Nothing Then prepare(f)
+                        If ok IsNot Nothing AndAlso clicked.Add(f) Then ok.PerformClick() Else f.Close()
+                    End Sub
+        Dim t As New Threading.Timer(Sub(state)
+                                         If finished OrElse (DateTime.UtcNow - posted).TotalMilliseconds < 1000 Then Return
+                                         posted = DateTime.UtcNow
+                                         Try
+                                             answerer.BeginInvoke(check)
+                                         Catch ex As Exception                      'the helper has just ended
+                                         End Try
+                                     End Sub, Nothing, 50, 50)
         Try
             action()
         Finally
-            t.Stop()
-            t.Dispose()
             finished = True
+            t.Dispose()
             answerer.Dispose()
         End Try
         Return seen
@@ -208,16 +217,8 @@ Public Class ScoreSheetTests
                 Threading.Thread.Sleep(1500)
                 ' as File > Start-up Parameters saves them
                 M12.spFtpPublicPath = "ftp://127.0.0.1:2121/" : M12.GP_Country = "Norway"
-                Dim tick As New Timer With {.Interval = 100}
-                AddHandler tick.Tick, Sub()
-                                          Dim sw = Application.OpenForms.OfType(Of frm_OSSswitches).FirstOrDefault()
-                                          If sw Is Nothing Then Return
-                                          tick.Stop()
-                                          CType(sw.Controls.Find("chbox_AutoUploadCurHeat", True)(0), CheckBox).Checked = True
-                                          sw.BeginInvoke(New Action(AddressOf CType(sw.Controls.Find("btn_OK", True)(0), Button).PerformClick))
-                                      End Sub
-                tick.Start()
-                Handle(oss, "btn_OssSwitches_Click", Nothing)
+                AnsweredOK(Sub() Handle(oss, "btn_OssSwitches_Click", Nothing),
+                           prepare:=Sub(f) If TypeOf f Is frm_OSSswitches Then CType(f.Controls.Find("chbox_AutoUploadCurHeat", True)(0), CheckBox).Checked = True)
                 PlaySessions(oss, 1)
                 Dim folder = Path.Combine(served, "Norway", M12.sp_CompID)
                 Dim waited = Stopwatch.StartNew()

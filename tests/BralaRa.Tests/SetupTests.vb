@@ -384,11 +384,13 @@ Public Class SetupTests
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) Not TypeOf x Is frm_Start AndAlso Not x.IsMdiChild)
-                               If f Is Nothing Then Return
+                               If f Is Nothing OrElse Not f.Visible Then Return
                                t.Stop()
-                               Dim all = AllControls(f)
-                               If file IsNot Nothing Then all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file       'File name
-                               all.OfType(Of Button).First(Function(b) b.Text = If(file Is Nothing, "Cancel", "Open")).PerformClick()
+                               f.BeginInvoke(New Action(Sub()
+                                                            Dim all = AllControls(f)
+                                                            If file IsNot Nothing Then all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file       'File name
+                                                            all.OfType(Of Button).First(Function(b) b.Text = If(file Is Nothing, "Cancel", "Open")).PerformClick()
+                                                        End Sub))
                            End Sub
         t.Start()
         Try
