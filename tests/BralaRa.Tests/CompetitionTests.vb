@@ -5,6 +5,7 @@ Imports BralaRa
 ''' The competition jobs of the File menu: create, save, close, open from the last-used list,
 ''' delete, import, export, backup and restore.
 ''' </summary>
+<FinalizedFirst>
 Public Class CompetitionTests
     Implements IDisposable
 

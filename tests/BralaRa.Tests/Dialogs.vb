@@ -36,3 +36,21 @@ Public Module Dialogs
     End Function
 
 End Module
+
+''' <summary>
+''' Runs the finalizers of the earlier steps' windows and fonts while the program waits. Under Mono,
+''' libgdiplus freeing a font on the finalizer thread while the program's thread draws text corrupts
+''' the heap (the test host aborts, or hangs in its crash handler).
+''' </summary>
+Public Class FinalizedFirstAttribute
+    Inherits Xunit.Sdk.BeforeAfterTestAttribute
+
+    Public Overrides Sub Before(methodUnderTest As Reflection.MethodInfo)
+        Finalized()
+    End Sub
+
+    Public Shared Sub Finalized()
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
+    End Sub
+End Class

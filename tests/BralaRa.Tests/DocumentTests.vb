@@ -7,6 +7,7 @@ Imports BralaRa.M3b
 ''' Team competition of four units made through Comp as the program keeps it, opened as the
 ''' program opens one.
 ''' </summary>
+<FinalizedFirst>
 Public Class DocumentTests
 
     Private ReadOnly Units As String() = {"Red Rockets", "Blue Comets", "Green Ghosts", "Gold Eagles"}
@@ -136,7 +137,7 @@ Public Class DocumentTests
         Environment.SetEnvironmentVariable("PATH", Path.Combine(root, "stubs", "shell") & ":" & Environment.GetEnvironmentVariable("PATH"))
         Directory.CreateDirectory(M12.spFullPrintFolderName)
 
-        Dialogs.Answered(Sub() ClickMenu("ThisCompetitionOnlyToolStripMenuItem"))
+        ScoreSheetTests.AnsweredOK(Sub() ClickMenu("ThisCompetitionOnlyToolStripMenuItem"))
 
         For i As Integer = 1 To 50
             If File.Exists(log) Then Exit For

@@ -5,6 +5,7 @@ Imports BralaRa
 ''' The Draw menu (slot 4) on a competition of 7 riders in 2 sessions of 2 heats, set up as the
 ''' Competition, Races and Riders screens leave it, with one draw in the Draw Library.
 ''' </summary>
+<FinalizedFirst>
 Public Class DrawTests
 
     Private Shared ReadOnly Names() As String = {"Anna Berg", "Bo Dahl", "Cleo Fry", "Dag Holm", "Eva Lund", "Finn Moe", "Gry Nes"}

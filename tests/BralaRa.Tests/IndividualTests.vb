@@ -7,6 +7,7 @@ Imports BralaRa
 ''' Faults found running a whole Individual competition through the menus; each test goes through
 ''' the program's own code as the menu joins it.
 ''' </summary>
+<FinalizedFirst>
 Public Class IndividualTests
 
     ''' <summary>

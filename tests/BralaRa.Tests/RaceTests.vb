@@ -2,6 +2,7 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports BralaRa
 
+<FinalizedFirst>
 Public Class RaceTests
 
     ''' <summary>A data folder with a Pair/Dom race list of two races and their equipment.</summary>

@@ -3,6 +3,7 @@ Imports System.Windows.Forms
 Imports BralaRa
 Imports BralaRa.M3b
 
+<FinalizedFirst>
 Public Class ScoreSheetCorrectionTests
 
     Private Shared Function Field(o As Object, name As String) As Object

@@ -2,6 +2,7 @@ Imports System.Windows.Forms
 Imports BralaRa
 Imports BralaRa.M3b
 
+<FinalizedFirst>
 Public Class ScoreSheetPrintTests
 
     ''' <summary>

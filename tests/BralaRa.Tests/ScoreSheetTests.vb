@@ -4,6 +4,7 @@ Imports OfficeOpenXml
 Imports BralaRa
 Imports BralaRa.M3b
 
+<FinalizedFirst>
 Public Class ScoreSheetTests
 
     ''' <summary>
@@ -74,6 +75,7 @@ Public Class ScoreSheetTests
         ' The checks are posted to the program's thread from a thread-pool timer: a Windows Forms
         ' timer under Mono does not tick again while its Tick waits in a message box, and it stops
         ' for good when a Tick throws. A check not run within a second is posted again.
+        FinalizedFirstAttribute.Finalized()
         Dim finished = False
         Dim posted = DateTime.MinValue
         Dim answerer As New Control With {.Visible = False}

@@ -3,6 +3,7 @@ Imports System.Net.Sockets
 Imports System.Windows.Forms
 Imports BralaRa
 
+<FinalizedFirst>
 Public Class SetupTests
 
     <Fact>

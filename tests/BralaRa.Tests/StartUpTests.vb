@@ -1,5 +1,6 @@
 Imports BralaRa
 
+<FinalizedFirst>
 Public Class StartUpTests
 
     <Fact>

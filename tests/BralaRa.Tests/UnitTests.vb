@@ -4,6 +4,7 @@ Imports BralaRa
 Imports BralaRa.M3b
 Imports OfficeOpenXml
 
+<FinalizedFirst>
 Public Class UnitTests
 
     ''' <summary>A saved competition of this type, no units yet; the program started on an empty data folder.</summary>
