@@ -100,6 +100,12 @@ Public Class UnitTests
         Dim scriptFile = Path.Combine(TempFolder(), "form.pl")
         System.IO.File.WriteAllText(scriptFile, script)
         Process.Start(New ProcessStartInfo("perl", """" & scriptFile & """ """ & file & """ """ & rider & """") With {.UseShellExecute = False}).WaitForExit()
+        Written(file)
+    End Sub
+
+    ''' <summary>Fails at once when perl wrote no file, instead of leaving the program's file dialog waiting.</summary>
+    Private Shared Sub Written(ByVal file As String)
+        Assert.True(System.IO.File.Exists(file), file & " was not written: perl needs Debian's libspreadsheet-writeexcel-perl")
     End Sub
 
     <Fact>
@@ -305,6 +311,7 @@ Public Class UnitTests
         Dim scriptFile = Path.Combine(TempFolder(), "list.pl")
         System.IO.File.WriteAllText(scriptFile, script)
         Process.Start(New ProcessStartInfo("perl", """" & scriptFile & """ """ & file & """ """ & rows & """") With {.UseShellExecute = False}).WaitForExit()
+        Written(file)
         Return file
     End Function
 
