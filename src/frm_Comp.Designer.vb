@@ -379,6 +379,7 @@ Partial Class frm_Comp
         Me.btn_Close.TabIndex = 7
         Me.btn_Close.Text = "Close"
         Me.btn_Close.UseVisualStyleBackColor = True
+        Me.btn_Close.Visible = False
         '
         'frm_Comp
         '

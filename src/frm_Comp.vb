@@ -214,7 +214,7 @@ Public Class frm_Comp
         ' Never below 20, as when a competition is opened.
         If spPaperFontSizeCompNameReduced < 20 Then
             spPaperFontSizeCompNameReduced = 20
-            If OldFontSize <> 20 Then MsgBox(txtF01T301 & vbCrLf & vbCrLf & txtF01T303)
+            If OldFontSize <> 20 AndAlso Comp.Name <> "" Then MsgBox(txtF01T301 & vbCrLf & vbCrLf & txtF01T303)
         ElseIf spPaperFontSizeCompNameReduced < spPaperFontSizeCompName AndAlso spPaperFontSizeCompNameReduced <> OldFontSize Then
             MsgBox(txtF01T301 & vbCrLf & vbCrLf & txtF01T302)
         End If

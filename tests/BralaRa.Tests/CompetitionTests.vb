@@ -109,6 +109,24 @@ Public Class CompetitionTests
     End Sub
 
     <Fact>
+    Public Sub NewCompetitionWithAnEmptyNameSavesWithoutAMessageAndWithoutItsMandatoryData()
+        StartProgram()
+        Assert.Empty(Answer(Sub() NewComp("", "Aarhus"), Nothing, "OK"))
+        Assert.False(MenuItem("M2").Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub CompetitionMenuBringsTheCompetitionScreenBackAfterItsCloseButtonAndRaces()
+        StartProgram()
+        NewComp("Spring Cup", "Aarhus")
+        Dim f As Form = Frm(1, 1)
+        Ctl(Of Button)(f, "btn_Close").PerformClick()
+        MenuItem("M2").PerformClick()
+        MenuItem("tsmi_M1").PerformClick()
+        Assert.Same(f, F0.ActiveMdiChild)
+    End Sub
+
+    <Fact>
     Public Sub DeleteRaceListsDeletesTheTickedListAfterTheListIsSorted()
         StartProgram()
         For Each n In {"RLTI002000010Alpha.dat", "RLIN001000008Beta.dat", "RLPD003000012Gamma.dat"}
