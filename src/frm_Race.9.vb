@@ -265,7 +265,7 @@ Partial Public Class frm_Race
         Dim TextSpaceHeight As Integer          ' Hight of this text in Pixels.
         Dim TmpText As String
         Dim tmpRowText As String                ' text of the last measured row.
-        Dim Test As Integer
+        Dim Test As Double
         Dim NextSize As XSize
         Dim WordPos As Integer
         Dim Tmp(100) As String    ' Temptary word array, big enough fot max 100 array parts.

@@ -108,6 +108,20 @@ Public Class RaceTests
     End Sub
 
     <Fact>
+    Public Sub PrintEquipmentPrintsTheWholeNameOfARaceThatTakesTwoRows()
+        ScoreSheetTests.MakeCompWithDraw()
+        M3b.Comp.RaceType = "Dom" : M3b.Comp.RaceName(1, 2) = "Ride and Lead"     'as the Dom race list names it
+        M3.WriteCompFile(M12.sp_CompFileName)
+        ScoreSheetTests.MakeMainWindow()
+        ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M2", True)(0).PerformClick())
+
+        ScoreSheetTests.AnsweredOK(Sub() CType(GetType(frm_Race).GetProperty("btn_PrintEquipment", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(M11.Frm(1, 2)), Button).PerformClick())
+
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & M12.spFullPrintFolderName.Replace("\", "/") & "Equipment Layout.pdf"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Assert.Contains("Ride and" & vbLf & "Lead", p.StandardOutput.ReadToEnd())
+    End Sub
+
+    <Fact>
     Public Sub UseMultilanguagePrintoutsTickedOnTheCompetitionScreenIsThereWhenTheCompetitionIsOpenedAgain()
         ScoreSheetTests.MakeCompWithDraw()
         M3b.Comp.UseMultiLguPrints = False
