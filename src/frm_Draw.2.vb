@@ -334,6 +334,7 @@ Partial Public Class frm_Draw
       Next
       For Each x As KeyValuePair(Of String, TextBox) In tbox2_DrawName
          x.Value.Visible = False
+         x.Value.Text = ""
       Next
       For Each x As KeyValuePair(Of String, TextBox) In tbox2_DrawNumber
          x.Value.Visible = False

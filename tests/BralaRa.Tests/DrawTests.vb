@@ -174,6 +174,23 @@ Public Class DrawTests
     End Sub
 
     <Fact>
+    Public Sub PrintDrawAfterSwitchingANormalDrawToSeedingLeavesTheDeletedSessionTwoEmpty()
+        MakeCompetition()
+        TakeLibraryDraw()
+        Dim f = OpenDrawScreen()
+        Dim seeding = Ctl(Of RadioButton)(f, "rbtn_DrawModeSeeding")
+        seeding.Checked = True                   'a mouse click checks it, then MouseClick runs
+        ScoreSheetTests.AnsweredOK(Sub() GetType(frm_Draw).GetMethod("rbtn_DrawMode_MouseClick", Hidden).Invoke(f, {seeding, EventArgs.Empty}))
+        ScoreSheetTests.AnsweredOK(Sub() Ctl(Of Button)(f, "btn_DrawAllSessions").PerformClick())
+        ScoreSheetTests.AnsweredOK(Sub() Ctl(Of Button)(f, "btn_PrintDraw").PerformClick())
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & M12.spFullPrintName.Replace("\", "/") & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        M11.F0.Close()
+
+        Assert.Equal(Names, Names.Where(Function(n) text.Split({n}, StringSplitOptions.None).Length = 2))     'each name once: in session 1
+    End Sub
+
+    <Fact>
     Public Sub ImgaDrawNumbersShowBesideTheNamesAndAreAllocatedOncePerNumber()
         MakeCompetition()
         TakeLibraryDraw()
