@@ -31,7 +31,7 @@ Partial Public Class frm_OSS
     Dim lbl_TieBreak2() As Label
     Dim lbl_TB_Status() As Label
     ''' <summary>
-    ''' True only between GotFocus and LostFocus of a position box.
+    ''' True only between Enter and Leave of a position box.
     ''' </summary>
     Dim cbox_TieBreakPosition_ExecuteCode As Boolean
 
@@ -397,8 +397,8 @@ Partial Public Class frm_OSS
                 TB_Rank_X_Shift(i) = RankWidth
 
                 AddHandler cbox_TB_Pos(xPanel, i, Verband).SelectedIndexChanged, AddressOf Handler_cbox_TieBreakPosition_SelectedIndexChanged
-                AddHandler cbox_TB_Pos(xPanel, i, Verband).GotFocus, AddressOf Handler_cbox_TieBreakPosition_GotFocus
-                AddHandler cbox_TB_Pos(xPanel, i, Verband).LostFocus, AddressOf Handler_cbox_TieBreakPosition_LostFocus
+                AddHandler cbox_TB_Pos(xPanel, i, Verband).Enter, AddressOf Handler_cbox_TieBreakPosition_GotFocus
+                AddHandler cbox_TB_Pos(xPanel, i, Verband).Leave, AddressOf Handler_cbox_TieBreakPosition_LostFocus
 
                 ' The blank first item lets the operator clear a position. Items 1 to n are the
                 ' only places a group of n can take.
@@ -558,7 +558,7 @@ Partial Public Class frm_OSS
     End Sub
     Private Sub Handler_cbox_TieBreakPosition_SelectedIndexChanged(ByVal Sender As Object, ByVal e As EventArgs)
         ' Setting Text while building the panel also raises this event. The flag is only set while
-        ' a position box has focus, so only operator choices are checked and saved.
+        ' a position box is the active control, so only operator choices are checked and saved.
         If cbox_TieBreakPosition_ExecuteCode Then
 
             Dim A() As String = CType(Sender, ComboBox).Name.Split(".")

@@ -415,4 +415,31 @@ Public Class ScoreSheetTests
         Assert.Equal("u8", decided)
     End Sub
 
+    ''' <summary>
+    ''' The same tie: Close this TB group with the places empty is refused; the places are then
+    ''' chosen box by box as a mouse click makes each box the active one, and the group closes with
+    ''' them (the places were not stored: the box never got the keyboard focus back after the
+    ''' message box, and closing ended the program).
+    ''' </summary>
+    <Fact>
+    Public Sub TieBreakPlacesChosenAfterARefusedCloseCloseTheGroup()
+        Dim oss = OpenScoreSheets(True)
+        PlayHeats(oss, SemiSessions.Concat({"3.1 4321 2413", "3.2 4321 4123"}).ToArray())
+        AnsweredOK(Sub()
+                       Handle(oss, "Handler_btn_TBSemiFinal_Click", Nothing)
+                       Dim places = CType(Member(oss, "cbox_TB_Pos"), ComboBox(,,))
+                       Dim close = CType(Member(oss, "btn_TieBreakOK2"), Button(,))(2, 1)
+                       close.PerformClick()
+                       For k = 1 To 4
+                           places(2, 1, k).Select()
+                           places(2, 1, k).SelectedIndex = 5 - k
+                       Next
+                       close.PerformClick()
+                   End Sub, "CLOSE")
+        Dim decided = Comp.OssDraw(4, 1, 4)
+        M11.F0.Close()
+
+        Assert.Equal("u8", decided)
+    End Sub
+
 End Class
