@@ -263,10 +263,12 @@ Partial Public Class frm_Start
     End Sub
     ''' <summary>
     ''' Copies a competition file into spCompFolder under its own name. A competition of the same
-    ''' file name already there is not overwritten.
+    ''' CompID (the first part of the file name, by which xFindCompFileName finds it) already there
+    ''' is not overwritten, nor joined by a second file.
     ''' </summary>
     Public Sub ImportComp(ByVal FromFile As String)
         Try
+            If Directory.GetFiles(spCompFolder, Strings.Left(Path.GetFileName(FromFile), 21) & "*").Length > 0 Then Throw New IOException("There is already a Competition with CompID = " & Strings.Left(Path.GetFileName(FromFile), 21))
             File.Copy(FromFile, spCompFolder & Path.GetFileName(FromFile))
         Catch ex As Exception
             MsgBox("The Competition could not be imported!" & vbCrLf & vbCrLf & ex.Message)

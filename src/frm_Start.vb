@@ -865,28 +865,28 @@ Partial Public Class frm_Start
     ''' the program the shell has for them.
     ''' </summary>
     Private Sub tsmi_UserDocWord_Click(sender As Object, e As EventArgs) Handles tsmi_UserDocWord.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\UserDocumentation.docx")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\UserDocumentation.docx") & """")
     End Sub
     Private Sub InstallationToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InstallationToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Installation.docx")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\Installation.docx") & """")
     End Sub
     Private Sub NETFrameworkToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NETFrameworkToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\NETFramework.docx")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\NETFramework.docx") & """")
     End Sub
     Private Sub tsmi_UserDocPDF_Click(sender As Object, e As EventArgs) Handles tsmi_UserDocPDF.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\UserDocumentation.pdf")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\UserDocumentation.pdf") & """")
     End Sub
     Private Sub tsmi_InstalPDF_Click(sender As Object, e As EventArgs) Handles tsmi_InstalPDF.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Installation.pdf")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\Installation.pdf") & """")
     End Sub
     Private Sub tsmi_FrameworkPDF_Click(sender As Object, e As EventArgs) Handles tsmi_FrameworkPDF.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\NETFramework.pdf")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\NETFramework.pdf") & """")
     End Sub
     Private Sub ViewPresentationPDFToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewPresentationPDFToolStripMenuItem.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "Documentation\Presentation.pdf")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "Documentation\Presentation.pdf") & """")
     End Sub
     Private Sub tsmi_README_Click(sender As Object, e As EventArgs) Handles tsmi_README.Click
-        System.Diagnostics.Process.Start("explorer.exe", spInstalledFolder & "README.txt")
+        System.Diagnostics.Process.Start("explorer.exe", """" & Path.GetFullPath(spInstalledFolder & "README.txt") & """")
     End Sub
     Private Sub AboutSyveVelToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AboutSyveVelToolStripMenuItem.Click
         Dim frmAbout As New frm_About

@@ -185,9 +185,9 @@ Partial Module M3
         If WriteSuccess Then
             WriteErrors = False
             Try
-                ' The version goes on the first line so that xReadGP can choose a layout before
-                ' reading any field.
-                FileStream.WriteLine(sp_thisGP_VersionRelease)
+                ' The version goes on the first line, as WriteGPFile writes it, so that ReadGPFile
+                ' and xReadGP can choose a layout before reading any field.
+                FileStream.WriteLine(sp_thisGP_VersionReleaseFix)
                 ' The fields after the version must stay in the same order as xReadGP43 and
                 ' xReadGP44 read them, because the file has no field names and each line is taken
                 ' only by its position.

@@ -146,6 +146,23 @@ Public Class CompetitionTests
     End Sub
 
     <Fact>
+    Public Sub AnOlderExportOfACompetitionWhosePlaceWasRenamedIsNotImportedBesideIt()
+        StartProgram()
+        NewComp("Autumn Trophy", "Odense")
+        Dim outFolder = TempFolder() & "\"
+        Answer(Sub() F0.ExportComp(outFolder), Nothing, "OK")
+        Dim oldFile = M12.sp_CompFileName
+        Ctl(Of TextBox)(Frm(1, 1), "tbox_CompPlace").Text = "Vejle"
+        Answer(Sub() Ctl(Of Button)(Frm(1, 1), "btn_Save").PerformClick(), Nothing, "Yes - Save")
+
+        Dim shown = Answer(Sub() F0.ImportComp(outFolder & oldFile), Nothing, "OK")
+
+        Assert.Equal("BralaRa: OK", shown.Single())          'The Competition could not be imported!
+        Assert.EndsWith("_Autumn Trophy_Vejle_" & Format(Today, "yyyyMMdd") & ".dat", Directory.GetFiles(M12.spCompFolder).Single())
+        MenuItem("tsmi_FileCloseComp").PerformClick()
+    End Sub
+
+    <Fact>
     Public Sub BackupThenRestoreBringsBackADeletedCompetition()
         StartProgram()
         ' Before any backup the backup folder is missing: one message and no restore dialog.

@@ -107,24 +107,29 @@ Public Class SetupTests
     End Sub
 
     <Fact>
-    Public Sub HelpDocumentsAreHandedToTheShell()
+    Public Sub HelpDocumentsAreHandedToTheShellByTheirFullPaths()
         StartUpInTempFolder()
         Dim log = ShellLog()
+        Dim docs As New Dictionary(Of String, String) From {
+            {"tsmi_UserDocWord", "Documentation/UserDocumentation.docx"}, {"InstallationToolStripMenuItem", "Documentation/Installation.docx"},
+            {"NETFrameworkToolStripMenuItem", "Documentation/NETFramework.docx"}, {"tsmi_UserDocPDF", "Documentation/UserDocumentation.pdf"},
+            {"tsmi_InstalPDF", "Documentation/Installation.pdf"}, {"tsmi_FrameworkPDF", "Documentation/NETFramework.pdf"},
+            {"ViewPresentationPDFToolStripMenuItem", "Documentation/Presentation.pdf"}, {"tsmi_README", "README.txt"}}
 
-        Dim F As New frm_Start
-        For Each handler In {"tsmi_UserDocPDF_Click", "tsmi_UserDocWord_Click", "ViewPresentationPDFToolStripMenuItem_Click", "tsmi_README_Click"}
-            RunHandler(F, handler)
+        ScoreSheetTests.MakeMainWindow()
+        For Each item In docs.Keys
+            MenuItem(item).PerformClick()
         Next
+        M11.F0.Close()
         For i = 1 To 50
-            If File.Exists(log) AndAlso File.ReadAllLines(log).Length >= 4 Then Exit For
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Length >= docs.Count Then Exit For
             Threading.Thread.Sleep(100)
         Next
 
-        Dim opened = File.ReadAllText(log)
-        Assert.Contains("UserDocumentation.pdf", opened)
-        Assert.Contains("UserDocumentation.docx", opened)
-        Assert.Contains("Presentation.pdf", opened)
-        Assert.Contains("README.txt", opened)
+        Dim opened = File.ReadAllLines(log)
+        For Each doc In docs.Values
+            Assert.Contains("open: " & AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/" & doc, opened)
+        Next
     End Sub
 
     <Fact>
@@ -271,6 +276,24 @@ Public Class SetupTests
         Assert.Equal("Old Flag Race", File.ReadAllLines(M12.spRacesFolder & "Races_Team_Int.dat")(1))
         Assert.Equal(M12.GP_RaceType_FD, File.ReadAllLines(M12.spSystemFolder & "GP.dat")(13))
         Assert.False(File.Exists(M12.spSystemFolder & "LUCs.dat"))
+    End Sub
+
+    <Fact>
+    Public Sub UpgradeFromV3KeepsTheStartUpParametersForTheNextStart()
+        StartUpInTempFolder()
+        M12.spFtpPublicPath = "ftp://127.0.0.1:2121/"
+        Dialogs.Answered(Sub() M3.WriteGPFile())
+        Using f As New frm_Conv34
+            f.Show()
+            Dialogs.Answered(Sub() RunHandler(f, "btn_Convert_Click"))
+        End Using
+        File.Delete(Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "* v3 - v4 convertion log.txt").Single())
+
+        M12.spFtpPublicPath = ""
+        Dim shown = Dialogs.Answered(Sub() M1.StartUp())
+
+        Assert.Empty(shown)
+        Assert.Equal("ftp://127.0.0.1:2121/", M12.spFtpPublicPath)
     End Sub
 
     <Fact>
