@@ -256,6 +256,7 @@ Public Class SetupTests
         File.WriteAllLines(M12.spEquipmentFolder & "Equipment_Team_Pony.dat", {"30", "Old Cones"})
         File.WriteAllLines(M12.spRacesFolder & "Races_ORG_Team_Int.dat", {"30", "Old Flag Race"})
         M12.GP_RaceType = "Pony"
+        M12.spFtpPublicPath = "ftp://127.0.0.1:2121/"
         Dialogs.Answered(Sub() M3.WriteGPFile())
 
         Using f As New frm_Conv34
@@ -276,23 +277,10 @@ Public Class SetupTests
         Assert.Equal("Old Flag Race", File.ReadAllLines(M12.spRacesFolder & "Races_Team_Int.dat")(1))
         Assert.Equal(M12.GP_RaceType_FD, File.ReadAllLines(M12.spSystemFolder & "GP.dat")(13))
         Assert.False(File.Exists(M12.spSystemFolder & "LUCs.dat"))
-    End Sub
 
-    <Fact>
-    Public Sub UpgradeFromV3KeepsTheStartUpParametersForTheNextStart()
-        StartUpInTempFolder()
-        M12.spFtpPublicPath = "ftp://127.0.0.1:2121/"
-        Dialogs.Answered(Sub() M3.WriteGPFile())
-        Using f As New frm_Conv34
-            f.Show()
-            Dialogs.Answered(Sub() RunHandler(f, "btn_Convert_Click"))
-        End Using
-        File.Delete(Directory.GetFiles(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "* v3 - v4 convertion log.txt").Single())
-
+        ' The next start reads the kept start-up parameters without a message.
         M12.spFtpPublicPath = ""
-        Dim shown = Dialogs.Answered(Sub() M1.StartUp())
-
-        Assert.Empty(shown)
+        Assert.Empty(Dialogs.Answered(Sub() M1.StartUp()))
         Assert.Equal("ftp://127.0.0.1:2121/", M12.spFtpPublicPath)
     End Sub
 
