@@ -210,7 +210,7 @@ Partial Public Class frm_OSS
     End Sub
 
     Private Sub Handler_cbox_TBeF_SelectedIndexChanged(Sender As Object, e As EventArgs)
-        ' The flag is set on focus and cleared on leaving and here. So only one change per focus
+        ' The flag is set on Enter and cleared on Leave and here. So only one change per entry
         ' is handled, and the reverting assignment below does not re-enter this handler.
         If Not cbox_TBeF_ExecuteCode Then Exit Sub
         cbox_TBeF_ExecuteCode = False

@@ -460,8 +460,8 @@ Partial Public Class frm_OSS
             ' focus handlers.
             cbox_TBeF(i).Enabled = False                ' Cant User switched off at the top
             AddHandler cbox_TBeF(i).SelectedIndexChanged, AddressOf Handler_cbox_TBeF_SelectedIndexChanged
-            AddHandler cbox_TBeF(i).GotFocus, AddressOf Handler_cbox_TBF_GotFocus
-            AddHandler cbox_TBeF(i).LostFocus, AddressOf Handler_cbox_TBF_LostFocus
+            AddHandler cbox_TBeF(i).Enter, AddressOf Handler_cbox_TBF_GotFocus
+            AddHandler cbox_TBeF(i).Leave, AddressOf Handler_cbox_TBF_LostFocus
             pnl_FormDataInfo.Controls.Add(cbox_TBeF(i))              ' Add the TBeF Column W1 combo in front of each line
             NumCtrls += 1               ' Just to keep track of number of controls on a Form
             cbox_TBeF(i).Visible = CtrlInitialVisibleState       ' Start at initial state

@@ -442,4 +442,37 @@ Public Class ScoreSheetTests
         Assert.Equal("u8", decided)
     End Sub
 
+    ''' <summary>
+    ''' A final with a tie for first (Alpha and Bravo on 7): Close this Final with the TieBreak
+    ''' places empty is refused; the places are then picked box by box as a mouse click makes each
+    ''' box the active one, and the final closes with them (the picks were not stored after the
+    ''' message box, so the close was refused again).
+    ''' </summary>
+    <Fact>
+    Public Sub FinalTieBreakPlacesPickedAfterARefusedCloseCloseTheFinal()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 2)
+        Dim seen = AnsweredOK(Sub()
+                                  Handle(oss, "Handler_btn_Session_Click", New Button With {.Name = "3"})
+                                  CType(Member(oss, "btn_OpenHeat"), Button).PerformClick()
+                                  EnterRace(oss, 1, {0, 4, 3, 2, 1})
+                                  EnterRace(oss, 2, {0, 3, 4, 2, 1})
+                                  Dim close = CType(Member(oss, "btn_CloseHeat"), Button)
+                                  close.PerformClick()
+                                  Dim places = CType(Member(oss, "cbox_TBeF"), ComboBox())
+                                  For l = 1 To 2
+                                      places(l).Select()
+                                      places(l).SelectedIndex = l
+                                  Next
+                                  close.PerformClick()
+                              End Sub, "CLOSE")
+        Dim status = Comp.OssHS(3, 1)
+        Dim place = Comp.TBeFPos(1, 2)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(x) x.StartsWith("Close not Possible (TBeF)"))
+        Assert.Equal("2", place)
+        Assert.Equal(M14.HeatStatus.Closed, status)
+    End Sub
+
 End Class
