@@ -619,7 +619,11 @@ Partial Module M3b
         Public Shared Function NextFreeUnitID() As String
             ' Builds the ID from the last added number plus one. After ClearComp460_Form3 this is
             ' "u1".
-            Return "u" & CStr(_lastAddedUnitID + 1)
+            Dim n As Integer = _lastAddedUnitID + 1
+            While _unitID.Contains("u" & CStr(n))
+                n += 1
+            End While
+            Return "u" & CStr(n)
         End Function
 
         ' the method
@@ -1123,7 +1127,8 @@ Partial Module M3b
             ' entry returns "".
             If _draw.ContainsKey(k) Then
                 Dim u As String = _draw(k)
-                If _nationality.ContainsKey(u) Then Return _nationality(u)
+                If _nationality.ContainsKey(u & ".1") Then Return _nationality(u & ".1")
+                If _nationality.ContainsKey(u & ".2") Then Return _nationality(u & ".2")
                 Return ""
 
             Else
