@@ -217,18 +217,19 @@ Partial Public Module M3
             ReDim CC.NumHeats(CC.LastFinal)
             For I = spFirstSession To CC.LastSession
                 CC.NumHeats(I) = FileStream.ReadLine()
+                If MaxNumHeats < CC.NumHeats(I) Then MaxNumHeats = CC.NumHeats(I)
             Next I
             'Read Num Lines
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ReDim CC.NumLines(CC.LastFinal, MaxNumHeats)
             For I = spFirstSession To CC.LastSession
                 For J = 1 To CC.NumHeats(I)
                     CC.NumLines(I, J) = FileStream.ReadLine()
                 Next J
             Next I
             'Read Draws
-            ReDim CC.DrawNumber(CC.NumSessions, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.NumSessions, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawFlag(CC.NumSessions, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.NumSessions, MaxNumHeats, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.NumSessions, MaxNumHeats, GP_MaxNumLines)
+            ReDim CC.DrawFlag(CC.NumSessions, MaxNumHeats, GP_MaxNumLines)
             For I = spFirstSession To CC.LastSession
                 For J = 1 To CC.NumHeats(I)
                     For K = 1 To CC.NumLines(I, J)
