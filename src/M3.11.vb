@@ -193,7 +193,7 @@ Partial Public Module M3
                ' Every heat of a hat gets the hat's own race count, and the loop below copies the
                ' hat's race list to each heat. That loop depends on these counts already being
                ' set.
-               CC.OsxNumRaces(tf, tHeat) = CC.NumRaces(tf)
+               CC.OsxNumRaces(tf, tHeat) = CC.OssNumRaces(tf)
             Next tHeat
          Next tf
          ReDim CC.OsxAdvancedRacesMode(LastFinal)
@@ -206,7 +206,7 @@ Partial Public Module M3
          For tf = 1 To CC.LastFinal
             For tHeat = 1 To CC.OssNumHeats(tf)
                For tRace = 1 To CC.OsxNumRaces(tf, tHeat)
-                  CC.OsxRaces(tf, tHeat, tRace) = CC.Races(tf, tRace)
+                  CC.OsxRaces(tf, tHeat, tRace) = CC.OssRaces(tf, tRace)
                Next tRace
             Next tHeat
          Next tf
