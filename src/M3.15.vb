@@ -20,10 +20,12 @@ Partial Public Module M3
         SD.NumHeats = FileStream.ReadLine
         ReDim SD.NumLines(SD.NumHeats)
         Dim i, l, j As Integer
+        Dim MaxLines As Integer = 0
         For i = 1 To SD.NumHeats    'First get dimensions of the Draw table.
             SD.NumLines(i) = FileStream.ReadLine
+            If SD.NumLines(i) > MaxLines Then MaxLines = SD.NumLines(i)
         Next i
-        ReDim SD.Draw(SD.NumSessions, SD.NumHeats, SD.NumLines(1))
+        ReDim SD.Draw(SD.NumSessions, SD.NumHeats, MaxLines)
         ' Sessions are outermost, then heats, then lines, matching the write order. A change here
         ' must be made in WriteNewDrawFile too.
         For j = 1 To SD.NumSessions
@@ -69,13 +71,13 @@ Partial Public Module M3
             Next j
         End If
         ' The success message is suppressed while spDevelopmentPhase is set.
-        If spDevelopmentPhase Then
+        If spDevelopmentPhase Or Not FS Then
         Else
             MsgBox("Draw file sucessfully saved.")
         End If
 
         Try
-            sp_FileStreamDrawInfo.Close()
+            If FS Then sp_FileStreamDrawInfo.Close()
         Catch ex As Exception
             MsgBox("Not able to close the Competition file.")
         End Try
