@@ -219,11 +219,11 @@ Partial Public Module M3
 
             For iForm = spFirstSession To CC.LastSession
                 CC.NumHeats(iForm) = CInt(FileStream.ReadLine())
+                If iMaxHeatNum < CC.NumHeats(iForm) Then iMaxHeatNum = CC.NumHeats(iForm)
             Next
 
-            ' The heat dimension is taken from the first session's heat count, so no later session
-            ' may have more heats than session 1, or the reads below go out of range.
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ' The heat dimension is taken from the largest heat count over all sessions.
+            ReDim CC.NumLines(CC.LastFinal, iMaxHeatNum)
 
             For iForm = spFirstSession To CC.LastSession
                 For iHeat = 1 To CC.NumHeats(iForm)
@@ -233,7 +233,7 @@ Partial Public Module M3
 
             ' The line dimension comes from GP_MaxNumLines, not CC.MaxNumLines, so no heat may
             ' have more lines than GP_MaxNumLines.
-            ReDim CC.DrawName(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawName(CC.LastFinal, iMaxHeatNum, GP_MaxNumLines)
 
             For iForm = spFirstSession To CC.LastSession
                 For iHeat = 1 To CC.NumHeats(iForm)
