@@ -188,17 +188,20 @@ Partial Public Module M3
             For r = spFirstSession To CC.LastSession
                 CC.NumHeats(r) = CInt(FileStream.ReadLine)
             Next r
-            ' The heat dimension comes from NumHeats(1), so no session may have more heats than
-            ' the first one, or the reads below go out of range.
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ' The heat dimension is the largest heat count over the first entry and all sessions.
+            Dim MaxHeats As Integer = CC.NumHeats(1)
+            For r = spFirstSession To CC.LastSession
+                If MaxHeats < CC.NumHeats(r) Then MaxHeats = CC.NumHeats(r)
+            Next r
+            ReDim CC.NumLines(CC.LastFinal, MaxHeats)
             For r = spFirstSession To CC.LastSession
                 For h = 1 To CC.NumHeats(r)
                     CC.NumLines(r, h) = CInt(FileStream.ReadLine)
                 Next h
             Next r
             ' The line dimension is GP_MaxNumLines, so no NumLines value read above may exceed it.
-            ReDim CC.DrawNumber(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.LastFinal, MaxHeats, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.LastFinal, MaxHeats, GP_MaxNumLines)
             For r = spFirstSession To CC.LastSession
                 For h = 1 To CC.NumHeats(r)
                     For l = 1 To CC.NumLines(r, h)
