@@ -16,6 +16,7 @@ Partial Public Module M3
         Dim max_oss_sessions, max_oss_num_heats, max_oss_num_races, max_oss_num_lines As Integer
         Dim max_tb_groups As Integer
         Dim max_numlines As Integer
+        Dim max_num_heats As Integer
 
         CC.Read_Only = CBool(FileStream.ReadLine)
         ' The flag line holds one digit per form slot, where 0 means not saved and any other digit
@@ -180,10 +181,10 @@ Partial Public Module M3
             ReDim CC.NumHeats(CC.LastFinal)
             For i = spFirstSession To CC.LastSession
                 CC.NumHeats(i) = CInt(FileStream.ReadLine)
+                If max_num_heats < CC.NumHeats(i) Then max_num_heats = CC.NumHeats(i)
             Next i
-            ' The second bound is session 1's heat count, so any session with more heats than
-            ' session 1 raises IndexOutOfRangeException when its line counts are stored.
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ' The second bound is the largest heat count across the sessions.
+            ReDim CC.NumLines(CC.LastFinal, max_num_heats)
             For i = spFirstSession To CC.LastSession
                 For j = 1 To CC.NumHeats(i)
                     CC.NumLines(i, j) = CInt(FileStream.ReadLine)
@@ -191,8 +192,8 @@ Partial Public Module M3
             Next i
             ' The third dimension is fixed at GP_MaxNumLines, so a line count above it fails on
             ' assignment.
-            ReDim CC.DrawNumber(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.LastFinal, max_num_heats, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.LastFinal, max_num_heats, GP_MaxNumLines)
             For i = spFirstSession To CC.LastSession
                 For j = 1 To CC.NumHeats(i)
                     For k = 1 To CC.NumLines(i, j)
