@@ -14,7 +14,7 @@ Partial Public Module M3
         Dim ws, sLine As String
         Dim FNum, LN, SessionN, LineN As Integer
 
-        Dim NumFin, tlc, i1, i2, i3, MaxTPI As Integer
+        Dim NumFin, tlc, i1, i2, i3, MaxTPI, MaxHeats As Integer
 
         ' CBool accepts "True"/"False" or a number; any other text throws.
         CC.Read_Only = CBool(FileStream.ReadLine)
@@ -205,10 +205,11 @@ Partial Public Module M3
             ReDim CC.NumHeats(CC.LastFinal)
             For SessionN = spFirstSession To CC.LastSession
                 CC.NumHeats(SessionN) = CInt(FileStream.ReadLine())
+                If MaxHeats < CC.NumHeats(SessionN) Then MaxHeats = CC.NumHeats(SessionN)
             Next SessionN
-            ' The heat dimension is sized from session 1's heat count. A later session with more
-            ' heats than session 1 would index out of range.
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ' The heat dimension is sized from the largest heat count across the sessions read
+            ' above, so every session fits.
+            ReDim CC.NumLines(CC.LastFinal, MaxHeats)
             For SessionN = spFirstSession To CC.LastSession
                 For SN = 1 To CC.NumHeats(SessionN)
                     CC.NumLines(SessionN, SN) = CInt(FileStream.ReadLine())
@@ -216,8 +217,8 @@ Partial Public Module M3
             Next SessionN
 
             ' The line dimension is GP_MaxNumLines, so no heat may have more lines than that.
-            ReDim CC.DrawNumber(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.LastFinal, MaxHeats, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.LastFinal, MaxHeats, GP_MaxNumLines)
             For SessionN = spFirstSession To CC.LastSession
                 For SN = 1 To CC.NumHeats(SessionN)
                     For LineN = 1 To CC.NumLines(SessionN, SN)
