@@ -171,17 +171,18 @@ Partial Public Module M3
             ReDim CC.NumHeats(CC.LastFinal)
             For SessionCount = spFirstSession To CC.LastSession
                 CC.NumHeats(SessionCount) = CInt(FileStream.ReadLine())
+                If HeatsInThisSession < CC.NumHeats(SessionCount) Then HeatsInThisSession = CC.NumHeats(SessionCount)
             Next SessionCount
 
-            ReDim CC.NumLines(CC.LastFinal, CC.NumHeats(1))
+            ReDim CC.NumLines(CC.LastFinal, HeatsInThisSession)
             For SessionCount = spFirstSession To CC.LastSession
                 For HeatCount = 1 To CC.NumHeats(SessionCount)
                     CC.NumLines(SessionCount, HeatCount) = CInt(FileStream.ReadLine())
                 Next HeatCount
             Next SessionCount
 
-            ReDim CC.DrawNumber(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.LastFinal, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.LastFinal, HeatsInThisSession, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.LastFinal, HeatsInThisSession, GP_MaxNumLines)
 
             For SessionCount = spFirstSession To CC.LastSession
                 For HeatCount = 1 To CC.NumHeats(SessionCount)
