@@ -238,18 +238,18 @@ Partial Public Module M3
             ReDim CC.NumHeats(LF)
             For r = spFirstSession To CC.LastSession
                 CC.NumHeats(r) = FileStream.ReadLine
+                If MH < CC.NumHeats(r) Then MH = CC.NumHeats(r)
             Next
-            ' The heat dimension is sized from CC.NumHeats(1), so no session's heat count may
-            ' exceed session 1's.
-            ReDim CC.NumLines(LF, CC.NumHeats(1))
+            ' The heat dimension is the largest heat count over the sessions.
+            ReDim CC.NumLines(LF, MH)
             For r = spFirstSession To CC.LastSession
                 For h = 1 To CC.NumHeats(r)
                     CC.NumLines(r, h) = FileStream.ReadLine
                 Next
             Next
             ' NumLines values must stay within GP_MaxNumLines, the third bound of these arrays.
-            ReDim CC.DrawNumber(CC.NumSessions, CC.NumHeats(1), GP_MaxNumLines)
-            ReDim CC.DrawName(CC.NumSessions, CC.NumHeats(1), GP_MaxNumLines)
+            ReDim CC.DrawNumber(CC.NumSessions, MH, GP_MaxNumLines)
+            ReDim CC.DrawName(CC.NumSessions, MH, GP_MaxNumLines)
             For r = spFirstSession To CC.LastSession
                 For h = 1 To CC.NumHeats(r)
                     For l = 1 To CC.NumLines(r, h)

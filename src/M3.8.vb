@@ -213,10 +213,12 @@ Private Sub xReadCompFile451(ByVal FileStream As System.IO.StreamReader, ByRef C
             End If
 
             ReDim .NumHeats(.LastFinal)
+            Dim MaxNumHeats As Integer = 0
             For R = M12.spFirstSession To .LastSession
                 .NumHeats(R) = CInt(FileStream.ReadLine())
+                If MaxNumHeats < .NumHeats(R) Then MaxNumHeats = .NumHeats(R)
             Next R
-            ReDim .NumLines(.LastFinal, .NumHeats(1))
+            ReDim .NumLines(.LastFinal, MaxNumHeats)
 
             For R = M12.spFirstSession To .LastSession
                 For H = 1 To .NumHeats(R)
@@ -224,8 +226,8 @@ Private Sub xReadCompFile451(ByVal FileStream As System.IO.StreamReader, ByRef C
                 Next H
             Next R
 
-            ReDim .DrawNumber(.NumSessions, .NumHeats(1), GP_MaxNumLines)
-            ReDim .DrawName(.NumSessions, .NumHeats(1), GP_MaxNumLines)
+            ReDim .DrawNumber(.NumSessions, MaxNumHeats, GP_MaxNumLines)
+            ReDim .DrawName(.NumSessions, MaxNumHeats, GP_MaxNumLines)
             For R = M12.spFirstSession To .LastSession
                 For H = 1 To .NumHeats(R)
                     For I = 1 To .NumLines(R, H)
