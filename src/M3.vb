@@ -46,6 +46,7 @@ Partial Module M3
             ListResult = True
         Catch ex As Exception
             ListResult = False
+            FileName = New String() {}
         End Try
         ' Sorting happens before the shift, on the full paths.
         Array.Sort(FileName)
