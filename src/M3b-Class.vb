@@ -413,6 +413,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s, r)
                 If Not _rre.ContainsKey(k) Then
                     _rre.Add(k, value)
@@ -436,6 +437,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s, r)
                 If Not _rrs.ContainsKey(k) Then
                     _rrs.Add(k, value)
@@ -479,6 +481,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s)
                 If Not _pp.ContainsKey(k) Then
                     _pp.Add(k, value)
@@ -503,6 +506,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s)
                 If Not _total.ContainsKey(k) Then
                     _total.Add(k, value)
@@ -524,6 +528,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s)
                 If Not _cf.ContainsKey(k) Then
                     _cf.Add(k, value)
@@ -545,6 +550,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s)
                 If Not _gt.ContainsKey(k) Then
                     _gt.Add(k, value)
@@ -566,6 +572,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 Dim k = Key(u, s)
                 If Not _pos.ContainsKey(k) Then
                     _pos.Add(k, value)
@@ -844,6 +851,7 @@ Partial Public Module M3b
             End Get
             Set(value As String)
                 Dim u = Draw(s, h, l)
+                If u = Nothing Or u = "" Then Exit Property
                 If Not _unitName.ContainsKey(u) Then
                     _unitName.Add(u, value)
                 Else
