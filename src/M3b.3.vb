@@ -236,6 +236,7 @@ Partial Module M3b
                 Next
                 ' List of races for each session
                 For i = 1 To LastFinal()
+                    OssNumRaces(i) = CC(1).OssNumRaces(i)
                     For j = 1 To OssNumRaces(i)
                         OssRaces(i, j) = CC(1).OssRaces(i, j)
                     Next
