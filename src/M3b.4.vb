@@ -198,11 +198,11 @@ Partial Public Module M3b
             Dim myReturn As String = Nothing
             Select Case Type
                 Case Is = "Ind"
-                    Return "Riders"
+                    myReturn = "Riders"
                 Case Is = "Pair"
-                    Return "Pairs"
+                    myReturn = "Pairs"
                 Case Is = "Team"
-                    Return "Teams"
+                    myReturn = "Teams"
                 Case Else
                     If tpAutoTest Then MsgBox("Internal Error in Comp.DisplayTypePlural, Invalid CompType = " & Type)
             End Select
@@ -216,11 +216,11 @@ Partial Public Module M3b
             Dim myReturn As String = Nothing
             Select Case Type
                 Case Is = "Ind"
-                    Return "Individual"
+                    myReturn = "Individual"
                 Case Is = "Pair"
-                    Return "Pair"
+                    myReturn = "Pair"
                 Case Is = "Team"
-                    Return "Team"
+                    myReturn = "Team"
                 Case Else
                     If tpAutoTest Then MsgBox("Internal Error in Comp.DisplayTypeAsText, Invalid CompType = " & Type)
             End Select
