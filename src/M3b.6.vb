@@ -83,6 +83,8 @@ Partial Public Module M3b
                 If tpAutoTest Then
                     MsgBox("Reading of 460 Failed!")
                     Exit Sub
+                Else
+                    Throw
                 End If
             End Try
 
