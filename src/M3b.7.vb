@@ -434,6 +434,7 @@ Partial Public Module M3b
                 lastSession = Comp.NumSessions + Comp.NumSemiFinals + 2
                 ReDim myFinalStarted(Comp.OssNumHeats(lastSession))
                 If Not Comp.TotalsOnly Then
+                    ReDim myFinalStarted(NumHeats(lastSession))
 
 
                     For iH = 1 To NumHeats(lastSession)
