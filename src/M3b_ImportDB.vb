@@ -147,10 +147,9 @@ Partial Module M3b
                 If u = Nothing Or u = "" Then Return ""
                 Dim c As String = Key(u, y)
                 If _ponyAge.ContainsKey(c) Then Return _ponyAge(c)
-                ' For an unknown key this getter returns Nothing, where every other getter here
-                ' returns an empty string. The = operator treats the two alike, but calling a
-                ' String member such as Length on the result throws.
-                Return Nothing
+                ' For an unknown key this getter returns an empty string, like every other getter
+                ' here, so String members such as Length can be called on the result.
+                Return ""
             End Get
             Set(value As String)
                 If M12.tpAutoTest AndAlso IsNumeric(u) Then
