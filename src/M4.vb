@@ -1390,7 +1390,7 @@ Public Module M4
             Dim RightDocTypeWidthAvailable As Integer = (rlogoYHeightV1 - (CType(PageWidth / 2, Integer)))
             If CType((CompNameWidth / 2), Integer) > RightDocTypeWidthAvailable Then
                 DocTypeHardWired = spPaperMargin
-                CompNameHardWired = llogoHeight + 5
+                CompNameHardWired = rlogoHeight + 5
                 PlaceDateHardWiredTopline = CompNameHardWired + CType(spPaperCompNameSpaceFactor * spPaperFontSizeCompName, Integer)
 
             End If
@@ -1405,6 +1405,8 @@ Public Module M4
         'display images
         If HaveLeftLogo Then gfx.DrawImage(rectLeftLogo, llogoYHeightV1, llogoXWidthvertic, llogoWidth, llogoHeight)
         If HaveRightLogo Then gfx.DrawImage(rectRightLogo, rlogoYHeightV1, rlogoXWidthvertic, rlogoWidth, rlogoHeight)
+        If HaveLeftLogo Then rectLeftLogo.Dispose()
+        If HaveRightLogo Then rectRightLogo.Dispose()
 
         'Here writes the DocType Line
         If printDocType And Not HaveLeftLogo Then
@@ -1423,7 +1425,7 @@ Public Module M4
             tf.Alignment = XParagraphAlignment.Right
             tf.DrawString(ValPrtTxt(DocTypeText), txtFontDocType, XBrushes.Black, outRect)
         End If
-        If Not printDocType OrElse HaveLeftLogo Then
+        If printDocType AndAlso HaveLeftLogo Then
             'DoctypeText moves left and centers
             outRect = New PdfSharp.Drawing.XRect(CompNameXpos, DocTypeHardWired, spPaperFontSizeDocType * 25, spPaperFontSizeDocType)
             gfx.DrawRectangle(New XPen(XColors.Transparent), outRect)
@@ -2100,7 +2102,7 @@ Public Module M4
         Dim X1 As Integer
 
         X1 = InStr(1, StrReverse(PathFile), ".") - 1        'X1 = pos of extension
-        FindFileExtention = Microsoft.VisualBasic.Right(PathFile, X1)
+        FindFileExtention = Microsoft.VisualBasic.Right(PathFile, Math.Max(X1, 0))
 
     End Function
 
@@ -2112,6 +2114,7 @@ Public Module M4
 
         ' width does not include size of checkbox - need to add that as well with leading space (20 px?)
         ActualTextRadioButtonWidth = 20 + CType(Math.Ceiling(textSizeF.Width), Integer)
+        rbtnGraphics.Dispose()
 
     End Function
 
@@ -2119,6 +2122,7 @@ Public Module M4
         Dim rbtnGraphics As System.Drawing.Graphics = tbox.CreateGraphics
         ' find actual width of the Text string for selected font/fontsize
         ActualTextBoxWidth = (rbtnGraphics.MeasureString(tbox.Text, tbox.Font)).Width
+        rbtnGraphics.Dispose()
     End Function
 
     'Purpose: Find the real width of a text defined by a conctrol that contains text.
@@ -2127,6 +2131,7 @@ Public Module M4
         Dim rbtnGraphics As System.Drawing.Graphics = btn.CreateGraphics
         ' find actual width of the Text string for selected font/fontsize
         FindButtonWidth = (rbtnGraphics.MeasureString(btn.Text, btn.Font)).Width
+        rbtnGraphics.Dispose()
 
     End Function
 
@@ -2136,6 +2141,7 @@ Public Module M4
 
         Dim tGraph As System.Drawing.Graphics = lbl.CreateGraphics
         FindLabelWidth = CType((tGraph.MeasureString(lbl.Text, lbl.Font)).Width, Integer)
+        tGraph.Dispose()
 
     End Function
 
@@ -2148,6 +2154,7 @@ Public Module M4
         Dim textSizeF As SizeF = tGraph.MeasureString(lbl.Text, lbl.Font)
         ''Needs therefor to be multiplied with a factor (130%) to present satisfactory
         FindGroupBoxWidth = 1.3 * textSizeF.Width
+        tGraph.Dispose()
 
     End Function
 
@@ -2171,6 +2178,7 @@ Public Module M4
 
         Dim tGraph As System.Drawing.Graphics = Ctrl.CreateGraphics
         FindControlLength = CType((tGraph.MeasureString(Ctrl.Text, Ctrl.Font)).Width, Integer)
+        tGraph.Dispose()
 
     End Function
 
@@ -2180,6 +2188,7 @@ Public Module M4
 
         Dim tGraph As System.Drawing.Graphics = Ctrl.CreateGraphics
         FindControlLength2 = CType((tGraph.MeasureString(Text, Ctrl.Font)).Width, Integer)
+        tGraph.Dispose()
 
     End Function
 
@@ -2282,6 +2291,7 @@ Public Module M4
                 ViewText = ""
             ElseIf TmpTextWidth > tmpMaxTextWidth AndAlso P > 1 Then
                 'allow min 2 words on a line. If there is only one to much t fit inn - split it, use it as is
+                ViewText = Microsoft.VisualBasic.Left(ViewText, Len(ViewText) - Len(Q) - Len(CStr(TextCollector(X1))))
                 X1 -= 1
                 VlinesNow = VlinesNow + 1
                 tmpTextLines.Add(ViewText)
@@ -2402,6 +2412,7 @@ Public Module M4
                     Next
                     ReDim Preserve chars(End1 - 1)
                     End1 -= 1
+                    X1 -= 1
                 End If
             Loop
 
@@ -2447,6 +2458,7 @@ Public Module M4
                     Next
                     ReDim Preserve chars(End1 - 1)
                     End1 -= 1
+                    X1 -= 1
                 End If
             Loop
 
@@ -2530,7 +2542,7 @@ Public Module M4
         'Purpose: Must be performed after creation of all pages to display.
 
         spFirstSession = 1
-        CC(1).LastSession = NumSessions
+        CC(SlotNum).LastSession = NumSessions
 
         If NumSessions < 1 Or NumSessions > 4 Then
             MsgBox("Invalid number of sessions <" & NumSessions & "> in CreateFirstLast!")
