@@ -237,8 +237,7 @@ Module M4x
                     " --> " & NewSectionText & " " & StrDup(100, "*")
             ' The header is capped at 140 characters, so a long NewSectionText eats into the
             ' trailing stars.
-            SpecialLine = Left(tpText, 140)
-            LogFileForms.WriteLine(SpecialLine)
+            LogFileForms.WriteLine(Left(tpText, 140))
         End If
 
         LogFileForms.WriteLine(SpecialLine)
@@ -264,8 +263,7 @@ Module M4x
             Dim tpText As String
             tpText = StrDup(50, "*") & " Start New User Session from" &
                     " --> " & NewSectionText & " " & StrDup(100, "*")
-            SpecialLine = Left(tpText, 140)
-            LogFileForms.WriteLine(SpecialLine)
+            LogFileForms.WriteLine(Left(tpText, 140))
         End If
 
         LogFileForms.WriteLine(SpecialLine)
