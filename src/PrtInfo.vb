@@ -91,7 +91,7 @@ Public Class PrtInfo
         AddHandler lbl_OKInfo.Click, AddressOf Handler_Close
         Me.Controls.Add(lbl_OKInfo)
 
-        btn_OK.Location = New Point(50, 350)
+        btn_OK.Location = New Point(50, 400)
         AddHandler btn_OK.Click, AddressOf Handler_Close
         Me.Controls.Add(btn_OK)
     End Sub
