@@ -50,11 +50,13 @@ Public Class frm_ChOss0
 
     Private Sub btn_ChangeTPI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ChangeTPI.Click
 
-        Dim fChOss1 As New frm_ChOss1
+        Using fChOss1 As New frm_ChOss1
 
-        ' Assigning the editor's result closes this dialog and passes that result back to the
-        ' caller.
-        Me.DialogResult = fChOss1.ShowDialog()
+            ' Assigning the editor's result closes this dialog and passes that result back to the
+            ' caller.
+            Me.DialogResult = fChOss1.ShowDialog()
+
+        End Using
 
     End Sub
 
