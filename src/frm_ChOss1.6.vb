@@ -274,19 +274,19 @@ Partial Public Class frm_ChOss1
                     PP(cS, iHeat, j) = PP(cS, iHeat, j + 1)
                     If Comp.isFirstDblFinal(cS) Then PP(cS + 1, iHeat, j) = PP(cS + 1, iHeat, j + 1)
                 End If
-
-                ' Clear out the RRE and TP for the last row in the final that is moving up
-                Draw(cS, iHeat, j + 1) = "" 'Reset the last line to NOTHING
-                If Comp.isFirstDblFinal(cS) Then Draw(cS + 1, iHeat, j + 1) = ""
-                If FinalHasPoints Then
-                    For i = 1 To NumRaces(cS, iHeat)
-                        ChOss.RRE(cS, iHeat, i, j + 1) = ""
-                        If Comp.isFirstDblFinal(cS) Then ChOss.RRE(cS + 1, iHeat, i, j + 1) = ""
-                    Next
-                    PP(cS, iHeat, j + 1) = ""
-                    If Comp.isFirstDblFinal(cS) Then PP(cS + 1, iHeat, j + 1) = ""
-                End If
             Next j
+
+            ' Clear out the RRE and TP for the last row in the heat that is moving up
+            Draw(cS, iHeat, NumLines(cS, iHeat)) = "" 'Reset the last line to NOTHING
+            If Comp.isFirstDblFinal(cS) Then Draw(cS + 1, iHeat, NumLines(cS, iHeat)) = ""
+            If FinalHasPoints Then
+                For i = 1 To NumRaces(cS, iHeat)
+                    ChOss.RRE(cS, iHeat, i, NumLines(cS, iHeat)) = ""
+                    If Comp.isFirstDblFinal(cS) Then ChOss.RRE(cS + 1, iHeat, i, NumLines(cS, iHeat)) = ""
+                Next
+                PP(cS, iHeat, NumLines(cS, iHeat)) = ""
+                If Comp.isFirstDblFinal(cS) Then PP(cS + 1, iHeat, NumLines(cS, iHeat)) = ""
+            End If
 
             ' Decrement after the loop, because the loop bound used the old count.
             NumLines(cS, iHeat) = NumLines(cS, iHeat) - 1
@@ -413,8 +413,9 @@ Private Sub btn_AddLine_Click(ByVal sender As System.Object, ByVal e As System.E
 
             'need to add a line to that heat
             NumLines(cS, cH) = NumLines(cS, cH) + 1
-            ' Keep the paired second double final at the same line count.
+            ' Keep the paired double final at the same line count.
             If Comp.isFirstDblFinal(cS) Then NumLines(cS + 1, cH) = NumLines(cS + 1, cH) + 1
+            If Comp.isSecondDblFinal(cS) Then NumLines(cS - 1, cH) = NumLines(cS - 1, cH) + 1
 
             'MaxUsedLines() counts the total Rows in final
             If MaxUsedControlRows < ChOss.MaxUsedLines Then
@@ -470,7 +471,7 @@ Private Sub btn_DelLine_Click(ByVal sender As System.Object, ByVal e As System.E
 
             'need to remove a line from that heat
             NumLines(cS, cH) = NumLines(cS, cH) - 1
-            ' Unlike adding a line, deleting mirrors in both directions. The first final lowers cS
+            ' As with adding a line, deleting mirrors in both directions. The first final lowers cS
             ' + 1 and the second lowers cS - 1. The guard above has already stopped the second
             ' final when it is the last session.
             If Comp.isFinal(cS) And Comp.hasDoubleFinal Then
