@@ -144,6 +144,7 @@ Partial Public Class frm_ChOss1
 
     Dim h_Type As String = "", l, o As Integer
     Dim IsH_A As Boolean
+    Dim r As Integer
 
     If Comp.isSecondDblFinal(cS) Then
       If cS = Comp.TotNumSessions() Then
@@ -231,6 +232,18 @@ Partial Public Class frm_ChOss1
             If Comp.isFirstDblFinal(cS) Then ChOss.RS(cS + 1, o, l) = ChOss.RS(cS + 1, o + 1, l)
             If Comp.isFirstDblFinal(cS) Then ChOss.RS(cS + 1, o + 1, l) = RaceStatus.NotOpenedYet
           Next l
+
+          ' Results and places are kept per unit, so they follow the lineup; race lists are per heat.
+          ChOss.NumRaces(cS, o) = ChOss.NumRaces(cS, o + 1)
+          For r = 1 To ChOss.NumRaces(cS, o)
+            ChOss.Races(cS, o, r) = ChOss.Races(cS, o + 1, r)
+          Next r
+          If Comp.isFirstDblFinal(cS) Then
+            ChOss.NumRaces(cS + 1, o) = ChOss.NumRaces(cS + 1, o + 1)
+            For r = 1 To ChOss.NumRaces(cS + 1, o)
+              ChOss.Races(cS + 1, o, r) = ChOss.Races(cS + 1, o + 1, r)
+            Next r
+          End If
 
           ChOss.HS(cS, o) = ChOss.HS(cS, o + 1)
           ChOss.HS(cS, o + 1) = HeatStatus.NotOpenedYet
