@@ -30,6 +30,7 @@ Partial Public Class frm_ChOss1
             If Errors(0) Then
                 Dim wrkMSG As New frm_ChOss1Msg(3, Errors, Warnings)
                 MsgBoxResult = wrkMSG.ShowDialog()
+                wrkMSG.Dispose()
                 Select Case MsgBoxResult
                     Case DialogResult.Yes
                     Case DialogResult.No
@@ -42,6 +43,7 @@ Partial Public Class frm_ChOss1
                 ' stays in the form.
                 Dim wrkMSG As New frm_ChOss1Msg(4, Errors, Warnings)
                 MsgBoxResult = wrkMSG.ShowDialog()
+                wrkMSG.Dispose()
                 Select Case MsgBoxResult
                     Case DialogResult.Yes
                         Call SaveAllData()
@@ -80,6 +82,7 @@ Partial Public Class frm_ChOss1
             ElseIf Warnings(0) Then
                 Dim wrkMSG As New frm_ChOss1Msg(5, Errors, Warnings)
                 MsgBoxResult = wrkMSG.ShowDialog()
+                wrkMSG.Dispose()
                 Select Case MsgBoxResult
                     Case DialogResult.Yes
                     Case DialogResult.No
