@@ -276,7 +276,7 @@ Partial Public Class frm_ChOss2
         AddHandler btn_DelRaceH(RowIndex).Click, AddressOf Handler_btn_DelRaceH_Click
         pnl_RaceH(RowIndex).Controls.Add(btn_DelRaceH(RowIndex))
 
-        XXX = XXX + LengthButton3 + SpaceBetweenControlsXXX
+        XXX = XXX + LengthButton1 + SpaceBetweenControlsXXX
 
         ' Display the current Race Name
         lbl_RaceNameH(RowIndex) = New Label
@@ -354,7 +354,7 @@ Partial Public Class frm_ChOss2
         ' Pos Num Combobox
         cbox_NewPosNumH(RowIndex) = New System.Windows.Forms.ComboBox()
         cbox_NewPosNumH(RowIndex).Text = ""
-        cbox_NewPosNumH(RowIndex).Location = New System.Drawing.Point(700, YYY)
+        cbox_NewPosNumH(RowIndex).Location = New System.Drawing.Point(XXX, YYY)
         cbox_NewPosNumH(RowIndex).Font = New Font("Arial", 8)
         cbox_NewPosNumH(RowIndex).Size = New Size(30, cbox_NewPosNumH(RowIndex).Height)
         cbox_NewPosNumH(RowIndex).DropDownStyle = ComboBoxStyle.DropDownList
