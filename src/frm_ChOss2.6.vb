@@ -573,13 +573,13 @@ Partial Public Class frm_ChOss2
             If ChOss.RS(cS, i, cR) = RaceStatus.Open Then
                 X = True
             End If
-            For k = cR To (ChOss.NumRaces(cS, 1) - 1)
+            For k = cR To (ChOss.NumRaces(cS, i) - 1)
                 ChOss.RS(cS, i, k) = ChOss.RS(cS, i, k + 1)
             Next
             If X = True Then
-                If cR > 0 And cR < ChOss.NumRaces(cS, 1) Then
+                If cR > 0 And cR < ChOss.NumRaces(cS, i) Then
                     ChOss.RS(cS, i, cR) = RaceStatus.Open
-                ElseIf cR = ChOss.NumRaces(cS, 1) Then
+                ElseIf cR = ChOss.NumRaces(cS, i) Then
                     ChOss.RS(cS, i, cR - 1) = RaceStatus.Open
                 Else
                     MsgBox("Internal ERROR in Sub CommonHandler_DelRace!", MsgBoxStyle.Critical, "Internal ERROR!")
