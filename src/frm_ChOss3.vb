@@ -158,7 +158,7 @@ Public Class frm_ChOss3
         newSpecificText(2) = "- No updates can be made to the Penalty Points unless its associated heat has been closed."
 
         ' Display First HeatPanel
-        btn_Session(1).PerformClick()
+        Handler_btn_Session_Click(btn_Session(1), EventArgs.Empty)
 
     End Sub
 
@@ -1138,7 +1138,7 @@ Public Class frm_ChOss3
 
     Private Sub WriteRaceWithAngle(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal X As Integer, ByVal Y As Integer, ByVal Colour As Brush, ByVal RaceName As String)
 
-        Dim RaceNameFont As New Font("Arial", 14, Drawing.FontStyle.Bold, GraphicsUnit.Pixel)
+        Using RaceNameFont As New Font("Arial", 14, Drawing.FontStyle.Bold, GraphicsUnit.Pixel)
 
         ' The text is rotated first, then moved with Append. This turns it around its own origin
         ' before it is shifted to (X, Y). Transforms build up on the shared Graphics, so every
@@ -1146,6 +1146,7 @@ Public Class frm_ChOss3
         e.Graphics.RotateTransform(-20)
         e.Graphics.TranslateTransform(X, Y, Drawing2D.MatrixOrder.Append)
         e.Graphics.DrawString(M4.ValPrtTxt(RaceName), RaceNameFont, Colour, 0, 0)
+        End Using
 
     End Sub
 
@@ -1452,12 +1453,12 @@ Public Class frm_ChOss3
 
     Private Sub btn_SaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SaveClose.Click
 
-        ' Save & Close saves without asking, and returns Cancel when there was nothing pending.
+        ' Save & Close saves without asking, and returns Cancel when nothing has been saved.
         If ThisFormHavePendingChanges Then
             SaveAllData()
             Me.DialogResult = DialogResult.OK
         Else
-            Me.DialogResult = DialogResult.Cancel
+            Me.DialogResult = If(ThisFormHaveSavedChanges, DialogResult.OK, DialogResult.Cancel)
         End If
 
 
