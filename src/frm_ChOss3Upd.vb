@@ -20,7 +20,7 @@ Public Class frm_ChOss3Upd
 #Region "Public Subs"
     Private Sub ChOss3Upd_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Center horizontally on F0, 50 pixels from the top.
-        Me.Location = New Point((CInt(F0.Width / 2) - CInt(Me.Width / 2)), 50)      'Move this form to center
+        Me.Location = New Point(F0.Left + (CInt(F0.Width / 2) - CInt(Me.Width / 2)), F0.Top + 50)      'Move this form to center
         ApplyLanguage()                                                     'Adapt language
         rtbox_Info.BackColor = BackColor                                    'Have the rtbox same background color as form
 
@@ -32,6 +32,7 @@ Public Class frm_ChOss3Upd
         stbox_NewPoint.Width = 60
         stbox_NewPoint.TabIndex = 1
         stbox_NewPoint.Font = fnt_rtb
+        AddHandler stbox_NewPoint.Disposed, Sub() fnt_rtb.Dispose()
         Me.Controls.Add(stbox_NewPoint)
     End Sub
 #End Region
