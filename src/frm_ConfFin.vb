@@ -617,7 +617,7 @@ Public Class frm_ConfFin
                     ' picks another option.
                     useThis = "LowerFinals"
                 ElseIf NewNumHeatsSF = 2 And NewNumHeatsF = 1 Then
-                    If NewNumLinesSF(1) = NewNumLinesF(1) And NewNumLinesSF(2) = NewNumLinesF(1) Then
+                    If (NewNumLinesSF(1) = NewNumLinesF(1) And NewNumLinesSF(2) = NewNumLinesF(1)) Or IsSessionDefaultSF() Then
                         useThis = "Default"
                     Else
                         useThis = "Custom"
@@ -681,6 +681,16 @@ Public Class frm_ConfFin
     End Sub
 
     ''' <summary>
+    ''' True when two semi-finals and one final hold the counts that UseDefaultLayoutSFandF builds.
+    ''' </summary>
+    Private Function IsSessionDefaultSF() As Boolean
+        If NumLinesSession.GetUpperBound(0) < 2 Then
+            Return False
+        End If
+        Return NewNumLinesSF(1) = NumLinesSession(1) And NewNumLinesSF(2) = NumLinesSession(2) And NewNumLinesF(1) = NumLinesSession(1)
+    End Function
+
+    ''' <summary>
     ''' Setting ShowInitMsg here makes a user click show the Default intro.
     ''' </summary>
     Private Sub hdlr_rbtn_Default_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
@@ -697,7 +707,9 @@ Public Class frm_ConfFin
             Exit Sub
         End If
         rbtn_DefaultWasClicked = False
-
+        If Not rbtn_Default.Checked Then
+            Exit Sub
+        End If
 
         Call UseDefaultLayoutSFandF()
         Me.Refresh()
@@ -715,6 +727,7 @@ Public Class frm_ConfFin
     Private Sub UseDefaultLayoutSFandF()
         Dim heat As Integer
         Dim TurnOn As Boolean
+        ComboBoxExecuteCode = False
         SelectedConfiguration = "Default"
         LastUsedConfiguration = SelectedConfiguration
         If Comp.NumSemiFinals = 1 Then
@@ -791,6 +804,9 @@ Public Class frm_ConfFin
             Exit Sub
         End If
         rbtn_LowerFinalsWasClicked = False
+        If Not rbtn_LowerFinals.Checked Then
+            Exit Sub
+        End If
 
         Call UseLowerFinalsLayout()
         Me.Refresh()
@@ -805,6 +821,7 @@ Public Class frm_ConfFin
     ''' </summary>
     Private Sub UseLowerFinalsLayout()
         Dim heat As Integer
+        ComboBoxExecuteCode = False
         SelectedConfiguration = "LowerFinals"
         LastUsedConfiguration = SelectedConfiguration
         NewLowerFinals = True
@@ -1150,6 +1167,10 @@ Public Class frm_ConfFin
 
                 cbox_Final(1).Text = CStr(newVal)
                 cbox_Final(2).Text = CStr(newVal)
+                NewNumLinesSF(1) = newVal
+                NewNumLinesSF(2) = newVal
+                NewNumLinesF(1) = newVal
+                NewNumLinesF(2) = newVal
 
                 cap = "Lines have been Synced"
                 msg = "It is mandentory that the Number of Lines in the two Semi-Finals and the A & B Finals stay the same" & nl2
@@ -1598,7 +1619,7 @@ Public Class frm_ConfFin
                 Line3 = "There should be only one Final (the A-Final)" & nl2
             End If
             If NewNumHeatsSF = 2 And NewNumHeatsF = 1 Then
-                If NewNumLinesSF(1) <> NewNumLinesF(1) Or NewNumLinesSF(2) <> NewNumLinesF(1) Then
+                If (NewNumLinesSF(1) <> NewNumLinesF(1) Or NewNumLinesSF(2) <> NewNumLinesF(1)) And Not IsSessionDefaultSF() Then
                     warn = True
                     Line4 = "Number of Lines in the 2 Semi-Finals and and the A-final should be identical." & nl2
                 End If
