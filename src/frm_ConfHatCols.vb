@@ -76,8 +76,8 @@ Public Class frm_ConfHatCols
 
     Private Sub ConfigLeadTextsThisComp()
         Me.Text = M15.txtF31T321
-        Me.lbl_Heading.Text = M15.txtF31T321
-        Dim Temp01 As String = M15.txtF31T321 & ControlChars.NewLine & ControlChars.NewLine
+        Me.lbl_Heading.Text = M15.txtF31T322
+        Dim Temp01 As String = M15.txtF31T323 & ControlChars.NewLine & ControlChars.NewLine
         Dim Temp02 As String = M15.txtF31T301 & ControlChars.NewLine & ControlChars.NewLine
         Dim Temp03 As String = M15.txtF31T302
         Me.tbox_Info.Text = Temp01 & Temp02 & Temp03
@@ -192,8 +192,8 @@ Public Class frm_ConfHatCols
             tbox_Name(lcRow).Text = lcColNames(0)
             tbox_ShortCode(lcRow).Text = lcColCodes(0)
             tbox_Color(lcRow).BackColor = lcColColor(0)
-            lcDialog.Dispose()    'Garbchaselection
         End If
+        lcDialog.Dispose()    'Garbchaselection
     End Sub
 
     Private Sub Handler_SetMouse(ByVal Sender As Object, ByVal e As System.EventArgs)
