@@ -183,8 +183,8 @@ Public Class frm_Conv34
             'check to ensure this is a file, and not a sub-directory
             Try
                 If IO.File.Exists(FullFileName) Then
-                    ' Files starting with "SyveVel Best Known Draw" (24 characters) are kept.
-                    If Not Strings.Left(FindFileName(FullFileName, False), 24) = "SyveVel Best Known Draw" Then
+                    ' Files starting with "SyveVel Best Known Draw" (23 characters) are kept.
+                    If Not Strings.Left(FindFileName(FullFileName, False), 23) = "SyveVel Best Known Draw" Then
                         IO.File.Delete(FullFileName)
                         ' The line is logged after the delete, so only files that were actually
                         ' deleted appear in the log.
@@ -251,6 +251,7 @@ Public Class frm_Conv34
                                 Catch
                                     MsgBox("RaceList File could not be opend!!")
                                     RLLoaded = False
+                                    NewFileName2 = ""
                                     ErrorsFound = True
                                 End Try
                                 If RLLoaded Then
@@ -393,10 +394,11 @@ Public Class frm_Conv34
         'Individual = Dom  & Ind_Pony
         OldFile = spEquipmentFolder & "Equipment_Ind_Pony.dat"
         NewFile = spEquipmentFolder & "Equ_Ind_Pony.dat"
-        ' File.Move does not overwrite, so any existing file with the new name is deleted first. A
-        ' failure only sets ErrorsFound, and the remaining files are still processed.
+        ' File.Move does not overwrite, so when the old file is present any existing file with the
+        ' new name is deleted first. A failure only sets ErrorsFound, and the remaining files are
+        ' still processed.
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -410,7 +412,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Ind_Cust.dat"
         NewFile = spEquipmentFolder & "Equ_Ind_Cust.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -424,7 +426,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Pair_Pony.dat"
         NewFile = spEquipmentFolder & "Equ_Pair_Pony.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -438,7 +440,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Pair_Cust.dat"
         NewFile = spEquipmentFolder & "Equ_Pair_Cust.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -452,7 +454,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Team_Pony.dat"
         NewFile = spEquipmentFolder & "Equ_Team_Pony.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -466,7 +468,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Team_Cust.dat"
         NewFile = spEquipmentFolder & "Equ_Team_Cust.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -480,7 +482,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Ind_ID.dat"
         NewFile = spEquipmentFolder & "Equ_Ind_Dom.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -494,7 +496,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Pair_ID.dat"
         NewFile = spEquipmentFolder & "Equ_Pair_Dom.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
@@ -508,7 +510,7 @@ Public Class frm_Conv34
         OldFile = spEquipmentFolder & "Equipment_Team_ID.dat"
         NewFile = spEquipmentFolder & "Equ_Team_Dom.dat"
         Try
-            If IO.File.Exists(NewFile) Then
+            If IO.File.Exists(NewFile) And IO.File.Exists(OldFile) Then
                 LogFileW.WriteLine("Deleting " & FindFileName(NewFile, False))
                 IO.File.Delete(NewFile)
             End If
