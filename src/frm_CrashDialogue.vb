@@ -94,8 +94,10 @@ Public Class frm_CrashDialogue
     Private Sub btn_Copy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_Copy.Click
 
         My.Computer.Clipboard.Clear()
-        My.Computer.Clipboard.SetText(rtbox_Error.Text, TextDataFormat.Text)
-        My.Computer.Clipboard.SetText(rtbox_Error.Rtf, TextDataFormat.Rtf)
+        Dim clipData As New DataObject()
+        clipData.SetText(rtbox_Error.Text, TextDataFormat.Text)
+        clipData.SetText(rtbox_Error.Rtf, TextDataFormat.Rtf)
+        Clipboard.SetDataObject(clipData, True)
         ' The upload runs synchronously, so the window stays open until it ends.
         UploadCrashReport()
 
@@ -145,6 +147,17 @@ Public Class frm_CrashDialogue
             ftpStream.Dispose()
         Catch ex As Exception
         End Try
+
+        If ftpStream IsNot Nothing Then
+            Try
+                Using ftpResponse As FtpWebResponse = DirectCast(ftpRequest.GetResponse(), FtpWebResponse)
+                End Using
+            Catch ex As Exception
+                If tpAutoTest = True Then
+                    MsgBox(ex.Message)
+                End If
+            End Try
+        End If
 
     End Sub
 
