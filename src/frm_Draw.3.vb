@@ -159,12 +159,16 @@ Partial Public Class frm_Draw
         If Not (NoDrawNumbersExist Or XDrawNumbersNotExist) Then XDrawNumbersExist = True
         If Not (DrawNamesExistBut Or XDrawNamesNotExist) Then XDrawNamesExist = True
 
-        ' Rebuilt on every call with the heat bound from session 1. A line is flagged by its name
+        ' Rebuilt on every call with the largest heat count of any session. A line is flagged by its name
         ' in NormalDraw and Seeding, and by its number in IMGADraw.
-        ReDim tbox_DrawNumber_ExecuteCode2(Comp.NumSessions, Comp.NumHeats(1), Comp.MaxNumLines)
+        Dim MaxHeats As Integer = 0
+        For S = 1 To Comp.NumSessions
+            If Comp.NumHeats(S) > MaxHeats Then MaxHeats = Comp.NumHeats(S)
+        Next
+        ReDim tbox_DrawNumber_ExecuteCode2(Comp.NumSessions, MaxHeats, Comp.MaxNumLines)
         Dim SessionHasData(,) As Boolean
         ' True for a session and heat when at least one of its lines is flagged.
-        ReDim SessionHasData(Comp.NumSessions, Comp.NumHeats(1))
+        ReDim SessionHasData(Comp.NumSessions, MaxHeats)
         For S = 1 To Comp.NumSessions
             For hat = 1 To Comp.NumHeats(S)
                 For L = 1 To Comp.NumLines(S, hat)
@@ -227,7 +231,7 @@ Partial Public Class frm_Draw
         btn_DrawAllSessions.Enabled = False
         btn_AnalyseDraw.Enabled = False
         btn_DeleteAll.Enabled = False
-        btn_Rearrange.Visible = False
+        btn_Rearrange.Enabled = False
         btn_AllocateNames.Enabled = False
         btn_PrintDraw.Enabled = False
         btn_UploadDraw.Enabled = False
