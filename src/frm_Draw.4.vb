@@ -9,6 +9,9 @@ Imports PdfSharp.Pdf
 Partial Public Class frm_Draw
     Inherits System.Windows.Forms.Form
 
+    'True when the last draw print did not save its PDF
+    Private DrawPrintFailed As Boolean
+
     'We actually have two draw reports to print one has the national flag and one does not
     'Need to modify this after build 483 to remove flags.  We are now printing these from Draw-Tables
     '
@@ -244,6 +247,7 @@ Partial Public Class frm_Draw
 
             xGr(pageCnt) = XGraphics.FromPdfPage(NewPage)
 
+            ySt2 = PageLength
             For k = M3b.Comp.FirstSession To M3b.Comp.LastSession
                 'try to add a line to the page.
                 ySt = PageLength
@@ -319,11 +323,12 @@ Partial Public Class frm_Draw
                     End If
 
                 Next l
+                If ySt > ySt2 Then ySt2 = ySt
             Next k
 
             If j <> M3b.Comp.NumHeats(1) Then
                 'For the last hea we need to see if we run off the end of the page
-                ySt2 = ySt
+                ySt = CInt(ySt2)
                 ' This runs after every heat except the last, so NMaxLines(j + 1) is always in
                 ' range. The estimate follows the drawing steps: a 15 point gap, the measured
                 ' "Heat" height, 5, then one measured line plus 2 for each line, with 12 for the
@@ -368,6 +373,7 @@ Partial Public Class frm_Draw
         Next
 
         Try
+            DrawPrintFailed = True
             ' CreateDirectory does nothing if the folder already exists.
             Directory.CreateDirectory(spFullPrintFolderName)
 
@@ -377,6 +383,7 @@ Partial Public Class frm_Draw
             spFullPrintName = spFullPrintFolderName & DrawText & ".pdf"
 
             pdfDoc2.Save(spFullPrintName)
+            DrawPrintFailed = False
 
             'New 813 - Dump any logo's to file if they exist in db.
             DumpLogosToFile(DrawText)
@@ -385,7 +392,7 @@ Partial Public Class frm_Draw
         Catch ex As Exception
 
             ' Errors from creating the folder, saving or dumping logos are only shown to the user.
-            ' The caller carries on, so an upload still follows a failed print.
+            ' DrawPrintFailed stays set when the PDF was not saved, so the caller skips the upload.
             MsgBox(ex.Message)
         End Try
 
@@ -594,6 +601,7 @@ Partial Public Class frm_Draw
 
             xGr(pageCnt) = XGraphics.FromPdfPage(NewPage)
 
+            ySt2 = PageLength
             For k = M3b.Comp.FirstSession To M3b.Comp.LastSession
                 'try to add a line to the page.
                 ySt = PageLength
@@ -651,11 +659,12 @@ Partial Public Class frm_Draw
                     End If
 
                 Next l
+                If ySt > ySt2 Then ySt2 = ySt
             Next k
 
             If j <> M3b.Comp.NumHeats(1) Then
                 'For the last hea we need to see if we run off the end of the page
-                ySt2 = ySt
+                ySt = CInt(ySt2)
                 ySt2 = ySt2 + StartPosn
                 ySt2 = ySt2 + xGr(pageCnt).MeasureString("Heat", prtXFontSessionTitle, XStringFormats.TopLeft).Height
                 ySt2 = ySt2 + XDrawIncrement
@@ -690,11 +699,13 @@ Partial Public Class frm_Draw
         Next
 
         Try
+            DrawPrintFailed = True
             Directory.CreateDirectory(spFullPrintFolderName)
 
             spFullPrintName = spFullPrintFolderName & DrawText & ".pdf"
 
             pdfDoc2.Save(spFullPrintName)
+            DrawPrintFailed = False
 
             'New 813 - Dump any logo's to file if they exist in db.
             DumpLogosToFile(DrawText)
@@ -742,6 +753,8 @@ Partial Public Class frm_Draw
             PrintDrawOld(False)
 
         End If
+
+        If DrawPrintFailed Then Exit Sub
 
         Dim CompBytes() As Byte = String2ByteArray(CreateWebCompInfo(1))
         ' The text draw is built from M3b.Comp, while the PDF was drawn from the screen text
