@@ -282,6 +282,7 @@ Partial Public Class frm_Draw
             frmX = New frm_DrawNewLine(tmp_SelectedValues, H, L, tmp_Max, tmp_Max_Num_Heats)
             ' Any result other than Cancel continues to the move.
             Result = frmX.ShowDialog
+            frmX.Dispose()
         End If
 
         If Result <> DialogResult.Cancel Then
@@ -501,6 +502,7 @@ Partial Public Class frm_Draw
             ' On return, index 1 holds the target heat and is bounded by session 1's heat count.
             frmX = New frm_DrawMoveHeat(tmp_SelectedValues, H, Comp.NumHeats(1))
             Result = frmX.ShowDialog
+            frmX.Dispose()
         End If
 
         If Result <> DialogResult.Cancel Then
