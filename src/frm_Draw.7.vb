@@ -228,7 +228,7 @@ Partial Public Class frm_Draw
         ' run during processing exits at the check above.
         Me.tbox_DrawNumber_ExecuteCode2(cS, cH, cL) = False
         ' The comparison is numeric, so text like "05" against a stored 5 counts as no change.
-        If (CDbl(Me.tbox2_DrawNumber(cKey(cS, cH, cL)).Text)) = Comp.DrawNumber(cS, cH, cL) Then Exit Sub 'quit if no change is detected
+        If IsNumeric(Me.tbox2_DrawNumber(cKey(cS, cH, cL)).Text) AndAlso (CDbl(Me.tbox2_DrawNumber(cKey(cS, cH, cL)).Text)) = Comp.DrawNumber(cS, cH, cL) Then Exit Sub 'quit if no change is detected
         ProcessUserInputDrawNumberName("Number", cS, cH, cL)
     End Sub
 
@@ -341,7 +341,7 @@ Partial Public Class frm_Draw
                 If InfoType = "Number" Then
                     ' A number is valid only from 1 to TotNumTPIs inclusive. With 12 participants,
                     ' 1 to 12 pass and 13 is rejected.
-                    If CInt(NewValue) >= 1 And CInt(NewValue) <= Comp.TotNumTPIs Then
+                    If IsNumeric(NewValue) AndAlso CInt(NewValue) >= 1 AndAlso CInt(NewValue) <= Comp.TotNumTPIs Then
                         Flag1 = False
                     End If
                 ElseIf InfoType = "Name" Then
