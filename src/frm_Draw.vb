@@ -53,6 +53,11 @@ Partial Public Class frm_Draw
     Private WithEvents DrawClass As BackgroundDrawClass
 
     Private lcIMGADrawPartsDone As Integer
+
+    ''' <summary>
+    ''' Process priority in effect before Load raised it, put back in Shown
+    ''' </summary>
+    Private lcPriorityBeforeLoad As ProcessPriorityClass = ProcessPriorityClass.Normal
     '********************************************************************************
 #End Region
 
@@ -66,6 +71,7 @@ Partial Public Class frm_Draw
         lbl_CompPlaceDate.Font = New Drawing.Font(spScreenFontName, spFormHeaderFontSizeLine2, FontStyle.Bold Or FontStyle.Italic)
         Me.KeyPreview = True
 
+        lcPriorityBeforeLoad = Process.GetCurrentProcess().PriorityClass
         Process.GetCurrentProcess().PriorityClass = ProcessPriorityClass.RealTime
         ' Load expects slot 4 of sp_FormIsLoading to be True already. frm_Draw_Shown clears it
         ' once the form has settled.
@@ -257,6 +263,7 @@ Partial Public Class frm_Draw
         ' The loading flag is cleared here, not in Load, so that handlers fired while loading can
         ' still see it set.
         sp_FormIsLoading(4) = False
+        Process.GetCurrentProcess().PriorityClass = lcPriorityBeforeLoad
         ' This undoes the WM_SETREDRAW 0 sent in Load. The Refresh that follows repaints what was
         ' skipped while redraw was off.
         SendMessage(MyMdiClient.Handle, WM_SETREDRAW, True, 0)
