@@ -54,6 +54,15 @@ Public Class frm_Flags
         lbl_MembersOfIMGA.Focus()
     End Sub
 
+    Private Sub frm_Flags_Disposed(sender As System.Object, e As System.EventArgs) Handles Me.Disposed
+        If NationalFlag Is Nothing Then Return
+        For Each FlagBox As PictureBox In NationalFlag
+            If FlagBox IsNot Nothing AndAlso FlagBox.Image IsNot Nothing Then
+                FlagBox.Image.Dispose()
+            End If
+        Next
+    End Sub
+
 
     Sub CreateControls2()
 
@@ -117,7 +126,9 @@ Public Class frm_Flags
             NationalFlag(nn).AccessibleName = nn
             NationalFlag(nn).Size = New Size(PicWidth, PicHeight)
             NationalFlag(nn).Location = New Point(XposA, YposA)
-            NationalFlag(nn).Image = New Bitmap(FullPathFileName)
+            Using FileBitmap As New Bitmap(FullPathFileName)
+                NationalFlag(nn).Image = New Bitmap(FileBitmap)
+            End Using
             NationalFlag(nn).BorderStyle = Windows.Forms.BorderStyle.FixedSingle
             NationalFlag(nn).SizeMode = PictureBoxSizeMode.StretchImage
             NationalFlag(nn).TabIndex = nn
