@@ -54,6 +54,7 @@ Public Class frm_InputBox
             g = tbox_DisplayText(i).CreateGraphics
             ' Height is measured with wrapping at the box width, plus 5 pixels of slack.
             tbox_DisplayText(i).Height = CInt(g.MeasureString(wrk_DisplayText(i), DefaultFont, tbox_DisplayText(i).Width).Height) + 5
+            g.Dispose()
 
         Next
 
