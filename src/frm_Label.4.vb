@@ -464,6 +464,9 @@ DrawLeftFlag:
 
                     End If
 
+                    If LeftFlagFile IsNot Nothing Then LeftFlagFile.Dispose()
+                    If RightFlagFile IsNot Nothing Then RightFlagFile.Dispose()
+
                     'Next we need ONE LINE of text: the name of the Pony/Pair/Team 
                     If Ind2 = True Then
                         PonyName = ValPrtTxt(M3b.Comp.PonyName(UnitID, 1))
@@ -503,10 +506,10 @@ DrawLeftFlag:
                         End If
                     End If
 
-                    ' ShortName is not reset between pages, so the suffix grows. Page 1 gets ".1"
-                    ' and page 3 gets ".1.2.3".
+                    ' ShortName holds only this page's suffix. Page 1 gets ".1"
+                    ' and page 3 gets ".3".
                     If tpAutoTest = True Then
-                        ShortName = ShortName & "." & spPaperPage
+                        ShortName = "." & spPaperPage
                         dummyPrintString = dummyPrintString & ShortName
                     End If
 
