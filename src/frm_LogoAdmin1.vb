@@ -48,7 +48,7 @@ Public Class frm_LogoAdmin1
         If Me.AccessibleName = "Default" Then
             logoToShow = LogoFullPathNameToDisplay(DefaultLogos.Left)
             logoToShowR = LogoFullPathNameToDisplay(DefaultLogos.Right)
-            If String.IsNullOrEmpty(sp_CompID) Then
+            If String.IsNullOrEmpty(sp_CompID) Or sp_CompNotYetSaved1stTime Then
                 chbox_AlsoUseThisComp.Visible = False
             Else
                 chbox_AlsoUseThisComp.Visible = True
@@ -73,7 +73,9 @@ Public Class frm_LogoAdmin1
             If tpAutoTest Then btn_AddLeftLogo.Text = btnTextAdd2 & " (Left)"
             btn_RemoveLeftLogo.Visible = True
             UpperLeftLogoFullFileName = logoToShow
-            pbox_LogoLeft.Image = Image.FromFile(logoToShow)
+            If pbox_LogoLeft.Image IsNot Nothing Then pbox_LogoLeft.Image.Dispose()
+            pbox_LogoLeft.Image = New Bitmap(orgBitmap)
+            orgBitmap.Dispose()
             lbl_DocTypeLeft.Visible = False
         Else
             UpperLeftLogoInUse = False
@@ -100,7 +102,9 @@ Public Class frm_LogoAdmin1
             ' the same spot on load and after a change.
             pbox_LogoRight.Location = New System.Drawing.Point((Me.pnl_PaperTop.Width - 20 - pbox_LogoRight.Width), 20)
             UpperRightLogoFullFileName = logoToShowR
-            pbox_LogoRight.Image = Image.FromFile(logoToShowR)
+            If pbox_LogoRight.Image IsNot Nothing Then pbox_LogoRight.Image.Dispose()
+            pbox_LogoRight.Image = New Bitmap(orgBitmap)
+            orgBitmap.Dispose()
             lbl_DocTypeRight.Visible = False
         Else
             UpperRightLogoInUse = False
@@ -145,8 +149,7 @@ Public Class frm_LogoAdmin1
         btn_CancelClose.Font = BigButtonFont
         btn_CancelClose.Size = btnSize
         If Me.AccessibleName = "Default" Then
-            ' Shown runs after Load and sets the checkbox visibility again from sp_CompID alone,
-            ' so that later rule decides what the user finally sees.
+            ' Shown runs after Load and sets the checkbox visibility again by this same rule.
             If Not String.IsNullOrEmpty(sp_CompID) And sp_CompNotYetSaved1stTime = False Then
                 chbox_AlsoUseThisComp.Visible = True
                 chbox_AlsoUseThisComp.Location = New Point(20, btn_SaveClose.Location.Y + btn_SaveClose.Height + 20)
@@ -246,7 +249,9 @@ Public Class frm_LogoAdmin1
                 UpperRightLogoFullFileName = logoToAssign
             End If
 
-            pbox.Image = Image.FromFile(logoToAssign)
+            If pbox.Image IsNot Nothing Then pbox.Image.Dispose()
+            pbox.Image = New Bitmap(orgBitmap)
+            orgBitmap.Dispose()
         Else
             If pbox.Name = "pbox_LogoLeft" Then
                 UpperLeftLogoInUse = False
@@ -254,6 +259,8 @@ Public Class frm_LogoAdmin1
                 btn_AddLeftLogo.Text = btnTextAdd1
                 If tpAutoTest Then btn_AddLeftLogo.Text = btnTextAdd1 & " (Left)"
                 UpperLeftLogoFullFileName = Nothing
+                lbl_DocTypeLeft.Visible = True
+                lbl_DocTypeLeft.BringToFront()
             End If
             If pbox.Name = "pbox_LogoRight" Then
                 UpperRightLogoInUse = False
@@ -261,11 +268,13 @@ Public Class frm_LogoAdmin1
                 btn_AddRightLogo.Text = btnTextAdd1
                 If tpAutoTest Then btn_AddRightLogo.Text = btnTextAdd1 & " (Right)"
                 UpperRightLogoFullFileName = Nothing
+                lbl_DocTypeRight.Visible = True
+                lbl_DocTypeRight.BringToFront()
             End If
             pbox.Image = Nothing
         End If
         'Now we just need to figure out what to show as document type in the center
-        If UpperLeftLogoInUse And UpperRightLogoInUse Then lbl_DocTypeCenter.Visible = True
+        lbl_DocTypeCenter.Visible = UpperLeftLogoInUse And UpperRightLogoInUse
 
     End Sub
     Private Sub UseCorrectBottomText()
