@@ -255,7 +255,7 @@ Public Class frm_LogoAdmin2
         Dim wid As Integer = maxAllowedSize.Width
         Dim hgt As Integer = maxAllowedSize.Height
         ' Load the picture.
-        Dim picture As New Bitmap(pictureFile)
+        Using picture As New Bitmap(pictureFile)
         Dim scale1 As Double
         Dim scale2 As Double
         Dim scaleFactor As Double
@@ -273,6 +273,7 @@ Public Class frm_LogoAdmin2
 
         ' Each product is rounded to the nearest Integer when the Size is built.
         Return New Size(picture.Width * scaleFactor, picture.Height * scaleFactor)
+        End Using
     End Function
 
 End Class
