@@ -62,7 +62,7 @@ Public Class frm_LogoAdmin3
         rtb_InfoText.Select(0, heading - 2) ' Only format the Instructions Heading.
         rtb_InfoText.SelectionFont = fontForTheBoxHeading
         ' Applies the body font from the end of the heading section to the end of the text.
-        rtb_InfoText.Select(heading, (Len(rtb_InfoText.Text))) ' Only format rest of the Text, including the Notes.
+        rtb_InfoText.Select(heading - 2, (Len(rtb_InfoText.Text))) ' Only format rest of the Text, including the Notes.
         rtb_InfoText.SelectionFont = fontForTheBoxText
 
         ' ******************************************************************************
@@ -162,12 +162,14 @@ Public Class frm_LogoAdmin3
                 ' and fills 200 by 200. The products are rounded to whole pixels.
                 pbox_NewLogo.Size = New Size(bm.Width * sizeRatio, bm.Height * sizeRatio)
 
+                If pbox_NewLogo.Image IsNot Nothing Then pbox_NewLogo.Image.Dispose()
                 pbox_NewLogo.Image = bm
                 tbox_NewLogoName.Text = System.IO.Path.GetFileNameWithoutExtension(Me.AccessibleDescription)
 
             Catch ex As Exception
                 ' The selected file is not a usable picture, so it must not be saved.
                 Me.AccessibleDescription = Nothing
+                If pbox_NewLogo.Image IsNot Nothing Then pbox_NewLogo.Image.Dispose()
                 pbox_NewLogo.Image = Nothing
                 tbox_NewLogoName.Text = Nothing
                 Dim messageBoxCaption As String = "Invalid Picture File"
