@@ -379,7 +379,7 @@ Public Class frm_NumDrawAlloc
     End Sub
     ''' <summary>
     ''' The flag is reset before any list changes. Removing the chosen item from this combo's own
-    ''' list raises this event again, and the reset makes that second call exit at once.
+    ''' list raises this event again with no item selected, so that second call exits at once.
     ''' </summary>
     Private Sub Handler_cbox_TPIName_SelectedIndexChanged(ByVal Sender As Object, ByVal e As EventArgs)
 
@@ -391,8 +391,8 @@ Public Class frm_NumDrawAlloc
         ' Will be used by TPI Selections - Heat Allocation - Lane Allocation.
         '
 
-        ' Do not do anything if the event was not triggered by the user.
-        If Not Me.cbox_TPIName_UserFocus(ndx) Then Exit Sub
+        ' Do not do anything if no item is selected, whether picked by mouse, keyboard or wheel.
+        If Me.cbox_TPIName(ndx).SelectedIndex < 0 Then Exit Sub
 
         ' Set the event triggered value to zero to prevent re-entrancy.
         cbox_TPIName_UserFocus(ndx) = False
@@ -528,8 +528,8 @@ Public Class frm_NumDrawAlloc
     Private Sub Handler_cbox_TPIName_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
 
         Dim ndx As Integer = CType(CType(sender, ComboBox).Name, Integer)
-        ' Only a change that follows a mouse press on the same combo is acted on. A selection made
-        ' without one leaves the flag False, and the handler ignores it.
+        ' Marks a mouse press on this combo. The selection handler acts on any selected item,
+        ' with or without a mouse press.
         Me.cbox_TPIName_UserFocus(ndx) = True
 
     End Sub
