@@ -410,8 +410,11 @@ Partial Public Class frm_OSS
     Private Sub Handler_btn_Session_KeyDown(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If e.KeyCode = Keys.Right Then
 
-            ' This requires a second session button to exist.
-            btn_Session(2).PerformClick()
+            ' The session button's name is its section number. Open the next section, if any.
+            Dim NextSection As Integer = CInt(CType(Sender, Button).Name) + 1
+            If NextSection <= M3b.Comp.NumSessions + M3b.Comp.NumSemiFinals + M3b.Comp.NumFinals Then
+                btn_Session(NextSection).PerformClick()
+            End If
 
         End If
     End Sub
