@@ -80,6 +80,9 @@ Partial Public Class frm_OSS
 
             For i = 1 To Comp.OssNumHeats(CurrentlyDisplayedSession)
                 ' For a semi-final, any Active or NotOpenedYet heat keeps it open.
+                If Comp.OssHS(CurrentlyDisplayedSession, i) = HeatStatus.NotOpenedYet AndAlso NextHeatNum = 0 Then
+                    NextHeatNum = i
+                End If
                 If Comp.OssHS(CurrentlyDisplayedSession, i) = HeatStatus.NotOpenedYet Or Comp.OssHS(CurrentlyDisplayedSession, i) = HeatStatus.Active Then
                     CloseAll = False
                 End If
@@ -120,7 +123,7 @@ Partial Public Class frm_OSS
             ' TRANSFER CF TO THE GT OF NEXT HEAT, IF NEXT HEAT IS IN THE SAME SESSION AS THIS HEAT, OTHERWISE 
             ' LOADHEAT WILL DO IT.
 
-            If (Comp.isSession(CurrentlyDisplayedSession) Or Comp.isSemiFinal(CurrentlyDisplayedSession)) And Comp.hasCF(CurrentlyDisplayedSession) Then
+            If NextHeatNum > 0 And (Comp.isSession(CurrentlyDisplayedSession) Or Comp.isSemiFinal(CurrentlyDisplayedSession)) And Comp.hasCF(CurrentlyDisplayedSession) Then
                 UpdateCF(CurrentlyDisplayedSession, NextHeatNum)
             End If
 
@@ -336,7 +339,7 @@ Partial Public Class frm_OSS
                             ' in session S-1 gets CF "12.5" here.
                             CF = Text2Double(Comp.OssGT(S - 1, j, k))
                         Else
-                            CF = CDbl(Comp.OssTotal(S - 1, j, k))
+                            CF = Text2Double(Comp.OssTotal(S - 1, j, k))
                         End If
                         Found = True
                     End If
