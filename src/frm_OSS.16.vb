@@ -463,6 +463,7 @@ Partial Public Class frm_OSS
         Next
 
         For Cs_LineNum = 1 To NL_NumBTPI
+            M3b.Comp.OssTRRE(M3b.Comp.LastFinal(), M3b.Comp.B_FinalNum, Cs_LineNum) = ad_TRREtmp(Cs_LineNum)
             M3b.Comp.OssPP(M3b.Comp.LastFinal(), M3b.Comp.B_FinalNum, Cs_LineNum) = ad_PPTmp(Cs_LineNum)
             M3b.Comp.OssTotal(M3b.Comp.LastFinal(), M3b.Comp.B_FinalNum, Cs_LineNum) = ad_TTmp(Cs_LineNum)
         Next
