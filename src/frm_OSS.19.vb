@@ -72,7 +72,7 @@ Partial Public Class frm_OSS
             Tops = New Double(NumTPI) {}  'Create array with correct dimension
             For x = 1 To NumTPI
                 arrNames(x) = SesSeedingUnitID(x)
-                Tops(x) = CDbl(M3b.Comp.OssGTorTotal(SesPreResUnitID(cS, x), cS))
+                Tops(x) = CDbl(M3b.Comp.OssGTorTotal(SesSeedingUnitID(x), cS))
             Next
         End If
         If TB0Type = "Heat" Then
