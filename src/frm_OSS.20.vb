@@ -289,9 +289,9 @@ Partial Public Class frm_OSS
         Dim TBeFGroupConnectToPosition() As Boolean 'Not TBeFGroup Group a, b c
         Dim TBeFGroupIsComplete() As Boolean 'All positions filled and no extra in
         Dim TBeFGroupEmpty() As Boolean 'No positions filled a, b c
-        Dim TBeFPos(10) As String
-        Dim TBeFGroup(10) As String
-        Dim OSSPos(10) As String
+        Dim TBeFPos(Comp.OssNumLines(cS, cH)) As String
+        Dim TBeFGroup(Comp.OssNumLines(cS, cH)) As String
+        Dim OSSPos(Comp.OssNumLines(cS, cH)) As String
         Dim TBeFGroupToFill As Integer
         Dim FillThisLine As Integer
         Dim ConnectToNumPos As Integer
@@ -350,7 +350,7 @@ Partial Public Class frm_OSS
         Next TBeFGroupToFill
 
         ' Later lookups read these copies, not Comp, so positions written below cannot feed back
-        ' into the same run. The copies hold indices up to 10.
+        ' into the same run. The copies hold one index per line of the heat.
         For m = 1 To Comp.OssNumLines(cS, cH)
             TBeFPos(m) = Comp.TBeFPos(cH, m)
             TBeFGroup(m) = Comp.TBeFGroup(cH, m)
