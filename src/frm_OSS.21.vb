@@ -50,7 +50,7 @@ Partial Public Class frm_OSS
         ReDim ResultGroupDrawPos(MaxResultGroupsUsed)
         For Lane = 1 To Comp.OssNumLines(NumRounds, cH)
             For j = 1 To MaxResultGroupsUsed
-                If CInt(Comp.TBeFGroup(cH, Lane)) = j Then
+                If GPC_StrToInt(Comp.TBeFGroup(cH, Lane)) = j Then
                     ResultGroupDrawPos(j) = ResultGroupDrawPos(j) + 1
                 End If
             Next j
@@ -67,7 +67,7 @@ Partial Public Class frm_OSS
         For j = 1 To MaxResultGroupsUsed
             L = 0
             For Lane = 1 To Comp.OssNumLines(NumRounds, cH)
-                If CInt(Comp.TBeFGroup(cH, Lane)) = j Then
+                If GPC_StrToInt(Comp.TBeFGroup(cH, Lane)) = j Then
                     L = L + 1
                     ResultGroupDraw(j, L) = Comp.OssDraw(NumRounds, cH, Lane)
                 End If
