@@ -381,11 +381,11 @@ Partial Public Class frm_OSS
 				'--------------------------------------------------
 					If Comp.isFinal(SP) AndAlso LineCount = 1 Then
 						' The letter ends 20 points left of the first totals column; its width is
-						' measured at lines * 16 points. In the last session of a double final the
+						' measured at the size of the font it is drawn with. In the last session of a double final the
 						' carried column is the leftmost, so that column is used instead.
-						FinalLtrPos = GTcol - 20 - PDFSharpTextWidth(FinalLetter(FinalCount), spPaperFontName, Comp.OssNumLines(SP, FinalCount) * 16, True, True)
+						FinalLtrPos = GTcol - 20 - PDFSharpTextWidth(FinalLetter(FinalCount), spPaperFontName, pageFont(Comp.OssNumLines(SP, FinalCount)).Size, True, True)
 						If Comp.hasDoubleFinal() AndAlso Comp.isLastOverallSession(SP) Then
-							FinalLtrPos = CFcol - 20 - PDFSharpTextWidth(FinalLetter(FinalCount), spPaperFontName, Comp.OssNumLines(SP, FinalCount) * 16, True, True)
+							FinalLtrPos = CFcol - 20 - PDFSharpTextWidth(FinalLetter(FinalCount), spPaperFontName, pageFont(Comp.OssNumLines(SP, FinalCount)).Size, True, True)
 						End If
 						myView(SP, NewPage).DrawString(FinalLetter(FinalCount), pageFont(Comp.OssNumLines(SP, FinalCount)), XBrushes.Blue, FinalLtrPos, HorPosition, XStringFormats.TopLeft)
 					End If
@@ -480,6 +480,7 @@ Partial Public Class frm_OSS
 								' load failure is caught, and the row then prints without a flag.
 								xPic = PdfSharp.Drawing.XImage.FromFile(spNationalFlagsFolder & Replace(Comp.Nationality(SesPreResUnitID(SP, Boat), 1), " ", "_") & ".png")
 								myView(SP, NewPage).DrawImage(xPic, NatLeftMargin, HorPosition + 3, NatPrintWidth, NatHeightGTX)
+								xPic.Dispose()
 								' The border sits one point outside the image on each side.
 								myXRect = New PdfSharp.Drawing.XRect(NatLeftMargin - 1, HorPosition + 3 - 1, NatPrintWidth + 2, NatHeightGTX + 2)
 								myView(SP, NewPage).DrawRectangle(PrintBOrd2, myXRect)
@@ -497,6 +498,7 @@ Partial Public Class frm_OSS
 									Try
 										xPic = PdfSharp.Drawing.XImage.FromFile(spNationalFlagsFolder & otherPic)
 										myView(SP, NewPage).DrawImage(xPic, OtherPicX, HorPosition + 3, NatPrintWidth, NatHeightGTX)
+										xPic.Dispose()
 										myXRect = New PdfSharp.Drawing.XRect(OtherPicX - 1, HorPosition + 3 - 1, NatPrintWidth + 2, NatHeightGTX + 2)
 										myView(SP, NewPage).DrawRectangle(PrintBOrd2, myXRect)
 										PrintOtherFlagStatus = True
@@ -522,17 +524,17 @@ Partial Public Class frm_OSS
 
 								If PrintOtherFlagStatus = False Then
 									If Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), 1)) Then
-										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), 1), " ") - 1) & " Flag"
+										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Split(" "c)(0) & " Flag"
 									End If
 								End If
 
 								If PrintOtherFlagStatus = True Then
 									If Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), 1)) And Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), 2)) Then
-										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), 1), " ") - 1) & " " & Comp.Nationality(SesPreResUnitID(SP, Boat), 2).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), 2), " ") - 1) & " Flag"
+										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Split(" "c)(0) & " " & Comp.Nationality(SesPreResUnitID(SP, Boat), 2).Split(" "c)(0) & " Flag"
 									ElseIf Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), 1)) Then
-										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), 1), " ") - 1) & " Flag"
+										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 1).Split(" "c)(0) & " Flag"
 									ElseIf Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), 2)) Then
-										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 2).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), 2), " ") - 1) & " Flag"
+										AltstrNationality = Comp.Nationality(SesPreResUnitID(SP, Boat), 2).Split(" "c)(0) & " Flag"
 									End If
 								End If
 
@@ -572,6 +574,7 @@ Partial Public Class frm_OSS
 								Try
 									xPic = PdfSharp.Drawing.XImage.FromFile(spNationalFlagsFolder & strNatF)
 									myView(SP, NewPage).DrawImage(xPic, NatLeftMargin, HorPosition + 3, NatPrintWidth, NatHeightGTX)
+									xPic.Dispose()
 									myXRect = New PdfSharp.Drawing.XRect(NatLeftMargin - 1, HorPosition + 3 - 1, NatPrintWidth + 2, NatHeightGTX + 2)
 									myView(SP, NewPage).DrawRectangle(PrintBOrd2, myXRect)
 								Catch ex As Exception
@@ -588,7 +591,7 @@ Partial Public Class frm_OSS
 							If tpAutoTest Then
 								If useNationalFlags Then
 									If Not String.IsNullOrEmpty(Comp.Nationality(SesPreResUnitID(SP, Boat), ctr)) Then
-										Dim nFlag As String = Comp.Nationality(SesPreResUnitID(SP, Boat), ctr).Substring(0, InStr(Comp.Nationality(SesPreResUnitID(SP, Boat), ctr), " ") - 1) & " Flag"
+										Dim nFlag As String = Comp.Nationality(SesPreResUnitID(SP, Boat), ctr).Split(" "c)(0) & " Flag"
 										myView(SP, NewPage).DrawString(ValPrtTxt(nFlag), GradeFont, XBrushes.DarkGray, UnitNoBoxLeft + 130, HorPosition, XStringFormats.TopLeft)
 									End If
 								End If
