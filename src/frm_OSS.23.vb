@@ -28,13 +28,13 @@ Partial Public Class frm_OSS
             sType = "xlsx"
 
             ' M12.spFullPrintFolderName is joined to the file name without a separator, so it must
-            ' already end with one. A failure here is only shown, and the export then goes on with
-            ' whatever M12.spFullPrintName already holds.
+            ' already end with one. A failure here is shown and the export stops.
             Directory.CreateDirectory(M12.spFullPrintFolderName)
             M12.spFullPrintName = M12.spFullPrintFolderName & FinalName & "." & sType
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         FilInfo = New System.IO.FileInfo(M12.spFullPrintName)
