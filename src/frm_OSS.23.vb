@@ -432,9 +432,9 @@ Partial Public Class frm_OSS
         Y = X + L - 1
 
         rngtmp = xlWS.Cells(X, 2, Y, 2)
-        ' Borders, widths and fonts are only set for more than one entrant; the names below are
+        ' Borders, widths and fonts are set for one entrant or more; the names below are
         ' written in every case, and nothing is written when L is 0.
-        If L > 1 Then
+        If L >= 1 Then
             rngtmp.Style.Border.Left.Style = OfficeOpenXml.Style.ExcelBorderStyle.Thin
             rngtmp.Style.Border.Right.Style = OfficeOpenXml.Style.ExcelBorderStyle.Thin
             rngtmp.Style.Border.Top.Style = OfficeOpenXml.Style.ExcelBorderStyle.Thin
@@ -512,7 +512,7 @@ Partial Public Class frm_OSS
 
         ' L + 0 keeps the last entrant row at X + L, since the entrant rows start one below the
         ' header.
-        If L > 1 Then
+        If L >= 1 Then
             rngtmp = xlWS.Cells(X + 1, LI + 1, X + L + 0, LI + 2)
             rngtmp.Style.Border.Left.Style = OfficeOpenXml.Style.ExcelBorderStyle.Thin
             rngtmp.Style.Border.Right.Style = OfficeOpenXml.Style.ExcelBorderStyle.Thin

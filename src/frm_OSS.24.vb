@@ -34,9 +34,9 @@ Partial Public Class frm_OSS
         End With
 
         With xlWS.Cells(X + 1, 2 + (Q) + I, X + L + 0, 2 + (Q) + I)
-            ' With only one result row (L = 1), that row keeps no borders, width or shading from
-            ' this block.
-            If L > 1 Then
+            ' Rows X+1 to X+L get borders, width and shading only when there is at least one
+            ' result row.
+            If L >= 1 Then
                 .Style.Border.Left.Style = ExcelBorderStyle.Thin
                 .Style.Border.Right.Style = ExcelBorderStyle.Thin
                 .Style.Border.Top.Style = ExcelBorderStyle.Thin
