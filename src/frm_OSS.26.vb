@@ -144,6 +144,7 @@ Partial Public Class frm_OSS
         If Comp.OSSAutoUploadMode = True Then
             If GP_Country = "" Then
                 MsgBox("Area/Country is not set. Please close this competition and choose 'File - Start-up Parameters' from the main menu. Then update the Country field in the 'SyveVel Info Center' box.")
+                Exit Sub
             End If
             ' RunWorkerAsync throws if the previous upload is still running; the empty Catch drops
             ' this request in that case.
@@ -593,7 +594,7 @@ Partial Public Class frm_OSS
 
     Private Sub AutoUploadDetailedResults(ByVal thisS As Integer, ByVal thisH As Integer)
 
-        ' Unlike AutoUploadCurrentHeat, this stops when no country is set.
+        ' Like AutoUploadCurrentHeat, this stops when no country is set.
         If GP_Country = "" Then
             MsgBox("Area/Country is not set. Please close this competition and choose 'File - Start-up Parameters' from the main menu. Then update the Country field in the 'SyveVel Info Center' box.")
             Exit Sub
