@@ -534,6 +534,11 @@ Partial Public Class frm_OSS
     End Sub
 
     Private Sub bgw_UploadLastRace_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw_UploadLastRace.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox(e.Error.Message)
+        ElseIf e.Result IsNot Nothing Then
+            MsgBox(e.Result)
+        End If
     End Sub
 #End Region
 

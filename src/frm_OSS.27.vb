@@ -462,7 +462,11 @@ Partial Public Class frm_OSS
     End Sub
 
     Private Sub bgw_UpdateDetailedResults_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw_UpdateDetailedResults.RunWorkerCompleted
-
+        If e.Error IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show(e.Error.Message)
+        ElseIf e.Result IsNot Nothing Then
+            System.Windows.Forms.MessageBox.Show(e.Result.ToString())
+        End If
     End Sub
 
 
