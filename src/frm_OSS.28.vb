@@ -645,8 +645,8 @@ Partial Public Class frm_OSS
     End Sub
 
     Private Sub btn_ToggleSums_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ToggleSums.Click
-        ' Only the hide direction acts here. Turning HideSums off changes no control's visibility
-        ' in this method.
+        ' Turning HideSums on hides the sums through DoHideSums. Turning it off makes the sums
+        ' visible again, except in totals-only competitions, which never show them.
         If HideSums = True Then
             HideSums = False
         Else
@@ -654,6 +654,12 @@ Partial Public Class frm_OSS
         End If
         If HideSums = True Then
             DoHideSums()
+        ElseIf M3b.Comp.TotalsOnly = False Then
+            For R As Integer = 1 To M3b.Comp.OsxNumRaces(CurrentlyDisplayedSession, CurrentlyDisplayedHeat)
+                For L As Integer = 1 To M3b.Comp.OssNumLines(CurrentlyDisplayedSession, CurrentlyDisplayedHeat)
+                    tbox_RRS(R, L).Visible = True
+                Next
+            Next
         End If
     End Sub
 
