@@ -75,7 +75,7 @@ Partial Public Class frm_OSS
             ' Any heat in an earlier session that is Active or NotOpenedYet blocks this heat. For
             ' session 1 the loop is empty, so no earlier session can block it.
             For iPrevSessions = 1 To sp_sNum - 1
-                For iL = 1 To Comp.OssNumHeats(sp_sNum)
+                For iL = 1 To Comp.OssNumHeats(iPrevSessions)
                     If Comp.OssHS(iPrevSessions, iL) = HeatStatus.Active Or _
                                 Comp.OssHS(iPrevSessions, iL) = HeatStatus.NotOpenedYet Then
                         bSessionsFinished = False
@@ -137,7 +137,7 @@ Partial Public Class frm_OSS
             Next
             'It is not already open and has previoudly been closed
             If Comp.OssHS(sp_sNum, iH) <> HeatStatus.NotOpenedYet Then bAllHeatsFinished = True
-            If bAlreadyOpen Or bAnotherHeatOpen Or bUnpopulatedHeat Or bAllHeatsFinished Or bNoResults Then
+            If bSessionsFinished Or bAlreadyOpen Or bAnotherHeatOpen Or bUnpopulatedHeat Or bAllHeatsFinished Or bNoResults Then
                 Dim strMsgboxPrompt As String
                 Dim strMsgboxTitle As String
                 strMsgboxTitle = "Opening of a Semi-Final Failed (" & sp_sNum & "," & iH & ")"
@@ -186,7 +186,7 @@ Partial Public Class frm_OSS
             'All Sessions are finished
             If Not Comp.AllSessionsClosed Then
                 bSessionsFinished = True
-            ElseIf Not Comp.SemiFinalClosed Then
+            ElseIf Comp.NumSemiFinals > 0 And Not Comp.SemiFinalClosed Then
                 bSemiFinalUnfinished = True
             End If
 
@@ -194,7 +194,7 @@ Partial Public Class frm_OSS
             If Comp.OssHS(sp_sNum, iH) = HeatStatus.Active Then bAlreadyOpen = True
             'No other heat is open
             For iH2 = 1 To Comp.OssNumHeats(sp_sNum)
-                If iH2 <> iH Then
+                If iH2 <> iH And Not OLNO_Mode Then
                     If Comp.OssHS(sp_sNum, iH2) = HeatStatus.Active Then bAnotherHeatOpen = True
                 End If
             Next
@@ -224,7 +224,7 @@ Partial Public Class frm_OSS
                     Next
                 End If
             End If
-            If bAlreadyOpen Or bAnotherHeatOpen Or bUnpopulatedHeat Or bAllHeatsFinished Or bNotYetOpened Then
+            If bSessionsFinished Or bSemiFinalUnfinished Or bAlreadyOpen Or bAnotherHeatOpen Or bUnpopulatedHeat Or bAllHeatsFinished Or bNotYetOpened Then
                 Dim strMsgboxPrompt As String
                 Dim strMsgboxTitle As String
                 strMsgboxTitle = "Opening of a Final Failed (" & sp_sNum & "," & iH & ")"
