@@ -335,7 +335,7 @@ Partial Public Class frm_OSS
 
         '   Add Total Result Entry Boxes.
         x0 = X5
-        For k = 1 To PreparedOSSRaces                 ' For each of the X races
+        For k = PreparedOSSRaces To PreparedOSSRaces  ' Only in the last race column
             x = X2 + X3 + X4 + k * (X7 + X8) - X7 - X8
             For i = 1 To PreparedOSSLines
                 YCL = Y1 + Y2 + Y3 + Y4 + i * Y5 - Y5   ' Backwards positions to integrate with 1. + i
