@@ -415,8 +415,8 @@ Partial Public Class frm_OSS
                 For LineCount = 1 To Comp.OSSNumLines(S, H)
                     tbox_TeamHCN1(LineCount).Visible = False
                     tbox_TeamHCo1(LineCount).Visible = False
-                    tbox_TeamHCN1(LineCount).Visible = False
-                    tbox_TeamHCo1(LineCount).Visible = False
+                    tbox_TeamHCN2(LineCount).Visible = False
+                    tbox_TeamHCo2(LineCount).Visible = False
 
                 Next
 
@@ -707,8 +707,8 @@ Partial Public Class frm_OSS
                 For LineCount = 1 To Comp.OSSNumLines(S, H)
                     tbox_TeamHCN1(LineCount).Visible = False
                     tbox_TeamHCo1(LineCount).Visible = False
-                    tbox_TeamHCN1(LineCount).Visible = False
-                    tbox_TeamHCo1(LineCount).Visible = False
+                    tbox_TeamHCN2(LineCount).Visible = False
+                    tbox_TeamHCo2(LineCount).Visible = False
                 Next LineCount
 
                 'Display the RRE textboxes without a default data
