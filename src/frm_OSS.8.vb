@@ -316,6 +316,7 @@ Partial Public Class frm_OSS
         e.Graphics.RotateTransform(xyAngle)
         e.Graphics.TranslateTransform(X, Y, MatrixOrder.Append)
         e.Graphics.DrawString(M4.ValPrtTxt(RaceName), Drawfont, Colour, 0, 0)
+        Drawfont.Dispose()
     End Sub
 
     Private Sub WriteDoNotUseWithAngle(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal X As Integer, ByVal Y As Integer, ByVal xyAngle As Single, ByVal Colour As Brush, ByVal RaceName As String)
@@ -355,10 +356,10 @@ Partial Public Class frm_OSS
             Comp.OssRRE(S, H, X, Y) = tbox_RRE(X, Y).Text
             ' Any change of points makes the ranking stale. All positions are cleared, and results
             ' viewing and sorting stay disabled until the heat is sorted again.
-            For Y = 1 To Comp.OssNumLines(S, H)
-                Comp.OssPos(S, H, Y) = ""
-                tbox_Pos(Y).Text = ""
-            Next Y
+            For Ln As Integer = 1 To Comp.OssNumLines(S, H)
+                Comp.OssPos(S, H, Ln) = ""
+                tbox_Pos(Ln).Text = ""
+            Next Ln
             xbtn_ViewResults(1).Enabled = False
             xbtn_ViewResults(2).Enabled = False
             btn_SortHeat.Enabled = False
