@@ -401,9 +401,7 @@ Partial Public Class frm_Draw
     Private Sub btn_PrintDraw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_PrintDraw.Click
 
         If tpAutoTest Then
-            ' InStr matches a substring of the list, so a test number such as "10" or "1" would
-            ' also pick the new layout.
-            If InStr("101, 102, 103, 106", tpAutoTestNumber) > 0 Then
+            If tpAutoTestNumber = "101" Or tpAutoTestNumber = "102" Or tpAutoTestNumber = "103" Or tpAutoTestNumber = "106" Then
                 PrintDrawNew(True)
             Else
                 PrintDrawOld(True)

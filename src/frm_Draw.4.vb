@@ -741,9 +741,8 @@ Partial Public Class frm_Draw
         End If
 
         If tpAutoTest Then
-            ' InStr looks for tpAutoTestNumber inside "106", so a number that is part of it, such
-            ' as "10" or "6", also selects PrintDrawNew.
-            If InStr("106", tpAutoTestNumber) > 0 Then
+            ' Only test number "106" itself selects PrintDrawNew.
+            If tpAutoTestNumber = "106" Then
                 PrintDrawNew(False)
             Else
                 PrintDrawOld(False)

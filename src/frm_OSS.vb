@@ -388,9 +388,8 @@ Partial Public Class frm_OSS
         FirstTimeLoad = False
 
         If tpAutoTest = True Then
-            ' InStr is true for any test number found inside "871", such as "87" or "1", not only
-            ' "871" itself.
-            If InStr("871", tpAutoTestNumber, CompareMethod.Binary) > 0 Then
+            ' Only test number "871" itself uses the new print format.
+            If tpAutoTestNumber = "871" Then
                 UseNewVersion3PrintFormat = True
             End If
         End If

@@ -158,9 +158,9 @@ Partial Public Class frm_TPI
         'Real main button that also offers a test with the "new" version of this print module:
 
         If tpAutoTest Then
-            ' The new layout runs only in auto-test mode when InStr finds tpAutoTestNumber inside
-            ' the text "106". All other runs, including normal use, get PrintPDFLongOld.
-            If InStr("106", tpAutoTestNumber) > 0 Then
+            ' The new layout runs only in auto-test mode for test number "106". All other runs,
+            ' including normal use, get PrintPDFLongOld.
+            If tpAutoTestNumber = "106" Then
                 PrintPDFLongNew()
             Else
                 PrintPDFLongOld()
