@@ -182,6 +182,7 @@ Partial Public Class frm_OSS
                     pg_Line3Offset = 3
                 Else
                     MsgBox("Invalid number of lines!")
+                    Exit Sub
                 End If
                 Dim PaperHeaderFont As New XFont(spPaperFontName, pg_HeaderFontSize, XFontStyleEx.BoldItalic)
                 Dim EventNameFont As New XFont(spPaperFontName, pg_LineFontSize, XFontStyleEx.BoldItalic)
