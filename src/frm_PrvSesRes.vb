@@ -34,6 +34,7 @@ Public Class frm_PrvSesRes
         ' Sets the row count; when it is zero, no rows are created.
         numTPIs = M3b.Comp.OssNumTPI(wrkSessionNumber)
         CreateDynamicControls()
+        ConfigureUpDownButtons()
     End Sub
     Private Sub CreateDynamicControls()
         ' ReDim gives indices 0 to numTPIs, and rows use 1 to numTPIs, so index 0 stays empty to
