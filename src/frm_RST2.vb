@@ -55,7 +55,7 @@ Public Class frm_RST2
             .BackColor = Me.BackColor
             .BorderStyle = BorderStyle.None
             .Location = New Point(TextBox_Left, TextBox_Top)
-            .Text = "Mark the files that you intend to restore. Then click OK." + vbCrLf + vbCrLf + "To cancel the changes you did press Cancel."
+            .Text = txtF48T111 + vbCrLf + vbCrLf + txtF48T112
         End With
         TextBox_Top = TextBox_Top + tbox_Info.Height + 20
         '--- set the Statistics text box position ---
@@ -195,7 +195,7 @@ Public Class frm_RST2
         Me.Text = txtF48T101                ' Caption
         lbl_Heading.Text = txtF48T102        ' Heading of the screen
         tbox_Info.Text = txtF48T111
-        tbox_Info.Text = txtF48T112
+        tbox_Info.Text = tbox_Info.Text + vbCrLf + vbCrLf + txtF48T112
         btn_OK.Text = txtComT010             ' Finish restore
         btn_Cancel.Text = txtComT011         ' Cancel restore
         btn_SelectAll.Text = txtF48T121      ' Mark all files for restore
