@@ -370,7 +370,7 @@ Partial Public Class frm_Race
             End If
         End If
 
-        If UserResponce <> System.Windows.Forms.DialogResult.None Then
+        If UserResponce = System.Windows.Forms.DialogResult.None Then
             '********************************
             '*    Save-Confirm-Box Controlls   *
             '********************************
