@@ -232,7 +232,7 @@ Partial Public Class frm_Race
             rbtn_Swap_ExecuteCode2 = False
             rbtn_ReverseOrder_ExecuteCode2 = True
             ProcessUserInputReverse()
-            rbtn_Swap_ExecuteCode2 = True
+            rbtn_ReverseOrder_ExecuteCode2 = False
         End If
 
         ' Setting this True means the next arrow-key press on these buttons shows the arrow-key
@@ -285,7 +285,7 @@ Partial Public Class frm_Race
                 rbtn_Swap_ExecuteCode2 = False
                 rbtn_ReverseOrder_ExecuteCode2 = True
                 ProcessUserInputReverse()
-                rbtn_Swap_ExecuteCode2 = True
+                rbtn_ReverseOrder_ExecuteCode2 = False
             End If
 
             rbtnArrowPressedMsg = True
@@ -1302,6 +1302,20 @@ Partial Public Class frm_Race
             ' restored below without any dialog.
             PreFormsClosedMsg()
             UserResponce = DialogResult.Cancel
+        End If
+
+        '-------------------------------------------------------------------------------------------------------------
+        '(F07b) Check Competition FileSaved Status 
+        '-------------------------------------------------------------------------------------------------------------
+        If UserResponce <> DialogResult.Cancel Then
+            If Comp.FormIsSaved(5) Then
+                ResultsOSSSaved = True
+                Comment(5) = "Bringing forward updates to the Online Score Sheets is currently not supported."
+            End If
+
+            If ChangesToOnlineScoreSheets Or ResultsOSSSaved Then
+                StartListOpen = True
+            End If
         End If
 
         '-------------------------------------------------------------------------------------------------------------
