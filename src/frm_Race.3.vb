@@ -215,6 +215,7 @@ Partial Public Class frm_Race
         ' A click on the mode that is already stored changes nothing, so no confirmation or file
         ' write happens.
         If RadioTagValue = Comp.UseSwapRacesInEvenHeats Then Exit Sub
+        chbox_UseSwapRacesInEvenHeats_ExecuteCode2 = False
 
         '+++3AAe+++ Peform Special Actions
 
@@ -271,6 +272,7 @@ Partial Public Class frm_Race
             If RadioTagValue = Comp.UseSwapRacesInEvenHeats Then
                 Exit Sub
             End If
+            chbox_UseSwapRacesInEvenHeats_ExecuteCode2 = False
 
             '+++3Ag+++ Peform Special Actions
 

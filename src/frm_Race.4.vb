@@ -832,6 +832,7 @@ Partial Public Class frm_Race
         Dim ControlIndex As Integer = CInt(NameArray(0))
 
         chbox_SwapRacesInEvenHeats_ExecuteCode2(ControlIndex) = True
+        chbox_UseSwapRacesInEvenHeats_ExecuteCode2 = False
 
     End Sub
     Private Sub Handler_chbox_SwapRacesInEvenHeats_CheckedChanged(Sender As Object, e As EventArgs)
