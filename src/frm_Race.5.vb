@@ -285,9 +285,12 @@ Partial Public Class frm_Race
             Linestr = ""
             ' With no tie-break races the loop does not run and an empty line is written.
             For k = 1 To Comp.NumTBRaces
-                If Comp.Type = "Ind" Then Linestr = Replace(cbox_TieBreakRace(k).Text, "Ind", "TPI_I")
-                If Comp.Type = "Pair" Then Linestr = Replace(cbox_TieBreakRace(k).Text, "Pair", "TPI_P")
-                If Comp.Type = "Team" Then Linestr = Replace(cbox_TieBreakRace(k).Text, "Team", "TPI_T")
+                ' Earlier tie-break races are padded to 30 characters, as in the race rows; the last
+                ' is not, so one tie-break race gives the same line as before.
+                Linestr = Linestr.PadRight(30 * (k - 1), " "c)
+                If Comp.Type = "Ind" Then Linestr = Linestr & Replace(cbox_TieBreakRace(k).Text, "Ind", "TPI_I")
+                If Comp.Type = "Pair" Then Linestr = Linestr & Replace(cbox_TieBreakRace(k).Text, "Pair", "TPI_P")
+                If Comp.Type = "Team" Then Linestr = Linestr & Replace(cbox_TieBreakRace(k).Text, "Team", "TPI_T")
             Next
             FileWriter.WriteLine(Linestr)
             FileWriter.WriteLine()
