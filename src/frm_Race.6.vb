@@ -133,6 +133,7 @@ Partial Public Class frm_Race
 
         sr = File.OpenText(spRacesFolder &
                             "Races_" & Comp.Type & "_" & RaceType & ".dat")
+        Try
         ' The first line of the file is skipped. The second line holds the number of race names
         ' that follow.
         aLine = sr.ReadLine
@@ -142,7 +143,9 @@ Partial Public Class frm_Race
         For n = 1 To RaceCount
             RaceArray(n) = sr.ReadLine
         Next
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
 
         For s = 1 To Comp.NumSessions + Comp.NumSemiFinals + Comp.NumFinals
@@ -323,7 +326,7 @@ Partial Public Class frm_Race
                 For l = 1 To spNumPrintLanguages
                     ReadAllRaces("Races_" & CompType & "_PL_" & PL(l).LanguageName & ".dat", tempPLRaces, DoNotSort)
                     If tempPLRaces.Length <> NumDRaces Then Compatible = False
-                    For i = 1 To NumDRaces - 1
+                    For i = 1 To Math.Min(NumDRaces, tempPLRaces.Length) - 1
                         RT.PrintLanguage(l, i) = tempPLRaces(i)
                     Next
                 Next
