@@ -80,10 +80,12 @@ Partial Public Class frm_Race
                     Next
                 Case DialogResult.Cancel
                     ' Cancel leaves before any document is created.
+                    fMLP.Dispose()
                     Exit Sub
                 Case Else
                     MsgBox("Invalid return from frm_MLP")
             End Select
+            fMLP.Dispose()
 
             ' xRTPL(0) holds the base race file and xRTPL(l) the file for print language l. These
             ' are read only on the multi-language path.
@@ -499,10 +501,11 @@ Partial Public Class frm_Race
                     Case 1
                         TBText = PL(lgu).RL_TieBreak & ": " & MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(1).Text)
                     Case 2
-                        TBText = "Tie-Break Races: " & cbox_TieBreakRace(1).Text & " (sessions),  " & cbox_TieBreakRace(2).Text & " (finals)"
+                        TBText = PL(lgu).RL_TieBreak & ": " & MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(1).Text) & " (" & PL(lgu).RL_Session & "),  " & MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(2).Text) & " (" & PL(lgu).RL_Final & ")"
                     Case 3
-                        TBText = "TB Races: " & cbox_TieBreakRace(1).Text & " (sessions),  " & cbox_TieBreakRace(2).Text & " (SF),  " &
-                                 cbox_TieBreakRace(3).Text & " (finals)"
+                        ' A print language file holds no semi-final word, so the semi-final keeps "SF".
+                        TBText = PL(lgu).RL_TieBreak & ": " & MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(1).Text) & " (" & PL(lgu).RL_Session & "),  " & MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(2).Text) & " (SF),  " &
+                                 MLPRaceName(lgu, xRTPL, cbox_TieBreakRace(3).Text) & " (" & PL(lgu).RL_Final & ")"
                 End Select
                 ' The tie-break line is anchored to the bottom margin, not to SpaceHCounter. It
                 ' therefore sits at the same height however many races were printed above it.
