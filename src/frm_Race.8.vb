@@ -85,7 +85,11 @@ Partial Public Class frm_Race
             End If
         Next
 
-        r = xRTPL(PlguIndex).Race(c)
+        If c > aEnd Then
+            r = ""
+        Else
+            r = xRTPL(PlguIndex).Race(c)
+        End If
         ' An empty entry at that position prints as "--- not found ---" rather than as an empty
         ' line.
         If r = "" Then
