@@ -325,6 +325,12 @@ Partial Public Class frm_Race
                 tmpRowText = TmpText
                 NumWordsInRow = 0
                 TmpText = ""
+            Else
+                ' a single word wider than the row takes a row of its own.
+                NumRows = NumRows + 1
+                tmpRowText = TmpText
+                NumWordsInRow = 0
+                TmpText = ""
             End If
         Next
         'Now we have counted the rows needed for all words.
