@@ -407,9 +407,10 @@ Partial Public Class frm_Race
 
 #Region "Save & Read Races to .dat file----------------------------------------------------------------------------------------------------------------------"
     Private Sub btn_SaveRaceList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_SaveRaceList.Click
-        ' InputBox returns an empty string on Cancel, so Cancel still saves a file, named with
-        ' just the 13-character part and ".dat".
-        SaveRacesToFile(InputBox("Enter the name of this new Race List and press OK...", "Save Race List", "") & ".dat")
+        ' InputBox returns an empty string on Cancel, so an empty name saves nothing.
+        Dim RaceListName As String = InputBox("Enter the name of this new Race List and press OK...", "Save Race List", "")
+        If RaceListName = "" Then Exit Sub
+        SaveRacesToFile(RaceListName & ".dat")
         ' The list is read again so the new file appears in the combo box at once.
         Read_All_Stored_RaceList_Names()            ' # 27.4.2012
     End Sub
@@ -731,7 +732,7 @@ Partial Public Class frm_Race
         'Error or Wornings
         If Comp.NumFinals = 2 Then
             'Compares the number of heats in the two finals
-            If NumRaces(Comp.NumSessions + 1) <> NumRaces(Comp.NumSessions + 2) Then EvenRaces = False
+            If NumRaces(Comp.NumSessions + Comp.NumSemiFinals + 1) <> NumRaces(Comp.NumSessions + Comp.NumSemiFinals + 2) Then EvenRaces = False
         End If
     End Function
     ''' <summary>
