@@ -181,9 +181,13 @@ Public Class frm_SaveConfirm1b
 
         Dim msg_OK As DialogResult
 
-        ' This prompt is shown for every action type, including those where this button is
+        ' This prompt is not shown for action types 2 and 3, where this button is
         ' labelled Save. Button2 is the default, so pressing Enter answers No.
-        msg_OK = MessageBox.Show("Please confirm that you also intend to delete the current Draw.", "Delete the Draw", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        If wrk_ActionType = 2 Or wrk_ActionType = 3 Then
+            msg_OK = Windows.Forms.DialogResult.Yes
+        Else
+            msg_OK = MessageBox.Show("Please confirm that you also intend to delete the current Draw.", "Delete the Draw", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+        End If
 
         ' Answering No leaves the dialog open with no result set, so the user can still choose
         ' another button.
