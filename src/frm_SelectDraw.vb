@@ -420,7 +420,7 @@ Public Class frm_SelectDraw
                 savedLine = savedLine.Substring(forwardSlashPosition + 2)
                 forwardSlashPosition = savedLine.IndexOf("/")
                 session2RepeatsTxt = savedLine.Substring(0, forwardSlashPosition - 1)
-                If CInt(session1RepeatsTxt) > 0 Then theLine &= ". "
+                theLine &= ". "
 
                 If CInt(session2RepeatsTxt) = 0 Then
                     theLine &= "No " & spCompTypeTextM & " ride against each other 3 times"
@@ -433,7 +433,7 @@ Public Class frm_SelectDraw
                     savedLine = savedLine.Substring(forwardSlashPosition + 2)
                     forwardSlashPosition = savedLine.IndexOf(")")
                     session3RepeatsTxt = savedLine.Substring(0, forwardSlashPosition)
-                    If CInt(session1RepeatsTxt) > 0 Or CInt(session2RepeatsTxt) > 0 Then theLine &= ". "
+                    theLine &= ". "
 
                     If CInt(session3RepeatsTxt) = 0 Then
                         theLine &= "No " & spCompTypeTextM & " ride against each other 4 times"
@@ -506,7 +506,7 @@ Public Class frm_SelectDraw
                 savedLine = savedLine.Substring(forwardSlashPosition + 2)
                 forwardSlashPosition = savedLine.IndexOf("/")
                 session2RepeatsTxt = savedLine.Substring(0, forwardSlashPosition - 1)
-                If CInt(session1RepeatsTxt) > 0 Then theLine &= ". "
+                theLine &= ". "
 
                 If CInt(session2RepeatsTxt) = 0 Then
                     theLine &= "No " & spCompTypeTextM & " ride in an easy heat 3 times"
@@ -519,7 +519,7 @@ Public Class frm_SelectDraw
                     savedLine = savedLine.Substring(forwardSlashPosition + 2)
                     forwardSlashPosition = savedLine.IndexOf(")")
                     session3RepeatsTxt = savedLine.Substring(0, forwardSlashPosition)
-                    If CInt(session1RepeatsTxt) > 0 Or CInt(session2RepeatsTxt) > 0 Then theLine &= ". "
+                    theLine &= ". "
 
                     If CInt(session3RepeatsTxt) = 0 Then
                         theLine &= "No " & spCompTypeTextM & " ride in an easy heat 4 times"
