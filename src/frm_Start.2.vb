@@ -75,6 +75,7 @@ Partial Public Class frm_Start
                     NewDate = OldName(7)
                 Case Else
                     MsgBox("Error! Unknown file format (Sub VerifyCompFileNames)")
+                    Continue For
             End Select
 
             'We need to verity Competition Name
