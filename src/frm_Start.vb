@@ -19,8 +19,8 @@ Partial Public Class frm_Start
         'This sub works in the backgraund and hence will not stop the rest of the code from executing.
         Dim lpsNewRacesFile As String
 
-        ' The flag stays True for the whole run and is cleared only by the last statement of this
-        ' sub.
+        ' The flag stays True for the whole run and is cleared by the Finally at the end of this
+        ' sub, also when the update fails.
         AutoUpdateOfImgaRacesInProgress = True 'Publish that program is in the process of updating Imga races
 
         Dim downloadOK As Boolean = False 'assume that the attempt to download the file fails until proven otherwise
@@ -67,6 +67,7 @@ Partial Public Class frm_Start
         End Try
 
         Dim lfNewImgaRacesCounted As Boolean = False 'Used to indicate if we should continue and updade files.
+        Try
 
         If downloadOK Then
             'New IMGA Races file should now be downloaded. Next look if there are actually any new races added there.
@@ -579,7 +580,9 @@ Partial Public Class frm_Start
 
         End If
 
-        AutoUpdateOfImgaRacesInProgress = False 'Publish that this function has worked out its part of the program and is ready to make a new update again
+        Finally
+            AutoUpdateOfImgaRacesInProgress = False 'Publish that this function has worked out its part of the program and is ready to make a new update again
+        End Try
 
     End Sub
 
