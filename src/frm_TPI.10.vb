@@ -270,6 +270,9 @@ Partial Public Class frm_TPI
                     NumPerRow = NumPerRow + 1
                     b = b + MaxWidth + m
                 Loop
+                If b > w AndAlso NumPerRow > 1 Then
+                    NumPerRow = NumPerRow - 1
+                End If
                 If NumPerRow = 0 Then
                     Exit Sub
                 End If
@@ -577,6 +580,7 @@ Partial Public Class frm_TPI
 
                 XImg = XImage.FromFile(spNationalFlagsFolder & tfn1)
                 gfx(CurPage).DrawImage(XImg, tx, x + 3, w, h)
+                XImg.Dispose()
                 ' The frame sits one point outside the 20 by 12 flag on every side.
                 Box = New XRect(tx - 1, x + 3 - 1, w + 2, h + 2)
                 gfx(CurPage).DrawRectangle(myPen, Box)
