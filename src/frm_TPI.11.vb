@@ -199,9 +199,9 @@ Partial Public Class frm_TPI
         lnTextFontM = 16
         lnTextFontS = 12
 
-        ' The three XFont objects are built here from the 20/16/12 sizes. The per-type font values
-        ' set below change only the spacing arithmetic that adds lnTextFontL and lnTextFontS, not
-        ' the fonts actually drawn.
+        ' The three XFont objects are built here from the 20/16/12 sizes. For pairs and teams the
+        ' per-type font values set below change only the spacing arithmetic that adds lnTextFontL
+        ' and lnTextFontS, not the fonts actually drawn; individual riders rebuild the fonts.
         laPdfDoc = New PdfSharp.Pdf.PdfDocument
         laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontL, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
         laFontM = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontM, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
@@ -233,6 +233,9 @@ Partial Public Class frm_TPI
                         lnLineSpacing = 4
                         lnRiderIndent = 0
                 End Select
+                laFont = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontL, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+                laFontM = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontM, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
+                laFontS = New PdfSharp.Drawing.XFont(spPaperFontName, lnTextFontS, PdfSharp.Drawing.XFontStyleEx.BoldItalic)
 
                 For lnTPI = 1 To Comp.TotNumTPIs
                     ' A page holds 14 riders. Each entry takes lnLineHeight + lnTextFontL +
