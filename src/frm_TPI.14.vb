@@ -640,7 +640,7 @@ Partial Public Class frm_TPI
         pnl2_Parents.Height = tbox2_ParentEmail(Comp.NumRidersInUnit).Location.Y + tbox2_ParentEmail(Comp.NumRidersInUnit).Height + 5
 
         'Adjust label location
-        lbl2_Parents.Location = New System.Drawing.Point(lbl2_Parents.Location.X, tbox2_ParentName(Comp.NumRidersInUnit).Location.Y + tbox2_ParentName(Comp.NumRidersInUnit).Height - lbl2_Parents.Height)
+        lbl2_Parents.Location = New System.Drawing.Point(lbl2_Parents.Location.X, tbox2_ParentName(1).Location.Y + tbox2_ParentName(1).Height - lbl2_Parents.Height)
 
         pnl2_Parents.Visible = False
 
