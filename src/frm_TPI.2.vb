@@ -451,6 +451,7 @@ Partial Public Class frm_TPI
                     Dim myform As New frm_TPI_RW()
 
                     myform.ShowDialog()
+                    myform.Dispose()
 
                 End If
                 If Messages(1) <> "" Then MsgBox("The following Folders where found in the Registration Form Input folder: " & vbCrLf & Messages(1))
