@@ -35,7 +35,7 @@ Partial Public Class frm_TPI
                 wksRF = .Worksheets("Individual")
 
                 If IsRegForm(wksRF.Name, CStr(wksRF.Cells("A2").Value)) Then
-                    If Not wksRF.Name = "Individual" And _
+                    If Not wksRF.Name = "Individual" Or _
                         Not CStr(wksRF.Cells("A2").Value) = "Ind" Then
                         WrongCompType = True
                     End If
