@@ -29,11 +29,11 @@ Partial Public Class frm_TPI
             ' A workbook without a sheet named Team ends in the Catch, which sets ReadError.
             ws = ef.Worksheets.Item("Team")
 
-            ' WrongCompType is set only when neither the sheet name nor cell A2 reads "Team". A
+            ' WrongCompType is set when either the sheet name or cell A2 does not read "Team". A
             ' False result from IsRegForm sets ReadError instead.
             If IsRegForm(ws.Name, CStr(ws.Cells.Item("A2").Value)) Then
                 'Check that competition type in file matches requirement for this module
-                If ws.Name <> "Team" And CStr(ws.Cells.Item("A2").Value) <> "Team" Then
+                If ws.Name <> "Team" Or CStr(ws.Cells.Item("A2").Value) <> "Team" Then
                     'this is not the file we are looking for
                     WrongCompType = True
                 End If

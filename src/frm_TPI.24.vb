@@ -699,10 +699,9 @@ Partial Public Class frm_TPI
 
             ' A file that fails IsRegForm is a read error, and no type check is made for it.
             If IsRegForm(xlWSUnit.Name, CStr(xlWSUnit.Cells("A2").Value)) Then
-                ' This is a wrong type only when both the sheet name and cell A2 differ from
-                ' M3b.Comp.Type. Since the sheet is always "Pair", a Pair competition never fails
-                ' this check.
-                If xlWSUnit.Name <> M3b.Comp.Type And CStr(xlWSUnit.Cells("A2").Value) <> M3b.Comp.Type Then
+                ' This is a wrong type when either the sheet name or cell A2 differs from
+                ' M3b.Comp.Type.
+                If xlWSUnit.Name <> M3b.Comp.Type Or CStr(xlWSUnit.Cells("A2").Value) <> M3b.Comp.Type Then
                     WrongCompType = True
                     MsgBox("WrongCompType")
                 End If
