@@ -72,6 +72,7 @@ Partial Public Class frm_TPI
             Next
             Dim AddOneUnitForm As New frm_TPIa(TPI_Info, ItemIDs)
             Form_ReponseFromUser = AddOneUnitForm.ShowDialog()
+            AddOneUnitForm.Dispose()
             If Form_ReponseFromUser = Windows.Forms.DialogResult.OK Then
                 ' TPI_Info(2) is only read after OK. On Cancel, NewName stays Nothing and the
                 ' update block below is skipped.
@@ -514,6 +515,7 @@ Partial Public Class frm_TPI
                     Comp.ClearAllRiderStartNumbers()
                     PopulateIndPairTeam(Comp.UnitIdFromIndex(lcCurrentlyDisplayedTPI, 1))
                 End If
+                NumberConfForm.Dispose()
 
             Else '  i.e chbox_UseStartNumbers.Checked = False
                 ' Setting Checked to False when it is already False raises no event.
@@ -551,7 +553,6 @@ Partial Public Class frm_TPI
         End If
 
         VerifyUnitNamesIntegrity()
-        btn_TpiNum(lcCurrentlyDisplayedTPI).Focus()
         If Comp.TotNumTPIs() > 0 Then
             btn_TpiNum(lcCurrentlyDisplayedTPI).Focus()
         Else
@@ -665,7 +666,11 @@ Partial Public Class frm_TPI
         End If
 
         VerifyUnitNamesIntegrity()
-        btn_TpiNum(lcCurrentlyDisplayedTPI).Focus()
+        If Comp.TotNumTPIs() > 0 Then
+            btn_TpiNum(lcCurrentlyDisplayedTPI).Focus()
+        Else
+            lbl_Heading.Focus()
+        End If
     End Sub
 
     Private Sub btn_ReconfigureStartNumbersOLD_Click(sender As System.Object, e As System.EventArgs)
@@ -838,9 +843,12 @@ Partial Public Class frm_TPI
                         Yes = MessageBox.Show(MsgStr1 & MsgStr2 & MsgStr3, Hding, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
                         If (Yes = Windows.Forms.DialogResult.Yes) Then
                             For Each TpiId As String In FlagBasedOnName
-                                ' Only rider 1's nationality is overwritten with the entry name.
-                                ' For pairs, rider 2 keeps its old value.
+                                ' Rider 1's nationality is overwritten with the entry name.
+                                ' For pairs, rider 2 is overwritten only when it has no flag.
                                 Comp.Nationality(TpiId, 1) = Comp.UnitName(TpiId)
+                                If (Comp.Type = "Pair") AndAlso String.IsNullOrEmpty(Flag.FileName(Comp.Nationality(TpiId, 2))) Then
+                                    Comp.Nationality(TpiId, 2) = Comp.UnitName(TpiId)
+                                End If
                             Next
                         End If
                         PopulateIndPairTeam(Comp.UnitIdFromIndex(lcCurrentlyDisplayedTPI, 1))
