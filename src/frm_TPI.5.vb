@@ -483,7 +483,10 @@ Partial Public Class frm_TPI
 
 #Region " Common check code "
 
-        PreFormsClosed(1) ' Forms closed other than the form(x) you are working on
+        If PreFormsClosed(1) Then ' Forms closed other than the form(x) you are working on
+            PreFormsClosedMsg()
+            sp_UserResponce = Windows.Forms.DialogResult.Cancel
+        End If
 
 #End Region
 
@@ -835,7 +838,10 @@ Partial Public Class frm_TPI
 
 #Region " Common check code "
 
-        PreFormsClosed(1) ' Forms closed other than the form(x) you are working on
+        If PreFormsClosed(1) Then ' Forms closed other than the form(x) you are working on
+            PreFormsClosedMsg()
+            sp_UserResponce = Windows.Forms.DialogResult.Cancel
+        End If
 
 #End Region
 
