@@ -92,9 +92,11 @@ Partial Public Class frm_TPI
         Dim frm05ArgIn_Id As Integer = cX
         Dim frm05ArgIn_MaxNum As Integer = Comp.TotNumTPIs()
 
-        Dim frm05 As New frm_MoveTPI(frm05ArgIn_Parm1, frm05ArgIn_Parm2, frm05ArgIn_Id, frm05ArgIn_MaxNum)
-        DialogResult = frm05.ShowDialog()
-        frm05.Dispose()
+        If DialogResult <> Windows.Forms.DialogResult.Cancel Then
+            Dim frm05 As New frm_MoveTPI(frm05ArgIn_Parm1, frm05ArgIn_Parm2, frm05ArgIn_Id, frm05ArgIn_MaxNum)
+            DialogResult = frm05.ShowDialog()
+            frm05.Dispose()
+        End If
 
         ' None is accepted here alongside OK, so the confirmation steps run even when no dialog
         ' result was produced.
@@ -276,6 +278,7 @@ Partial Public Class frm_TPI
             If DialogResult = Windows.Forms.DialogResult.OK Then
                 lcNewUnitName = frm06ArgIn_Parm1(2)
             End If
+            frm06.Dispose()
         End If
 
         If DialogResult <> Windows.Forms.DialogResult.Cancel Then
@@ -411,6 +414,7 @@ Partial Public Class frm_TPI
             If DialogResult = Windows.Forms.DialogResult.OK Then
                 lcNewUnitName = frm06ArgIn_Parm1(2)
             End If
+            frm06.Dispose()
         End If
 
         ' When FormIsSaved(4) holds, the draw is marked changed, and the old ID and new name are
