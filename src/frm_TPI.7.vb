@@ -30,7 +30,7 @@ Partial Public Class frm_TPI
             End If
 
             ' Each list button's Name holds its entry index as digits. A non-numeric Name throws
-            ' here and the Catch below swallows it.
+            ' here and the Catch below reports it.
             xn = CType(CType(Sender, System.Windows.Forms.Button).Name, System.Int32)
             ' The flag stays True only while the unit's fields are being filled in.
             LoadingNewUnitInProgres = True
@@ -45,6 +45,8 @@ Partial Public Class frm_TPI
             DumpSnapShotFormInfo("DisplayNew")
 
         Catch ex As Exception
+            LoadingNewUnitInProgres = False
+            MsgBox("Error displaying entry: " & ex.Message)
         End Try
     End Sub
 
@@ -155,7 +157,7 @@ Partial Public Class frm_TPI
         Dim xMinNumLines As Integer
 
         ' This only warns. Execution continues into the branches below.
-        If ChangeType <> "Delete" And ChangeType <> "Add" Then
+        If ChangeType <> "Delete" And ChangeType <> "Add" And ChangeType <> "Rename" And ChangeType <> "AddFlags" Then
             MsgBox("Internal Error, Invalied ChangeType = " & ChangeType)
         End If
 
