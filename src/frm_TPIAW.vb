@@ -875,8 +875,9 @@ Partial Public Class frm_TPI
         Me.pnl2_AddInfo.Width = Me.tbox2_AddInfo.Location.X + Me.tbox2_AddInfo.Width + 5
         Me.pnl2_AddInfo.Height = Me.tbox2_AddInfo.Location.Y + Me.tbox2_AddInfo.Height + 5
 
-        ' The caption goes to a fixed Y of 15 instead of being lined up with a box.
-        Me.lbl2_AddInfo.Location = New Point(Me.lbl2_AddInfo.Location.X, 15)
+        ' The two-line caption has its bottom lined up with the bottom of the box, so it stays
+        ' inside the panel.
+        Me.lbl2_AddInfo.Location = New Point(Me.lbl2_AddInfo.Location.X, Me.tbox2_AddInfo.Location.Y + Me.tbox2_AddInfo.Height - Me.lbl2_AddInfo.Height)
         Me.pnl2_AddInfo.Visible = False
         '****************************************************************
         'Section:[NationalFlag]
