@@ -65,7 +65,7 @@ Public Class frm_TPIa
 
         ' The search starts at 1, so index 0 of the current names is never compared.
         For i = 1 To wrk_AllCurrentTPIs.GetUpperBound(0)
-            If LTrim(RTrim(tbox_TPI.Text)) = wrk_AllCurrentTPIs(i) Then
+            If wrk_Parameter(1) <> "Delete" And LTrim(RTrim(tbox_TPI.Text)) = wrk_AllCurrentTPIs(i) Then
                 Dim caption As String = "New Name is not Unique"
                 Dim msg1 As String = "The new Name must be unique." + ControlChars.CrLf + ControlChars.CrLf
                 Dim msg2 As String = "Please enter an unique name or press Cancel."
@@ -74,9 +74,8 @@ Public Class frm_TPIa
             End If
         Next
 
-        ' The text goes back as typed, outer spaces included, although the checks above used the
-        ' trimmed text.
-        wrk_Parameter(2) = tbox_TPI.Text
+        ' The text goes back trimmed, the same text the checks above used.
+        wrk_Parameter(2) = LTrim(RTrim(tbox_TPI.Text))
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
     End Sub
 
