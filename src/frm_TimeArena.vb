@@ -422,7 +422,7 @@ Public Class frm_TimeArena
         ReDim mPrevDate2(M3b.Comp.TotNumSessions, M3b.Comp.MaxUsedHeats)
         For s = 1 To M3b.Comp.TotNumSessions Step 1
             For h = 1 To M3b.Comp.OssNumHeats(s) Step 1
-                mPrevDate2(s, h) = dtp_StartDateTime(s, h).Value
+                mPrevDate2(s, h) = wrk_HeatStartTime(s, h)
             Next h
         Next s
         '
@@ -787,6 +787,7 @@ Public Class frm_TimeArena
                 ElseIf GloballyUpdateThisStartTime(s, h) Then
                     dtp_StartDateTime(s, h).Value = dtp_DefaultStartTime.Value
                 End If
+                mPrevDate2(s, h) = dtp_StartDateTime(s, h).Value
             Next h
         Next s
 
@@ -1240,6 +1241,7 @@ Public Class frm_TimeArena
         Dim blackPen As New Pen(Color.Blue, 2)
         ' Draw lines between original points to screen.
         e.Graphics.DrawLines(blackPen, myPoints1)
+        blackPen.Dispose()
 
 
         For s = 1 To M3b.Comp.TotNumSessions Step 1
@@ -1276,6 +1278,7 @@ Public Class frm_TimeArena
                 Dim blackPen2 As New Pen(Color.Blue, 2)
                 ' Draw lines between original points to screen.
                 e.Graphics.DrawLines(blackPen2, myPoints2)
+                blackPen2.Dispose()
             Next h
         Next s
 
