@@ -246,9 +246,9 @@ Public Class frm_UKread
         'sjekk at alle bokser er letters
         For I = 1 To NumBoxes
             If cbox_ColunmLetter(I).Visible Then    'er cbox aktiv/visible
-                ' Char.IsLetter also accepts lowercase and non-Latin letters. The text is passed
+                ' Only A to Z, in either case, is accepted. The text is passed
                 ' back as typed.
-                If Not Char.IsLetter(CType(cbox_ColunmLetter(I).Text, Char)) Then   'ikke en bokstav
+                If "ABCDEFGHIJKLMNOPQRSTUVWXYZ".IndexOf(CType(UCase(cbox_ColunmLetter(I).Text), Char)) < 0 Then   'ikke en bokstav
                     prompttemp = "Column identifier for Info Type <" & chbox_DataType(I).Text & "> is not a letter." & vbNewLine & vbNewLine
 
                     prompt = prompttemp & line1 & line2
