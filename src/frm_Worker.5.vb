@@ -404,9 +404,8 @@ Partial Public Class frm_Worker
         '                                           'column
 
         For sesIndex = spFirstSession To Comp.NumSessions
-            ' Every session uses the heat count of spFirstSession for its loop, while the wrap
-            ' below uses the count of session 1.
-            For heatIndex_2 = spFirstHeat To wwNumHeats(spFirstSession)
+            ' Every session uses its own heat count for its loop and for the wrap below.
+            For heatIndex_2 = spFirstHeat To wwNumHeats(sesIndex)
                 'Determine which is the first pool to display, keep in bounds.  heatIndex used to ensure that teams play
                 'at most one game in a session.  Other scheduling considerations may also be solved using heatIndex.
                 drawHeatIndex = heatIndex_2 + heatIndex
@@ -414,7 +413,7 @@ Partial Public Class frm_Worker
                 ' while heatIndex is between 0 and that count. For example, with 4 heats and
                 ' heatIndex 2, heats 1 to 4 show draw heats 3, 4, 1 and 2. A heatIndex of 0 shows
                 ' each heat's own draw.
-                If drawHeatIndex > wwNumHeats(1) Then drawHeatIndex = drawHeatIndex - wwNumHeats(1)         '4/15/2012
+                If drawHeatIndex > wwNumHeats(sesIndex) Then drawHeatIndex = drawHeatIndex - wwNumHeats(sesIndex)         '4/15/2012
 
                 'Find the information and display it in the text boxes.
                 If populationType = "Normal" Then
