@@ -66,32 +66,37 @@ Partial Public Class frm_Worker
                     If FormType = "AP" AndAlso Comp.ApLinesSes = "Double" Then rbtn_DoubleSes.Checked = True Else rbtn_DoubleSes.Checked = False
                     If FormType = "AP" AndAlso IsNumeric(Comp.ApLinesSes) Then cbox_NumLinesSes.Text = Comp.ApLinesSes Else cbox_NumLinesSes.SelectedIndex = -1
 
-                    If FormType = "AR" AndAlso Comp.ArLinesSes = "Normal" Then rbtn_NormalSes.Checked = True Else rbtn_NormalSes.Checked = False
-                    If FormType = "AR" AndAlso Comp.ArLinesSes = "Double" Then rbtn_DoubleSes.Checked = True Else rbtn_DoubleSes.Checked = False
-                    If FormType = "AR" AndAlso IsNumeric(Comp.ArLinesSes) Then cbox_NumLinesSes.Text = Comp.ArLinesSes Else cbox_NumLinesSes.SelectedIndex = -1
+                    If FormType = "AR" Then
+                        If Comp.ArLinesSes = "Normal" Then rbtn_NormalSes.Checked = True Else rbtn_NormalSes.Checked = False
+                        If Comp.ArLinesSes = "Double" Then rbtn_DoubleSes.Checked = True Else rbtn_DoubleSes.Checked = False
+                        If IsNumeric(Comp.ArLinesSes) Then cbox_NumLinesSes.Text = Comp.ArLinesSes Else cbox_NumLinesSes.SelectedIndex = -1
+                    End If
 
                 Case "cbox_NumLinesSF"
                     If FormType = "AP" AndAlso Comp.ApLinesSF = "Normal" Then rbtn_NormalSF.Checked = True Else rbtn_NormalSF.Checked = False
                     If FormType = "AP" AndAlso Comp.ApLinesSF = "Double" Then rbtn_DoubleSF.Checked = True Else rbtn_DoubleSF.Checked = False
                     If FormType = "AP" AndAlso IsNumeric(Comp.ApLinesSF) Then cbox_NumLinesSF.Text = Comp.ApLinesSF Else cbox_NumLinesSF.SelectedIndex = -1
 
-                    If FormType = "AR" AndAlso Comp.ArLinesSF = "Normal" Then rbtn_NormalSF.Checked = True Else rbtn_NormalSF.Checked = False
-                    If FormType = "AR" AndAlso Comp.ArLinesSF = "Double" Then rbtn_DoubleSF.Checked = True Else rbtn_DoubleSF.Checked = False
-                    If FormType = "AR" AndAlso IsNumeric(Comp.ArLinesSF) Then cbox_NumLinesSF.Text = Comp.ArLinesSF Else cbox_NumLinesSF.SelectedIndex = -1
+                    If FormType = "AR" Then
+                        If Comp.ArLinesSF = "Normal" Then rbtn_NormalSF.Checked = True Else rbtn_NormalSF.Checked = False
+                        If Comp.ArLinesSF = "Double" Then rbtn_DoubleSF.Checked = True Else rbtn_DoubleSF.Checked = False
+                        If IsNumeric(Comp.ArLinesSF) Then cbox_NumLinesSF.Text = Comp.ArLinesSF Else cbox_NumLinesSF.SelectedIndex = -1
+                    End If
 
                 Case "cbox_NumLinesFin"
                     If FormType = "AP" AndAlso Comp.ApLinesFin = "Normal" Then rbtn_NormalFin.Checked = True Else rbtn_NormalFin.Checked = False
                     If FormType = "AP" AndAlso Comp.ApLinesFin = "Double" Then rbtn_DoubleFin.Checked = True Else rbtn_DoubleFin.Checked = False
                     If FormType = "AP" AndAlso IsNumeric(Comp.ApLinesFin) Then cbox_NumLinesFin.Text = Comp.ApLinesFin Else cbox_NumLinesFin.SelectedIndex = -1
 
-                    If FormType = "AR" AndAlso Comp.ArLinesFin = "Normal" Then rbtn_NormalFin.Checked = True Else rbtn_NormalFin.Checked = False
-                    If FormType = "AR" AndAlso Comp.ArLinesFin = "Double" Then rbtn_DoubleFin.Checked = True Else rbtn_DoubleFin.Checked = False
-                    If FormType = "AR" AndAlso IsNumeric(Comp.ArLinesFin) Then cbox_NumLinesFin.Text = Comp.ArLinesFin Else cbox_NumLinesFin.SelectedIndex = -1
+                    If FormType = "AR" Then
+                        If Comp.ArLinesFin = "Normal" Then rbtn_NormalFin.Checked = True Else rbtn_NormalFin.Checked = False
+                        If Comp.ArLinesFin = "Double" Then rbtn_DoubleFin.Checked = True Else rbtn_DoubleFin.Checked = False
+                        If IsNumeric(Comp.ArLinesFin) Then cbox_NumLinesFin.Text = Comp.ArLinesFin Else cbox_NumLinesFin.SelectedIndex = -1
+                    End If
 
                 Case Else : If tpAutoTest Then MsgBox("ERROR in cbox_NumLines_SelectedIndexChanged")
             End Select
 
-            cbox_NumLinesSes.SelectedIndex = -1
             DisableReset = False
         Else
             ' Reached only if the confirm dialog returns something other than OK or Cancel.
