@@ -125,7 +125,7 @@ Partial Public Class frm_Worker
 
         UserResponce = MessageBox.Show(MsgBoxStyle, MsgBoxTitle, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
-        If UserResponce = Windows.Forms.DialogResult.No Then
+        If UserResponce = Windows.Forms.DialogResult.Cancel Then
             Exit Sub
         End If
 
