@@ -234,6 +234,7 @@ NewFileName:
         Dim Line As Integer
         Dim Heat As Integer
         Dim RecWidth As Integer
+        Dim HeatBottom As Integer
 
         ' Every regular session is laid out with the heat count of the first session. Each
         ' semi-final and final group uses the heat count of its first member.
@@ -371,10 +372,11 @@ NewFileName:
 
                 ' With four sessions NumSessionsToPrint is 2, so only sessions 1 and 2 are printed
                 ' here.
+                HeatBottom = Hstart
                 For Session = 1 To NumSessionsToPrint
 
                     ' Each session in a heat restarts at the same row so the sessions sit side by
-                    ' side. The next heat starts one blank row below the last session printed in
+                    ' side. The next heat starts one blank row below the longest session printed in
                     ' this heat.
                     Vstart = Hstart
                     For Line = 1 To NumLines(Session, Heat)
@@ -385,9 +387,10 @@ NewFileName:
                         PrintOneUnit(gfx(PageNumber), tbox_Team(Session, Heat, Line).Text, Vstart, FontSpace, tmpColumnToPrintFrom(Session), TxtBrushD, TxtBrushH, TxtBrushV)
                         Vstart = Vstart + FontSpace
                     Next Line
+                    If Vstart > HeatBottom Then HeatBottom = Vstart
                 Next Session
 
-                Hstart = Vstart + FontSpace
+                Hstart = HeatBottom + FontSpace
                 If Heat < NumHeats Then
                     ' A new page is started when the next heat's heading (15) plus one 14-high row
                     ' per line of the first session no longer fits. Five lines need 15 + 70 = 85.
@@ -415,15 +418,17 @@ NewFileName:
                     PrintHeatHeading(gfx, TxtWidthHeat, objMyBrush, PageNumber, Hstart, "p2", Heat, NumSessionsToPrint, tmpColumnToPrintFrom(3), tmpColumnToPrintFrom(4), 0, TxtBrushD, TxtBrushH)
 
                     'we start with 3 because we here REPRINTING sesson 3 & 4 (at this POSTION i.e. on this page / col i.e. X-Axis)
+                    HeatBottom = Hstart
                     For Session = 3 To Comp.NumSessions
                         Vstart = Hstart
                         For Line = 1 To NumLines(Session, Heat)
                             PrintOneUnit(gfx(PageNumber), tbox_Team(Session, Heat, Line).Text, Vstart, FontSpace, tmpColumnToPrintFrom(Session), TxtBrushD, TxtBrushH, TxtBrushV)
                             Vstart = Vstart + FontSpace
                         Next Line
+                        If Vstart > HeatBottom Then HeatBottom = Vstart
                     Next Session
 
-                    Hstart = Vstart + FontSpace
+                    Hstart = HeatBottom + FontSpace
                     If Heat < NumHeats Then
                         If SpaceForNextHeat(Hstart, PageBottom, TxtWidthHeat, NumLines(spFirstSession, Heat + 1), FontSpace) = False Then
                             AddNewPage(objMyPdfDoc, CurPage, gfx, PaperWidth, PaperHeight, PageNumber)
@@ -466,9 +471,9 @@ NewFileName:
                         Next Line
                     Next Session
                     Hstart = Vstart + FontSpace
-                    If Heat > 1 Then
+                    If Heat < NumHeatsSemiFinal Then
                         'here we check if more room is available.
-                        If SpaceForNextHeat(Hstart, PageBottom, TxtWidthHeat, NumLines(Comp.FirstSemiFinal, Heat - 1), FontSpace) = False Then
+                        If SpaceForNextHeat(Hstart, PageBottom, TxtWidthHeat, NumLines(Comp.FirstSemiFinal, Heat + 1), FontSpace) = False Then
                             AddNewPage(objMyPdfDoc, CurPage, gfx, PaperWidth, PaperHeight, PageNumber)
                             DefinePaper2(CurPage, Orientation, PaperWidth(PageNumber), PaperHeight(PageNumber), Hstart, PageBottom)
                             Hstart = Hstart + RecHight
@@ -524,17 +529,19 @@ NewFileName:
                 For Heat = 1 To NumHeatsFinal
                     PrintHeatHeading(gfx, TxtWidthHeat, objMyBrush, PageNumber, Hstart, "p3", Heat, NumSessionsToPrint, tmpColumnToPrintFrom(Comp.FirstFinal), tmpColumnToPrintFrom(Comp.LastFinal), 0, TxtBrushD, TxtBrushH)
 
+                    HeatBottom = Hstart
                     For Session = Comp.FirstFinal To Comp.LastFinal
                         Vstart = Hstart
                         For Line = 1 To NumLines(Session, Heat)
                             PrintOneUnit(gfx(PageNumber), tbox_Team(Session, Heat, Line).Text, Vstart, FontSpace, tmpColumnToPrintFrom(Session), TxtBrushD, TxtBrushH, TxtBrushV)
                             Vstart = Vstart + FontSpace
                         Next Line
+                        If Vstart > HeatBottom Then HeatBottom = Vstart
                     Next Session
-                    Hstart = Vstart + FontSpace
-                    If Heat > 1 Then
+                    Hstart = HeatBottom + FontSpace
+                    If Heat < NumHeatsFinal Then
                         'here we check if more room is available
-                        If SpaceForNextHeat(Hstart, PageBottom, TxtWidthHeat, NumLines(Comp.FirstFinal, Heat - 1), FontSpace) = False Then
+                        If SpaceForNextHeat(Hstart, PageBottom, TxtWidthHeat, NumLines(Comp.FirstFinal, Heat + 1), FontSpace) = False Then
                             AddNewPage(objMyPdfDoc, CurPage, gfx, PaperWidth, PaperHeight, PageNumber)
                             DefinePaper2(CurPage, Orientation, PaperWidth(PageNumber), PaperHeight(PageNumber), Hstart, PageBottom)
                             Hstart = Hstart + RecHight
