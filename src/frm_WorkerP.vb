@@ -268,19 +268,22 @@ Public Class frm_WorkerP
             'Finish working with the SemiFinals
             '---------------------------------------
             cntHeats = 0                                                                    'Used to note the first final with more that zero lines.
-            ' h only advances past non-zero boxes, so the count stops at the first box set to 0.
-            ' For example, boxes 4, 6, 0, 5 give cntHeats = 2, and only the first two values are
-            ' stored.
+            ' Boxes set to 0 are skipped. For example, boxes 4, 6, 0, 5 give cntHeats = 3, and
+            ' the values 4, 6, 5 are stored.
             h = 1
             For i As Integer = 1 To NumHeats(1)                                             'Loop throiugh all heats
-                If CDbl(cbox_NofSemiFinalLines(h).Text) > 0 Then                            'If this final has more than zero lines then
+                If CDbl(cbox_NofSemiFinalLines(i).Text) > 0 Then                            'If this final has more than zero lines then
                     cntHeats += 1
                     h += 1
                 End If
             Next
 
-            For i As Integer = 1 To cntHeats
-                tmpNumLines(u, i) = CInt(cbox_NofSemiFinalLines(i).Text)                    'Add the number of lines to the array
+            h = 0
+            For i As Integer = 1 To NumHeats(1)
+                If CDbl(cbox_NofSemiFinalLines(i).Text) > 0 Then
+                    h += 1
+                    tmpNumLines(u, h) = CInt(cbox_NofSemiFinalLines(i).Text)                'Add the number of lines to the array
+                End If
             Next
 
             'Now put the number of Semi Final Heats into the counter
@@ -293,10 +296,10 @@ Public Class frm_WorkerP
         'Finish working with the Finals
         '-------------------------------
         cntHeats = 0                                                                        'Used to note the first final with more that zero lines.
-        ' Counts the leading run of non-zero final boxes, the same way as the semi-finals above.
+        ' Counts the non-zero final boxes, the same way as the semi-finals above.
         h = 1
         For i As Integer = 1 To NumHeats(1)                                                 'Loop through all heats
-            If CDbl(cbox_NofFinalLines(h).Text) > 0 Then                                    'If this final has more than zero lines then
+            If CDbl(cbox_NofFinalLines(i).Text) > 0 Then                                    'If this final has more than zero lines then
                 cntHeats += 1
                 h += 1
             End If
@@ -305,8 +308,12 @@ Public Class frm_WorkerP
         'Now put the number of Final Heats into the counter
         tmpNumHeats(u) = cntHeats
 
-        For i As Integer = 1 To cntHeats
-            tmpNumLines(u, i) = CInt(cbox_NofFinalLines(i).Text)                            'Add the number of lines to the array
+        h = 0
+        For i As Integer = 1 To NumHeats(1)
+            If CDbl(cbox_NofFinalLines(i).Text) > 0 Then
+                h += 1
+                tmpNumLines(u, h) = CInt(cbox_NofFinalLines(i).Text)                        'Add the number of lines to the array
+            End If
         Next
 
         ' A caller using ShowDialog sees OK only when this button is pressed.
