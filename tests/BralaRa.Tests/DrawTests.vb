@@ -102,6 +102,19 @@ Public Class DrawTests
     End Sub
 
     <Fact>
+    Public Sub LibraryDrawWhoseSecondHeatHasMoreLinesIsReadWhole()
+        MakeCompetition()
+        Dim drawFile As String = M12.spDrawsFolder & "High Quality Draw 1 (2 02 007 1001).dat"
+        File.WriteAllLines(drawFile, "461 7 2 2 3 4 1 2 3 4 5 6 7 7 5 1 3 2 4 6".Split(" "c))
+
+        Dim seen = Dialogs.Answered(Sub() M3.ReadSavedDrawFile9(M13.SD, drawFile))
+
+        Assert.Empty(seen)
+        Assert.Equal(7, M13.SD.Draw(1, 2, 4))
+        Assert.Equal(6, M13.SD.Draw(2, 2, 4))
+    End Sub
+
+    <Fact>
     Public Sub OpenCompetitionFindsTheFileInTheCompetitionsFolder()
         MakeCompetition()
         M3.WriteCompFile(M12.sp_CompFileName)
