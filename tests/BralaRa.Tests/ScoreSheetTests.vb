@@ -210,6 +210,24 @@ Public Class ScoreSheetTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A print folder that cannot be made (a file stands in its path): the Excel export stops and
+    ''' the session print made before it is left as it was.
+    ''' </summary>
+    <Fact>
+    Public Sub AnExcelExportToAFolderThatCannotBeMadeLeavesTheEarlierPrint()
+        Dim oss = OpenScoreSheets()
+        PlaySessions(oss, 2)
+        AnsweredOK(Sub() Handle(oss, "btn_PrintSession2_Click", Nothing))
+        Dim pdf = M12.spFullPrintFolderName.Replace("\", "/") & "Results Session 2.pdf"
+        Dim printed = File.ReadAllBytes(pdf)
+        M12.spFullPrintFolderName = pdf & "\Excel\"
+        AnsweredOK(Sub() Handle(oss, "btn_PrintAllResultsExcel_Click", Nothing))
+        M11.F0.Close()
+
+        Assert.Equal(printed, File.ReadAllBytes(pdf))
+    End Sub
+
     <Fact>
     Public Sub ClosingAHeatWithAutoUploadSendsTheResultsToTheFtpServer()
         Dim oss = OpenScoreSheets()
