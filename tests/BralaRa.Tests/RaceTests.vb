@@ -108,6 +108,38 @@ Public Class RaceTests
     End Sub
 
     <Fact>
+    Public Sub RaceListInAPrintLanguageGivesTwoTieBreakRacesInThatLanguage()
+        ScoreSheetTests.MakeCompWithDraw()
+        M3b.Comp.UseMultiLguPrints = True
+        M3b.Comp.NumTBRaces = 2 : M3b.Comp.TB_Race(2) = "Founders Race"
+        M3.WriteCompFile(M12.sp_CompFileName)
+        File.WriteAllLines(M12.spPrintLanguageFolder & "German.dat", {"46", "German", "Rennliste", "Durchgang", "Finale", "1. Finale", "2. Finale", "Stechen"})
+        File.WriteAllLines(M12.spRacesFolder & "Races_Team_PL_German.dat", {"46", "2", "Fahnenrennen", "Gruenderrennen"})
+        Dialogs.Answered(Sub() M1.StartUp())
+        ScoreSheetTests.MakeMainWindow()
+        ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M2", True)(0).PerformClick())
+
+        PrintedInLanguages(CType(M11.Frm(1, 2), frm_Race), "German")
+
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & M12.spFullPrintFolderName.Replace("\", "/") & "Rennliste German.pdf"" -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        Assert.Contains("Stechen: Fahnenrennen (Durchgang),", text)
+        Assert.Contains("Gruenderrennen (Finale)", text)
+    End Sub
+
+    <Fact>
+    Public Sub CancellingTheNameOfANewRaceListSavesNoRaceList()
+        ScoreSheetTests.MakeCompWithDraw()
+        ScoreSheetTests.MakeMainWindow()
+        ScoreSheetTests.AnsweredOK(Sub() M11.F0.MainMenuStrip.Items.Find("M2", True)(0).PerformClick())
+        Dim before = Directory.GetFiles(M12.spRaceListFolder)
+
+        Dialogs.Answered(Sub() CType(GetType(frm_Race).GetProperty("btn_SaveRaceList", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(M11.Frm(1, 2)), Button).PerformClick())
+
+        Assert.Equal(before, Directory.GetFiles(M12.spRaceListFolder))
+    End Sub
+
+    <Fact>
     Public Sub PrintEquipmentPrintsTheWholeNameOfARaceThatTakesTwoRows()
         ScoreSheetTests.MakeCompWithDraw()
         M3b.Comp.RaceType = "Dom" : M3b.Comp.RaceName(1, 2) = "Ride and Lead"     'as the Dom race list names it
