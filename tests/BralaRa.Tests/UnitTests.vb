@@ -207,6 +207,26 @@ Public Class UnitTests
         M11.F0.Close()
     End Sub
 
+    <Fact>
+    Public Sub ATeamSheetMarkedInA2AsAPairFormIsSkippedAsTheWrongType()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        Dim folder = TempFolder()
+        Dim form = Path.Combine(folder, "duo.xlsx")
+        WriteForm(form, "Team", TeamNames(), New Dictionary(Of String, String) From {{"TeamName", "Duo"}})
+        Using pck As New ExcelPackage(New FileInfo(form))
+            pck.Workbook.Worksheets(1).Cells("A2").Value = "Pair"
+            pck.Save()
+        End Using
+        Dim messages(7) As String
+
+        Dialogs.Answered(Sub() Run(f, "Read_Team_RegForms", folder, messages))
+
+        Assert.Equal(0, Comp.TotNumTPIs)
+        Assert.Contains("duo.xlsx", messages(5))
+        M11.F0.Close()
+    End Sub
+
     ''' <summary>
     ''' Runs program code while a timer answers each window but the main window and the screens in
     ''' it: answer(form) may fill the window and returns True when it handled it; otherwise its OK
