@@ -203,11 +203,11 @@ Public Class DrawTests
         Assert.Equal(Names, Names.Where(Function(n) text.Split({n}, StringSplitOptions.None).Length = 2))     'each name once: in session 1
     End Sub
 
-    <Fact>
-    Public Sub ImgaDrawNumbersShowBesideTheNamesAndAreAllocatedOncePerNumber()
+    ''' <summary>The library draw as Select a High Quality Draw leaves an IMGA draw: numbers, no names yet.</summary>
+    Private Shared Sub MakeImgaDraw()
         MakeCompetition()
         TakeLibraryDraw()
-        M3b.Comp.DrawMode = "IMGADraw"           'as Select a High Quality Draw leaves an IMGA draw
+        M3b.Comp.DrawMode = "IMGADraw"
         For s As Integer = 1 To 2
             For h As Integer = 1 To 2
                 For l As Integer = 1 To M3b.Comp.NumLines(s, h)
@@ -216,6 +216,11 @@ Public Class DrawTests
                 Next
             Next
         Next
+    End Sub
+
+    <Fact>
+    Public Sub ImgaDrawNumbersShowBesideTheNamesAndAreAllocatedOncePerNumber()
+        MakeImgaDraw()
         Dim f = OpenDrawScreen()
         Dim number = CType(f.Controls.Find("1.1.1", True).First(Function(c) c.Text = "1"), TextBox)
         Dim name = CType(f.Controls.Find("1.1.1", True).First(Function(c) c IsNot number AndAlso TypeOf c Is TextBox), TextBox)
@@ -236,6 +241,43 @@ Public Class DrawTests
 
         Assert.True(number.Right <= name.Left)
         Assert.Equal(7, rows)
+    End Sub
+
+    <Fact>
+    Public Sub AnImgaDrawNumberClearedWithBackspaceIsRefusedAndShownAgain()
+        MakeImgaDraw()
+        Dim f = OpenDrawScreen()
+        Dim number = CType(f.Controls.Find("1.1.1", True).First(Function(c) c.Text = "1"), TextBox)
+        Dim seen = ScoreSheetTests.AnsweredOK(Sub()
+                                                  GetType(frm_Draw).GetMethod("CommonHandler_tbox_DrawNumber_KeyPress", Hidden).Invoke(f, {number, New KeyPressEventArgs(ChrW(8))})
+                                                  number.Text = ""
+                                                  f.CommonHandler_tbox_DrawNumber_Leave(number, EventArgs.Empty)
+                                              End Sub)
+        Dim shown = number.Text & " " & M3b.Comp.DrawNumber(1, 1, 1)
+        M11.F0.Close()
+
+        Assert.Contains(seen, Function(t) t.StartsWith("Invalid Rider number"))
+        Assert.Equal("1 1", shown)
+    End Sub
+
+    <Fact>
+    Public Sub ANamePickedWithTheKeyboardInAllocateNamesIsSaved()
+        MakeImgaDraw()
+        Dim numbers As New SortedDictionary(Of Integer, String)   'as Allocate Names hands them over
+        For h As Integer = 1 To 2
+            For l As Integer = 1 To M3b.Comp.NumLines(1, h)
+                numbers.Add(M3b.Comp.DrawNumber(1, h, l), M3b.Comp.Draw(1, h, l))
+            Next
+        Next
+        Using d As New frm_NumDrawAlloc(numbers)
+            AddHandler d.Shown, Sub()
+                                    d.Controls.OfType(Of ComboBox).First(Function(c) c.Name = "1").SelectedIndex = 0     'arrow down on number 1
+                                    CType(GetType(frm_NumDrawAlloc).GetProperty("btn_Save", Hidden).GetValue(d), Button).PerformClick()
+                                End Sub
+            ScoreSheetTests.AnsweredOK(Sub() d.ShowDialog())
+        End Using
+
+        Assert.Equal("Anna Berg", M3b.Comp.UnitName(numbers(1)))
     End Sub
 
     <Fact>
