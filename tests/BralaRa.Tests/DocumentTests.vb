@@ -99,6 +99,18 @@ Public Class DocumentTests
     End Sub
 
     <Fact>
+    Public Sub SignsPrintedWithTheHeaderUntickedShowNoDocumentTitle()
+        OpenCompetition()
+        ClickMenu("tsmi_M6_Signs")
+        Dim signs As Form = M11.Frm(1, 6)
+        Find(Of CheckBox)(signs, "chbox_T1_Header").Checked = False
+
+        Dialogs.Answered(Sub() Find(Of Button)(signs, "btn_T1_PrintAll").PerformClick())
+
+        Assert.DoesNotContain("Paddock Stable Signs", PdfText(PrintFile("Paddock Stable Signs")))
+    End Sub
+
+    <Fact>
     Public Sub ArenaPartySameHeatTakesTheDrawAndPrintsTheSessions()
         OpenCompetition()
         ClickMenu("tsmi_M6_AP")

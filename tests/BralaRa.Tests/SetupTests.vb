@@ -274,6 +274,7 @@ Public Class SetupTests
         Assert.Single(Directory.GetFiles(M12.spRaceListFolder))
         Assert.False(Directory.Exists((M12.spRaceListFolder & "Team").Replace("\", "/")))
         Assert.Equal("Old Cones", File.ReadAllLines(M12.spEquipmentFolder & "Equ_Team_Pony.dat")(1))
+        Assert.True(File.Exists(M12.spEquipmentFolder & "Equ_Ind_Pony.dat"))      'no v3 file for it: the list shipped stays
         Assert.Equal("Old Flag Race", File.ReadAllLines(M12.spRacesFolder & "Races_Team_Int.dat")(1))
         Assert.Equal(M12.GP_RaceType_FD, File.ReadAllLines(M12.spSystemFolder & "GP.dat")(13))
         Assert.False(File.Exists(M12.spSystemFolder & "LUCs.dat"))

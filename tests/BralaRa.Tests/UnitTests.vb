@@ -183,6 +183,21 @@ Public Class UnitTests
     End Sub
 
     <Fact>
+    Public Sub AFileWithoutExtensionInTheFormsFolderIsSkipped()
+        MakeComp("Team")
+        Dim f = OpenUnitScreen()
+        Dim folder = TempFolder()
+        WriteForm(Path.Combine(folder, "alpha.xlsx"), "Team", TeamNames(), New Dictionary(Of String, String) From {{"TeamName", "Alpha"}})
+        System.IO.File.WriteAllText(Path.Combine(folder, "notes"), "")
+        Dim messages(7) As String
+
+        Dialogs.Answered(Sub() Run(f, "Read_Team_RegForms", folder, messages))
+
+        Assert.Equal(1, Comp.TotNumTPIs)
+        M11.F0.Close()
+    End Sub
+
+    <Fact>
     Public Sub ReadingAFolderOfTeamFormsAddsEachTeamWithItsPeopleAndSkipsAFormOfAnotherType()
         MakeComp("Team")
         Dim f = OpenUnitScreen()
