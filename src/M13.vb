@@ -400,7 +400,7 @@ Partial Public Module M13
     Public EL As EquipmentList                          'equipment list (M3.14 ReadAllEquipment, frm_Race.6)
 
 
-    ' Used by frm_OSS (frm_OSS.9 OSS, frm_OSS.12 TranOss / ClearTranOssArray): one copy of the OSS data,
+    ' Used by frm_OSS (frm_OSS.ConfirmAndSwitches OSS, frm_OSS.HeatStatus TranOss / ClearTranOssArray): one copy of the OSS data,
     ' indexed like the Oss* arrays of CompetitionData.
     Public Structure OnlineScoreSheet
         Public Status As Integer
