@@ -396,8 +396,8 @@ Partial Public Module M13
     Public CurrentLanguage As New Language
     Public xGP As xGlobalParameters
     Public xGPColors(0) As ColorFiles.xColors
-    Public PL(spNumPrintLanguages) As PrintLanguage     'print languages (M3.14, frm_MLP, frm_Race.6/.7), index 0 = default
-    Public EL As EquipmentList                          'equipment list (M3.14 ReadAllEquipment, frm_Race.6)
+    Public PL(spNumPrintLanguages) As PrintLanguage     'print languages (M3.LanguageRacesEquipmentFiles, frm_MLP, frm_Race.6/.7), index 0 = default
+    Public EL As EquipmentList                          'equipment list (M3.LanguageRacesEquipmentFiles ReadAllEquipment, frm_Race.6)
 
 
     ' Used by frm_OSS (frm_OSS.9 OSS, frm_OSS.12 TranOss / ClearTranOssArray): one copy of the OSS data,
