@@ -66,8 +66,8 @@ Partial Public Module M11
     End Sub
 
     Public FC2 As frm_GlobalParameters          'frm_GlobalParameters (cleared on close)
-    Public DefaultLogos As New LogoPair         'frm_LogoAdmin1, frm_Start.2: the default logos of new competitions
-    Public ImportedLogos As New ImportedLogoList 'frm_LogoAdmin2, frm_LogoAdmin3, frm_Start.2: logos the user imported
+    Public DefaultLogos As New LogoPair         'frm_LogoAdmin1, frm_Start.CompFilesAndMenus: the default logos of new competitions
+    Public ImportedLogos As New ImportedLogoList 'frm_LogoAdmin2, frm_LogoAdmin3, frm_Start.CompFilesAndMenus: logos the user imported
 
     'frm_Draw, frm_TPI: Click of the auto-test buttons btn_AHK1/btn_AHK2 (Used by Automatic Testing only)
     Public Sub Handler_btn_AHK1_Click(ByVal sender As Object, ByVal e As System.EventArgs)

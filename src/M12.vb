@@ -206,6 +206,6 @@ Partial Public Module M12
 
     Public spCompTypeTextS As String    'frm_SelectDraw: singular of spCompTypeText ("Rider", "Pair", "Team")
 
-    Public spActiveTSMIBackColor As Color = Color.LightSkyBlue     'frm_Start.3 (UpdateMainMenuItems9): back colour of the main menu entry of the active screen
+    Public spActiveTSMIBackColor As Color = Color.LightSkyBlue     'frm_Start.MainMenuItems (UpdateMainMenuItems9): back colour of the main menu entry of the active screen
 
 End Module
