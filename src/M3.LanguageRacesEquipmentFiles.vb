@@ -319,7 +319,7 @@ Partial Public Module M3
             WriteResult = True
         End If
     End Sub
-    Public Sub xReadAllEquipment(ByVal FileName As String, ByRef ET As xOriginalEquipment, ByVal ReadResult As Boolean)
+    Public Sub xReadAllEquipment(ByVal FileName As String, ByRef ET As xOriginalEquipment, ByRef ReadResult As Boolean)
         Dim FileStream As StreamReader
         Dim FileOpen As Boolean
         Dim FileClosed As Boolean

@@ -171,8 +171,9 @@ Partial Public Class frm_ChOss1
         newSpecificText(1) = "- No updates can be made in a session (including semi-finals and finals) if that particular session has started."
 
         ' Relies on CreateSHButtons having created btn_Session(1). It is raised only after all the
-        ' positioning above.
-        btn_Session(1).PerformClick()
+        ' positioning above, by calling the handler, as PerformClick does nothing before the form
+        ' is visible.
+        Handler_btn_Session_Click(btn_Session(1), EventArgs.Empty)
 
         ValidateAllData()                   'Validate all data in the Comp Object (existing and new) and display any errors in a message.
         ' ValidateAllData must leave at least one entry in each list, since index 0 is read as the

@@ -682,7 +682,9 @@ Partial Public Class frm_Draw
 
         '4a. SyveVel Draw Empty (Begin/End)
         If ConfirmedMSGValue <> Windows.Forms.DialogResult.Cancel Then
-
+            ' Names are matched through session 1's numbers, so each session must hold every
+            ' number once.
+            If Not Me.NumberDraw_OK(TestNames:=False) Then ConfirmedMSGValue = Windows.Forms.DialogResult.Cancel
 
         End If
 
@@ -711,8 +713,8 @@ Partial Public Class frm_Draw
 
             Dim H As frm_NumDrawAlloc
 
-            ' Keyed by drawn number from session 1. Add throws ArgumentException if two lines in
-            ' session 1 have the same number.
+            ' Keyed by drawn number from session 1. NumberDraw_OK above has checked that each
+            ' number occurs once.
             Dim TempDic As New SortedDictionary(Of Integer, String)
             Dim AllocateResult As System.Windows.Forms.DialogResult
             Dim i As Integer
@@ -734,8 +736,7 @@ Partial Public Class frm_Draw
                 For Session As Integer = 1 To M3b.Comp.NumSessions
                     For heat As Integer = 1 To M3b.Comp.NumHeats(Session)
                         For line As Integer = 1 To M3b.Comp.NumLines(Session, heat)
-                            ' Every session looks up session 1's map. A number that does not
-                            ' appear in session 1 throws KeyNotFoundException.
+                            ' Every session looks up session 1's map, which holds every number.
                             M3b.Comp.Draw(Session, heat, line) = TempDic(M3b.Comp.DrawNumber(Session, heat, line))
                         Next
                     Next

@@ -260,6 +260,23 @@ Public Class DrawTests
         Assert.Equal("1 1", shown)
     End Sub
 
+    ''' <summary>Line 2 typed as 01 repeats number 1 in session 1; Allocate Names then says the number draw is incorrect and opens no allocation.</summary>
+    <Fact>
+    Public Sub AllocateNamesOnANumberDrawThatRepeatsANumberIsRefused()
+        MakeImgaDraw()
+        Dim f = OpenDrawScreen()
+        Dim number = CType(f.Controls.Find("1.1.2", True).First(Function(c) c.Text = "2"), TextBox)
+        Dim seen = ScoreSheetTests.AnsweredOK(Sub()
+                                                  GetType(frm_Draw).GetMethod("CommonHandler_tbox_DrawNumber_KeyPress", Hidden).Invoke(f, {number, New KeyPressEventArgs("1"c)})
+                                                  number.Text = "01"
+                                                  f.CommonHandler_tbox_DrawNumber_Leave(number, EventArgs.Empty)
+                                                  GetType(frm_Draw).GetMethod("btn_AllocateNames_Click", Hidden).Invoke(f, {Nothing, EventArgs.Empty})
+                                              End Sub)
+        M11.F0.Close()
+
+        Assert.Equal({"IMGA Draw Information: OK"}, seen)     'the number draw is incorrect; no allocation window
+    End Sub
+
     <Fact>
     Public Sub ANamePickedWithTheKeyboardInAllocateNamesIsSaved()
         MakeImgaDraw()
